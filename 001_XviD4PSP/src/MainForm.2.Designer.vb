@@ -1,0 +1,63 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PopupNotifier1 As PopupNotifier
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnAddFile As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnStart As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnExit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnAddFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnJobs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnStart As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnStop As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnLanguage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnTools As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnHelpRead As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnAbout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnStop As System.Windows.Forms.ToolStripButton
+    Friend WithEvents FileName2DataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents FileName3DataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents SubTitlesDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents SubTitlesLanguageDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DVDTitleDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DVDAudioTrackDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents wrkJobs As System.ComponentModel.BackgroundWorker
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents lblProcess As System.Windows.Forms.Label
+    Friend WithEvents cbxShutdown As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnSupport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents JobListDataSet As XviD4PSP.JobListDataSet
+    Friend WithEvents JobListBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents JobListTableAdapter As XviD4PSP.JobListDataSetTableAdapters.JobListTableAdapter
+    Friend WithEvents wrkAdd As System.ComponentModel.BackgroundWorker
+    Friend WithEvents FileName2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents FileName3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents mnHomePage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnDVD As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnDVD As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DVD_Title As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DVD_AudioTrack As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents btnJoin As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnJoin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnApps As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DGIndexToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DVDShrinkToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnClear As System.Windows.Forms.ToolStripButton
+
+End Class

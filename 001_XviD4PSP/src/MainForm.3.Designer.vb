@@ -1,0 +1,57 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnMediaInfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cmnDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStrip2 As System.Windows.Forms.ToolStrip
+    Friend WithEvents mbtnDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mbtnEdit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ContextMenuLog As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnClearLog As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnCopyLog As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnCopyAllLog As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmnMediaInfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents cbxProcessPriority As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmnStart As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnEnablePopup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Aspect As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VideoName As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cmnTemp As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cmnDeleteTemp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmnRefreshTemp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnOutput As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cmnPlayOut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnMediaInfoOut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmnDeleteOut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmnRefreshOut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents wrkCopyMove As System.ComponentModel.BackgroundWorker
+    Friend WithEvents cbxLanguage As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents CopyToPSP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnMoveToPSP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnChangesEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnChangesRU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnSaveAs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnAddJobInfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnAddFullAVS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnDonate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnCheckUpdates As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,62 @@
+Partial Class Preview
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cbxCodec As System.Windows.Forms.ComboBox
+    Friend WithEvents wrkGain As System.ComponentModel.BackgroundWorker
+    Friend WithEvents lblADecode As System.Windows.Forms.Label
+    Friend WithEvents cbxADecode As System.Windows.Forms.ComboBox
+    Friend WithEvents tbxVideoCLI As System.Windows.Forms.TextBox
+    Friend WithEvents cbxABitrate As System.Windows.Forms.ComboBox
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents gbSBC As System.Windows.Forms.GroupBox
+    Friend WithEvents gbRemastering As System.Windows.Forms.GroupBox
+    Friend WithEvents rtbxGeneral As System.Windows.Forms.RichTextBox
+    Friend WithEvents gbPresets As System.Windows.Forms.GroupBox
+    Friend WithEvents cbxMasteringPreset As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents cbxSBCPreset As System.Windows.Forms.ComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents tbxSavePath As System.Windows.Forms.TextBox
+    Friend WithEvents btnSavePath As System.Windows.Forms.Button
+    Friend WithEvents gbSubtitles As System.Windows.Forms.GroupBox
+    Friend WithEvents btnSubtitles As System.Windows.Forms.Button
+    Friend WithEvents tbxSubtitles As System.Windows.Forms.TextBox
+    Friend WithEvents chbxSBCName As System.Windows.Forms.CheckBox
+    Friend WithEvents chbxRemasteringName As System.Windows.Forms.CheckBox
+    Friend WithEvents chbxCodecPresetName As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents gbAudio As System.Windows.Forms.GroupBox
+    Friend WithEvents btnAudioPath As System.Windows.Forms.Button
+    Friend WithEvents tbxAudioPath As System.Windows.Forms.TextBox
+    Friend WithEvents gbCLI As System.Windows.Forms.GroupBox
+    Friend WithEvents gbRate As System.Windows.Forms.GroupBox
+    Friend WithEvents cbxNormalize As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxSaturation As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxBrightness As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxContrast As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxSharpenS As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxSharpenT As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxDeNoiseS As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxDeNoiseT As System.Windows.Forms.ComboBox
+    Friend WithEvents grBlack As System.Windows.Forms.GroupBox
+    Friend WithEvents chbxAutoLoadSubs As System.Windows.Forms.CheckBox
+    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+    Friend WithEvents gbResize As System.Windows.Forms.GroupBox
+    Friend WithEvents cbxResolution As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxAspect As System.Windows.Forms.ComboBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents cbxAspectFix As System.Windows.Forms.ComboBox
+    Friend WithEvents gbEnhance As System.Windows.Forms.GroupBox
+    Friend WithEvents tbxVideoCLI2 As System.Windows.Forms.TextBox
+    Friend WithEvents tbxVideoCLI3 As System.Windows.Forms.TextBox
+    Friend WithEvents cbxMatrix As System.Windows.Forms.ComboBox
+    Friend WithEvents gbMatrix As System.Windows.Forms.GroupBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Private WithEvents dgindex As dgindex
+
+End Class
