@@ -1,12 +1,5 @@
 Public Partial Class Language
 
-    ''' <summary>
-    ''' Holds the interface language name. Every function in this class compares it against the same
-    ''' six names: English, Spanish, Russian, French, Portuguese and German. Any other value,
-    ''' Nothing included, matches none of them. Adding a language means adding a line to every
-    ''' function, or that language gets empty captions wherever a line is missing.
-    ''' </summary>
-    Private lang As String
 
     ''' <summary>
     ''' Inside this class the unqualified name Path resolves to this function. Code here that needs

@@ -253,5 +253,4 @@ Partial Public Class MainForm
         Settings.SetString("AutoAutocrop", mnAutoAutocrop.Checked)
     End Sub
 
-    Public Delegate Sub SetTextCallback(ByVal text As String)
 End Class
