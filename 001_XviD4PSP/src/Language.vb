@@ -346,4 +346,304 @@ Public Partial Class Language
         If lang = "German" Then Return "DVD hinzufügen"
     End Function
 
+    Public Function ActionOnFinishEncoding() As String
+        ActionOnFinishEncoding = ""
+        If lang = "English" Then Return "Action after finish encoding"
+        If lang = "Spanish" Then Return "Acción al terminar la codificación"
+        If lang = "Russian" Then Return "Действие по окончании кодирования"
+        If lang = "French" Then Return "Action à la fin de l'encodage"
+        If lang = "Portuguese" Then Return "Ação ao terminar a codificação"
+        If lang = "German" Then Return "Aktion nach Ende der Kodierung"
+    End Function
+
+    Public Function Apps() As String
+        Apps = ""
+        If lang = "English" Then Return "Apps"
+        If lang = "Spanish" Then Return "Aplicaciones"
+        If lang = "Russian" Then Return "Программы"
+        If lang = "French" Then Return "Applications"
+        If lang = "Portuguese" Then Return "Aplicativos"
+        If lang = "German" Then Return "Programme"
+    End Function
+
+    Public Function AudioFiles() As String
+        AudioFiles = ""
+        If lang = "English" Then Return "Audio files"
+        If lang = "Spanish" Then Return "Archivos de audio"
+        If lang = "Russian" Then Return "Аудио файлы"
+        If lang = "French" Then Return "Fichiers audio"
+        If lang = "Portuguese" Then Return "Arquivos de áudio"
+        If lang = "German" Then Return "Audiodateien"
+    End Function
+
+    Public Function Autocrop() As String
+        Autocrop = ""
+        If lang = "English" Then Return "Autocrop"
+        If lang = "Spanish" Then Return "Recorte automático"
+        If lang = "Russian" Then Return "Автообрезка"
+        If lang = "French" Then Return "Rognage automatique"
+        If lang = "Portuguese" Then Return "Corte automático"
+        If lang = "German" Then Return "Automatischer Zuschnitt"
+    End Function
+
+    Public Function Clear() As String
+        Clear = ""
+        If lang = "English" Then Return "Clean"
+        If lang = "Spanish" Then Return "Limpiar"
+        If lang = "Russian" Then Return "Очистить"
+        If lang = "French" Then Return "Nettoyer"
+        If lang = "Portuguese" Then Return "Limpar"
+        If lang = "German" Then Return "Aufräumen"
+    End Function
+
+    Public Function ClearFinished() As String
+        ClearFinished = ""
+        If lang = "English" Then Return "Cleaning finished"
+        If lang = "Spanish" Then Return "Limpieza terminada"
+        If lang = "Russian" Then Return "Очистка завершена"
+        If lang = "French" Then Return "Nettoyage terminé"
+        If lang = "Portuguese" Then Return "Limpeza concluída"
+        If lang = "German" Then Return "Aufräumen beendet"
+    End Function
+
+    Public Function ClearLog() As String
+        ClearLog = ""
+        If lang = "English" Then Return "Clear"
+        If lang = "Spanish" Then Return "Borrar"
+        If lang = "Russian" Then Return "Очистить"
+        If lang = "French" Then Return "Effacer"
+        If lang = "Portuguese" Then Return "Limpar"
+        If lang = "German" Then Return "Leeren"
+    End Function
+
+    Public Function Copy() As String
+        Copy = ""
+        If lang = "English" Then Return "Copy"
+        If lang = "Spanish" Then Return "Copiar"
+        If lang = "Russian" Then Return "Копировать"
+        If lang = "French" Then Return "Copier"
+        If lang = "Portuguese" Then Return "Copiar"
+        If lang = "German" Then Return "Kopieren"
+    End Function
+
+    Public Function CopyAll() As String
+        CopyAll = ""
+        If lang = "English" Then Return "Copy All"
+        If lang = "Spanish" Then Return "Copiar todo"
+        If lang = "Russian" Then Return "Копировать всё"
+        If lang = "French" Then Return "Tout copier"
+        If lang = "Portuguese" Then Return "Copiar tudo"
+        If lang = "German" Then Return "Alles kopieren"
+    End Function
+
+    Public Function CreateATDS_AAC() As String
+        CreateATDS_AAC = ""
+        If lang = "English" Then Return "creating ADTS AAC"
+        If lang = "Spanish" Then Return "creando ADTS AAC"
+        If lang = "Russian" Then Return "создаём ADTS AAC"
+        If lang = "French" Then Return "création de l'ADTS AAC"
+        If lang = "Portuguese" Then Return "criando ADTS AAC"
+        If lang = "German" Then Return "erstelle ADTS AAC"
+    End Function
+
+    Public Function DontDeleteIndex() As String
+        DontDeleteIndex = ""
+        If lang = "English" Then Return "Don`t delete .index folders"
+        If lang = "Spanish" Then Return "No borrar las carpetas .index"
+        If lang = "Russian" Then Return "Не удалять папки .index"
+        If lang = "French" Then Return "Ne pas supprimer les dossiers .index"
+        If lang = "Portuguese" Then Return "Não apagar as pastas .index"
+        If lang = "German" Then Return ".index-Ordner nicht löschen"
+    End Function
+
+    Public Function Edit() As String
+        Edit = ""
+        If lang = "English" Then Return "Edit"
+        If lang = "Spanish" Then Return "Editar"
+        If lang = "Russian" Then Return "Редактировать"
+        If lang = "French" Then Return "Modifier"
+        If lang = "Portuguese" Then Return "Editar"
+        If lang = "German" Then Return "Bearbeiten"
+    End Function
+
+    Public Function EditAVS() As String
+        EditAVS = ""
+        If lang = "English" Then Return "Edit AVS"
+        If lang = "Spanish" Then Return "Editar AVS"
+        If lang = "Russian" Then Return "Редактировать AVS"
+        If lang = "French" Then Return "Modifier l'AVS"
+        If lang = "Portuguese" Then Return "Editar AVS"
+        If lang = "German" Then Return "AVS bearbeiten"
+    End Function
+
+    Public Function EnablePopup() As String
+        EnablePopup = ""
+        If lang = "English" Then Return "Enable Popup Fader"
+        If lang = "Spanish" Then Return "Activar avisos emergentes"
+        If lang = "Russian" Then Return "Включить всплывающие уведомления"
+        If lang = "French" Then Return "Activer les notifications"
+        If lang = "Portuguese" Then Return "Ativar avisos pop-up"
+        If lang = "German" Then Return "Popup-Meldungen aktivieren"
+    End Function
+
+    Public Function ExtraсtSubtitles() As String
+        ExtraсtSubtitles = ""
+        If lang = "English" Then Return "Extract subtitles"
+        If lang = "Spanish" Then Return "Extraer subtítulos"
+        If lang = "Russian" Then Return "Извлекаем субтитры"
+        If lang = "French" Then Return "Extraire les sous-titres"
+        If lang = "Portuguese" Then Return "Extrair legendas"
+        If lang = "German" Then Return "Extrahiere Untertitel"
+    End Function
+
+    Public Function FormatIsNotSupported() As String
+        FormatIsNotSupported = ""
+        If lang = "English" Then Return "Format is not supported"
+        If lang = "Spanish" Then Return "Formato no soportado"
+        If lang = "Russian" Then Return "Формат не поддерживается"
+        If lang = "French" Then Return "Format non supporté"
+        If lang = "Portuguese" Then Return "Formato não suportado"
+        If lang = "German" Then Return "Format wird nicht unterstützt"
+    End Function
+
+    Public Function Indexing() As String
+        Indexing = ""
+        If lang = "English" Then Return "Indexing"
+        If lang = "Spanish" Then Return "Indexando"
+        If lang = "Russian" Then Return "Индексация"
+        If lang = "French" Then Return "Indexation"
+        If lang = "Portuguese" Then Return "Indexando"
+        If lang = "German" Then Return "Indiziere"
+    End Function
+
+    Public Function InvalidSymbols() As String
+        InvalidSymbols = ""
+        If lang = "English" Then Return "The file path contains invalid symbols ([ ])."
+        If lang = "Spanish" Then Return "La ruta del archivo contiene símbolos no válidos ([ ])."
+        If lang = "Russian" Then Return "Путь к файлу содержит недопустимые символы ([ ])."
+        If lang = "French" Then Return "Le chemin du fichier contient des caractères non valides ([ ])."
+        If lang = "Portuguese" Then Return "O caminho do arquivo contém símbolos inválidos ([ ])."
+        If lang = "German" Then Return "Der Dateipfad enthält ungültige Zeichen ([ ])."
+    End Function
+
+    Public Function Loading() As String
+        Loading = ""
+        If lang = "English" Then Return "Loading"
+        If lang = "Spanish" Then Return "Cargando"
+        If lang = "Russian" Then Return "Загрузка"
+        If lang = "French" Then Return "Chargement"
+        If lang = "Portuguese" Then Return "Carregando"
+        If lang = "German" Then Return "Lade"
+    End Function
+
+    Public Function Log() As String
+        Log = ""
+        If lang = "English" Then Return "Log"
+        If lang = "Spanish" Then Return "Registro"
+        If lang = "Russian" Then Return "Лог"
+        If lang = "French" Then Return "Journal"
+        If lang = "Portuguese" Then Return "Registro"
+        If lang = "German" Then Return "Protokoll"
+    End Function
+
+    Public Function Mux264toAVI() As String
+        Mux264toAVI = ""
+        If lang = "English" Then Return "muxing H.264 to AVI"
+        If lang = "Spanish" Then Return "juntando H.264 en AVI"
+        If lang = "Russian" Then Return "объединяем H.264 в AVI"
+        If lang = "French" Then Return "mixage H.264 vers AVI"
+        If lang = "Portuguese" Then Return "juntando H.264 em AVI"
+        If lang = "German" Then Return "multiplexe H.264 in AVI"
+    End Function
+
+    Public Function Pause() As String
+        Pause = ""
+        If lang = "English" Then Return "Pause"
+        If lang = "Spanish" Then Return "Pausa"
+        If lang = "Russian" Then Return "Пауза"
+        If lang = "French" Then Return "Pause"
+        If lang = "Portuguese" Then Return "Pausa"
+        If lang = "German" Then Return "Pause"
+    End Function
+
+    Public Function ProcessProirity() As String
+        ProcessProirity = ""
+        If lang = "English" Then Return "Process priority"
+        If lang = "Spanish" Then Return "Prioridad del proceso"
+        If lang = "Russian" Then Return "Приоритет процесса"
+        If lang = "French" Then Return "Priorité du processus"
+        If lang = "Portuguese" Then Return "Prioridade do processo"
+        If lang = "German" Then Return "Prozesspriorität"
+    End Function
+
+    Public Function ResetAllSettings() As String
+        ResetAllSettings = ""
+        If lang = "English" Then Return "Reset all settings"
+        If lang = "Spanish" Then Return "Restablecer todos los ajustes"
+        If lang = "Russian" Then Return "Сбросить все настройки"
+        If lang = "French" Then Return "Réinitialiser tous les paramètres"
+        If lang = "Portuguese" Then Return "Redefinir todas as configurações"
+        If lang = "German" Then Return "Alle Einstellungen zurücksetzen"
+    End Function
+
+    Public Function Resume_() As String
+        Resume_ = ""
+        If lang = "English" Then Return "Resume"
+        If lang = "Spanish" Then Return "Continuar"
+        If lang = "Russian" Then Return "Продолжить"
+        If lang = "French" Then Return "Reprendre"
+        If lang = "Portuguese" Then Return "Continuar"
+        If lang = "German" Then Return "Fortsetzen"
+    End Function
+
+    Public Function SaveFolder() As String
+        SaveFolder = ""
+        If lang = "English" Then Return "Output folder"
+        If lang = "Spanish" Then Return "Carpeta de salida"
+        If lang = "Russian" Then Return "Папка сохранения"
+        If lang = "French" Then Return "Dossier de sortie"
+        If lang = "Portuguese" Then Return "Pasta de saída"
+        If lang = "German" Then Return "Ausgabeordner"
+    End Function
+
+    Public Function SelectAudioFile() As String
+        SelectAudioFile = ""
+        If lang = "English" Then Return "Select audio file:"
+        If lang = "Spanish" Then Return "Seleccione archivo de audio:"
+        If lang = "Russian" Then Return "Выберите аудио файл:"
+        If lang = "French" Then Return "Selectionnez le fichier audio:"
+        If lang = "Portuguese" Then Return "Selecione arquivo de áudio:"
+        If lang = "German" Then Return "Audio Datei auswählen:"
+    End Function
+
+    Public Function SelectFrame() As String
+        SelectFrame = ""
+        If lang = "English" Then Return "Select frame"
+        If lang = "Spanish" Then Return "Seleccione un fotograma"
+        If lang = "Russian" Then Return "Выберите кадр"
+        If lang = "French" Then Return "Choisissez une image"
+        If lang = "Portuguese" Then Return "Selecione um quadro"
+        If lang = "German" Then Return "Bild auswählen"
+    End Function
+
+    Public Function TempFolder() As String
+        TempFolder = ""
+        If lang = "English" Then Return "Temp folder"
+        If lang = "Spanish" Then Return "Carpeta temporal"
+        If lang = "Russian" Then Return "Временная папка"
+        If lang = "French" Then Return "Dossier temporaire"
+        If lang = "Portuguese" Then Return "Pasta temporária"
+        If lang = "German" Then Return "Temporärer Ordner"
+    End Function
+
+    Public Function TitlesAndTrackDetection() As String
+        TitlesAndTrackDetection = ""
+        If lang = "English" Then Return "titles and tracks detection"
+        If lang = "Spanish" Then Return "detectando títulos y pistas"
+        If lang = "Russian" Then Return "определяем титлы и дорожки"
+        If lang = "French" Then Return "détection des titres et des pistes"
+        If lang = "Portuguese" Then Return "detectando títulos e faixas"
+        If lang = "German" Then Return "erkenne Titel und Spuren"
+    End Function
+
 End Class
