@@ -455,7 +455,7 @@ Partial Public Class MainForm
 #End Region
 
 #Region "FormClosing"
-    Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Jobs are stopped before the grid edit is committed, and SaveData runs even if EndEdit
         ' failed.
         StopJobs(False)

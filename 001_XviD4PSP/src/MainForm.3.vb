@@ -14,7 +14,7 @@ Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
 #Region "MainFormLoad"
-    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             If Not File.Exists(Application.StartupPath & "\apps\DVD Shrink\DVD Shrink 3.2.exe") Then
                 Me.DVDShrinkToolStripMenuItem.Visible = False

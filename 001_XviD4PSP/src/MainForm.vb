@@ -73,7 +73,33 @@ Partial Public Class MainForm
     Private WithEvents mp4box As mp4box
     Private WithEvents atom As atom
     Private WithEvents dgindex As dgindex
+    Private wh As WindowHandle
+    Private components As System.ComponentModel.IContainer
 
 #End Region
+
+    Public Sub New()
+        InitializeComponent()
+        Job = New Job
+        Lang = New Language
+        Calc = New Calculate
+        dvd = New DVD
+        Settings = New Settings
+        enc = New Encode
+        avs = New AviSynthFullWrapper.AviSynth
+        normalize = New normalize
+        avimux = New avimux
+        x264 = New x264
+        mencoder = New mencoder
+        pmpmuxer = New pmpmuxer
+        mp4box = New mp4box
+        atom = New atom
+        dgindex = New dgindex
+    End Sub
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then components.Dispose()
+        MyBase.Dispose(disposing)
+    End Sub
 
 End Class
