@@ -95,8 +95,7 @@ Namespace Global.AviSynthFullWrapper
             Dim r As Dictionary(Of String, String()) = Resolve(path)
             If Not r.ContainsKey("video") Then Throw New Exception("The script has no video: " & path)
             input = r("video")
-            rate = Num(Probe(input, "v:0"), "avg_frame_rate")
-            If rate = 0 Then rate = Num(Probe(input, "v:0"), "r_frame_rate")
+            rate = FrameRate(Probe(input, "v:0"))
         End Sub
 
         ''' <summary>The frame is the first one shown from half a frame before its time.</summary>

@@ -50,6 +50,11 @@ Namespace BeHappy
             Return If(Val(q(1)) = 0, 0, Val(q(0)) / Val(q(1)))
         End Function
 
+        ''' <summary>The video's frame rate: the average one, else the stream's base rate.</summary>
+        Function FrameRate(ByVal v As Dictionary(Of String, String)) As Double
+            Return If(Num(v, "avg_frame_rate") = 0, Num(v, "r_frame_rate"), Num(v, "avg_frame_rate"))
+        End Function
+
         ''' <summary>The video's frame count, as the demuxer reads it.</summary>
         Function CountFrames(ByVal input As String()) As Integer
             Dim p As Process = Start("ffprobe", {"-v", "error", "-count_packets"}.Concat(input).Concat({"-select_streams", "v:0", _

@@ -15,7 +15,7 @@ Namespace BeHappy
         End Function
 
         Public Function ParseScript(ByVal script As String) As AviSynthClip
-            Dim file As String = Path.GetTempFileName() & ".avs"
+            Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".avs")
             IO.File.WriteAllText(file, script)
             Try
                 Return New AviSynthClip(file)
@@ -35,8 +35,7 @@ Namespace BeHappy
             If input.ContainsKey("video") Then
                 Dim v As Dictionary(Of String, String) = Probe(input("video"), "v:0")
                 VideoWidth = Num(v, "width") : VideoHeight = Num(v, "height")
-                FrameRate = Num(v, "avg_frame_rate")
-                If FrameRate = 0 Then FrameRate = Num(v, "r_frame_rate")
+                FrameRate = AvsMedia.FrameRate(v)
                 num_frames = CountFrames(input("video"))
                 ' ffprobe's field order: tt, bb, tb, bt (coded, shown); the field shown first counts.
                 Dim order As String = Nothing
