@@ -346,17 +346,13 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Changes only the current row, and only in memory until SaveData. Nothing happens when there
-    ''' is no current row.
+    ''' Changes the row of the job in Job (found by its key), and only in memory until SaveData.
+    ''' Nothing happens when that row is gone.
     ''' </summary>
     Sub SetJobStatus(ByVal Text As String)
-        If JobListBindingSource.Count > 0 AndAlso JobListBindingSource.Current IsNot Nothing Then
-            Dim row As JobListDataSet.JobListRow
-            Dim rowview As System.Data.DataRowView = _
-            CType(JobListBindingSource.Current, System.Data.DataRowView)
-            row = CType(rowview.Row, JobListDataSet.JobListRow)
-            row.Status = Text
-        End If
+        For Each row As JobListDataSet.JobListRow In JobListDataSet.JobList.Rows
+            If row.RowState <> DataRowState.Deleted AndAlso row.Код = Job.Key Then row.Status = Text
+        Next
     End Sub
 
 #End Region

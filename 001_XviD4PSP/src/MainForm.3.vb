@@ -109,10 +109,10 @@ Partial Public Class MainForm
                 For Each S As String In My.Application.CommandLineArgs
                     FilesGroup.Add(S)
                 Next
-                ' Buttons are disabled before the add worker starts and can no longer trigger the
+                ' Buttons are disabled before the files are added and can no longer trigger the
                 ' queue while files are being added.
                 DisableButtons()
-                wrkAdd.RunWorkerAsync()
+                AddActionLevel1()
             End If
 
         Catch ex As Exception

@@ -280,34 +280,6 @@ Partial Public Class MainForm
                             Case "AAC HE" : avs.arguments = "-br " & Job.ABitrate & "000 -he"
                             Case "AAC HEv2" : avs.arguments = "-br " & Job.ABitrate & "000 -hev2"
                         End Select
-                    Case "PCM", "AC3", "MP2"
-                        SetProcessText("") : SetTimeStampInfo(Lang.AudioEncoding)
-                        AddIgnoredItem(Job.OutputACodec.ToUpper & " " & Job.ABitrate & " kbps   " & Lang.Normalize.ToLower & " " & Job.Volume)
-                        'Name
-                        Dim ArgsEncoder As String = ""
-                        If Job.OutputACodec = "PCM" Then
-                            ArgsEncoder = "-oac pcm"
-                            mencoder.OutFile = Settings.GetString("TempPath") & "\audio.wav"
-                        End If
-                        If Job.OutputACodec = "MP2" Then
-                            ArgsEncoder = "-oac lavc -lavcopts acodec=mp2:abitrate=" & Job.ABitrate
-                            mencoder.OutFile = Settings.GetString("TempPath") & "\audio.mp2"
-                        End If
-                        If Job.OutputACodec = "AC3" Then
-                            ArgsEncoder = "-oac lavc -lavcopts acodec=ac3:abitrate=" & Job.ABitrate
-                            mencoder.OutFile = Settings.GetString("TempPath") & "\audio.ac3"
-                        End If
-                        mencoder.TotalFrames = Job.NewFrames
-                        mencoder.InFile = InFile
-                        mencoder.InFiles = Nothing
-                        ' frameno and rawaudio make MEncoder write only the raw audio stream.
-                        mencoder.Options = ArgsEncoder & " -ovc frameno -of rawaudio"
-                        AddIgnoredItem("CLI: " & mencoder.Options)
-                        mencoder.Start()
-                        While mencoder.IsBusy = True
-                            Thread.Sleep(1000)
-                        End While
-                        SetProcessText("")
                 End Select
                 avs.mainAppPath = Application.StartupPath
                 ' The encoder reads AVSfile, not InFile.
@@ -328,6 +300,34 @@ Partial Public Class MainForm
                     End While
                 Catch ex As Exception : AddIgnoredItem(ex.Message)
                 End Try
+                Case "PCM", "AC3", "MP2"
+                    SetProcessText("") : SetTimeStampInfo(Lang.AudioEncoding)
+                    AddIgnoredItem(Job.OutputACodec.ToUpper & " " & Job.ABitrate & " kbps   " & Lang.Normalize.ToLower & " " & Job.Volume)
+                    'Name
+                    Dim ArgsEncoder As String = ""
+                    If Job.OutputACodec = "PCM" Then
+                        ArgsEncoder = "-oac pcm"
+                        mencoder.OutFile = Settings.GetString("TempPath") & "\audio.wav"
+                    End If
+                    If Job.OutputACodec = "MP2" Then
+                        ArgsEncoder = "-oac lavc -lavcopts acodec=mp2:abitrate=" & Job.ABitrate
+                        mencoder.OutFile = Settings.GetString("TempPath") & "\audio.mp2"
+                    End If
+                    If Job.OutputACodec = "AC3" Then
+                        ArgsEncoder = "-oac lavc -lavcopts acodec=ac3:abitrate=" & Job.ABitrate
+                        mencoder.OutFile = Settings.GetString("TempPath") & "\audio.ac3"
+                    End If
+                    mencoder.TotalFrames = Job.NewFrames
+                    mencoder.InFile = InFile
+                    mencoder.InFiles = Nothing
+                    ' frameno and rawaudio make MEncoder write only the raw audio stream.
+                    mencoder.Options = ArgsEncoder & " -ovc frameno -of rawaudio"
+                    AddIgnoredItem("CLI: " & mencoder.Options)
+                    mencoder.Start()
+                    While mencoder.IsBusy = True
+                        Thread.Sleep(1000)
+                    End While
+                    SetProcessText("")
         End Select
         SetProcessText("")
     End Sub

@@ -194,7 +194,7 @@ Partial Public Class MainForm
         End If
         ' If anything in the Try throws, the error is logged and the row keeps the status
         ' "Editing".
-        SetJobStatus("Editing")
+        Row.Status = "Editing"
         GetJob("add-edit")
         Try
             Dim newPreview As New Preview
