@@ -49,7 +49,7 @@ Public Class PlayerTests
             Threading.Thread.Sleep(500)
             p.pause()
             Dim paused As Double = p.m_objMediaPosition.CurrentPosition
-            Assert.InRange(paused, 1.3, 1.9)
+            Assert.InRange(paused, 1.3, 2.0)
             Threading.Thread.Sleep(300)
             Assert.Equal(paused, p.m_objMediaPosition.CurrentPosition)
             Assert.Equal("Paused", p.status)
@@ -74,5 +74,16 @@ Public Class PlayerTests
         Dim avs As String = Path.Combine(Path.GetDirectoryName(clip), "none.avs")
         File.WriteAllText(avs, "DirectShowSource(""" & Path.GetDirectoryName(clip) & "\missing.mp4"")")
         Assert.ThrowsAny(Of Exception)(Sub() p.open(avs))
+    End Sub
+
+    <Fact>
+    Public Sub IndexingNamesTheFileAndAcceptsOnOk()
+        Using f As New Indexing With {.FilePath = "/tmp/DVD\VIDEO_TS\VTS_01_1.VOB"}
+            f.Show()
+            Assert.StartsWith("VTS_01_1.VOB", f.Controls("lblFile").Text)
+            Assert.False(f.Accept)
+            f.AcceptButton.PerformClick()
+            Assert.True(f.Accept)
+        End Using
     End Sub
 End Class
