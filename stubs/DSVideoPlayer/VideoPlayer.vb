@@ -56,7 +56,7 @@ Namespace Global.DSVideoPlayer
             Dim info As String = System.Text.Encoding.UTF8.GetString(Run("ffprobe", New String() {"-v", "error", "-show_entries", _
                 "format=duration:stream=codec_type,r_frame_rate,avg_frame_rate", "-of", "default=nw=1"}.Concat(args).ToArray()))
             Dim fps As Match = Regex.Match(info, "codec_type=video\s+r_frame_rate=(\d+)/(\d+)\s+avg_frame_rate=(\d+)/(\d+)")
-            Dim rate As Double = 25 ' no video stream: DirectShow's frame time is unknown then
+            Dim rate As Double = 25 ' sound only: no frame time, but the windows divide by it
             If fps.Success AndAlso CDbl(fps.Groups(4).Value) > 0 AndAlso CDbl(fps.Groups(3).Value) > 0 Then
                 rate = CDbl(fps.Groups(3).Value) / CDbl(fps.Groups(4).Value)
             ElseIf fps.Success AndAlso CDbl(fps.Groups(2).Value) > 0 Then
