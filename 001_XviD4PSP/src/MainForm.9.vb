@@ -213,6 +213,8 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub wrkJobs_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles wrkJobs.RunWorkerCompleted
+        ' A stage that threw leaves the job as failed, not as finished.
+        If e.Error IsNot Nothing Then AddIgnoredItem(e.Error.Message) : SetJobStatus("Errors")
         DoWorkActionComplete()
     End Sub
 
