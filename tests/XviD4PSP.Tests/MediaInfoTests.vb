@@ -38,19 +38,15 @@ Public Class MediaInfoTests
         info.Close()
     End Sub
 
-    ''' <summary>
-    ''' Encode starts its tools from Application.StartupPath, which under the test host is the SDK's
-    ''' folder; so the call runs in a small launcher built next to the program, whose apps it finds.
-    ''' </summary>
     <Fact>
     Public Sub EncodeExtractsTheChosenMkvTrack()
+        InApp.Run(GetType(MediaInfoTests), "ExtractTheSecondTrack")
+    End Sub
+
+    Public Shared Sub ExtractTheSecondTrack()
         Dim mkv As String = MakeMkv()
         Dim out As String = Calculate.GetPath(mkv) & "\two_02.ogg"
-        Dim bin As String = AppDomain.CurrentDomain.BaseDirectory
-        File.WriteAllText(Path.Combine(bin, "extract.cs"), "class P { static void Main(string[] a) { new XviD4PSP.Encode()." & _
-            "ExtractSound(a[0], new System.Collections.ArrayList { a[0] }, a[1], int.Parse(a[2])); } }")
-        Run("mcs", "-r:XviD4PSP.exe -r:System.Windows.Forms extract.cs", bin)
-        Run("mono", "extract.exe """ & mkv & """ """ & out & """ 2", bin)
+        Call New Encode().ExtractSound(mkv, New ArrayList From {mkv}, out, 2)
         Dim info As New MediaInfo()
         info.Open(out)
         Assert.Equal("OGG 1", info.AudioCodecString(0) & " " & info.AudioChannels(0))
