@@ -299,6 +299,91 @@ Partial Public Class Preview
         SetMeText(pv.Import)
     End Sub
 
+    ''' <summary>
+    ''' True when the background job ended without its result: Stop was pressed (CancelAction sets
+    ''' ButtonClick to "Stop") or the window was closed meanwhile.
+    ''' </summary>
+    Private Function Stopped() As Boolean
+        Return ButtonClick = "Stop" Or Not Visible
+    End Function
+
+    ' AVS_action's background jobs. Each one that ends with its result runs AVS_action again.
+    Private Sub GenD2VAction()
+        GenD2V()
+    End Sub
+    Private Sub GenD2VComplete()
+        EnableButtons()
+        If Stopped() Then
+            ' A stopped index is incomplete, so it is removed and made again next time.
+            dvd.ClearIndex(dvd.GetIndex(inFile, pv.DVDName))
+            pv.index = ""
+        Else
+            tbxAudioPath.Text = dvd.GetIndexAudio(pv.index, pv.AudioTrack)
+            If tbxAudioPath.Text = "" Then tbxAudioPath.Text = dvd.GetRealTrack(pv.index)
+            AVS_action()
+        End If
+    End Sub
+
+    Private Sub ExtractSoundAction()
+        Enc.ExtractSound(inFile, inFilesList, Settings.GetString("TempPath") & "\audio.ac3", pv.AudioTrack)
+    End Sub
+    Private Sub ExtractSoundComplete()
+        Dim audio As String = Settings.GetString("TempPath") & "\audio.ac3"
+        EnableButtons()
+        If Stopped() Then
+            Enc.DeleteFile(audio)
+        Else
+            SoundExtracted = True
+            tbxAudioPath.Text = audio
+            ClearAVS(tbxSavePath.Text)
+            AVS_action()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Measures the gain as the queue does: the audio of Gain.avs is rendered to Gain.wav, and
+    ''' normalize reports the amplification, which _normalizeShell_IgnoredLine puts in Gain.
+    ''' Gain.wav is made only once for the current audio.
+    ''' </summary>
+    Private Sub GetGainAction()
+        Dim TempPath As String = Settings.GetString("TempPath")
+        If Not GainSoundExtracted Then
+            If Calc.GetExtension(inFile) <> "AVS" Then
+                Enc.GenGainAVS(inFile, pv.VDecoder, pv.InputFrameRate, pv.OutputFormat, pv.Frames, _
+                    pv.InputAChannels, pv.Audio, tbxSavePath.Text, pv.ADecoder, pv.index)
+            Else
+                Enc.RegenGainAVS(inFile, pv.Frames)
+            End If
+            avs.encoderPath = Nothing
+            avs.inFilePath = TempPath & "\Gain.avs"
+            avs.outFilePath = TempPath & "\Gain.wav"
+            avs.mainAppPath = Application.StartupPath
+            avs.progress = 0
+            avs.start()
+            Do While avs.IsBusy
+                SetMeText("Progress: " & Format(avs.progress, "##0.0") & "%")
+                System.Threading.Thread.Sleep(100)
+            Loop
+            If Stopped() Then Exit Sub
+            GainSoundExtracted = True
+        End If
+        normalize.Options = "-m " & pv.Volume.Replace("%", "") & " -p"
+        normalize.InFile = TempPath & "\Gain.wav"
+        normalize.Start()
+        While normalize.IsBusy
+            System.Threading.Thread.Sleep(1000)
+        End While
+    End Sub
+    Private Sub GetGainComplete()
+        EnableButtons()
+        If Not Stopped() Then
+            GainDetected = True
+            ' The script is made again so that it amplifies by the measured gain.
+            ClearAVS(tbxSavePath.Text)
+            AVS_action()
+        End If
+    End Sub
+
     'Save settings
     Private Sub SaveSettings()
         Settings.SetString("Format", cbxFormat.Text)

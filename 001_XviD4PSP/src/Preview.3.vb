@@ -160,6 +160,59 @@ Partial Public Class Preview
         End If
     End Sub
     ''' <summary>
+    ''' Picks a default that SetVBitrateList put in the list: a typical bitrate for the format, or a
+    ''' middle quantizer. A list with one fixed entry (DV, lossless, COPY) keeps that entry.
+    ''' </summary>
+    Private Sub SetVBitrate()
+        If cbxVBitrate.Items.Count > 0 Then cbxVBitrate.SelectedIndex = 0
+        If cbxCodecPreset2.Text.Contains("Quantizer") Then
+            If cbxCodec.Text = "x264" Then cbxVBitrate.Text = "23" Else cbxVBitrate.Text = "4"
+        Else
+            Select Case cbxFormat.Text
+                Case "MP4 iPod", "MP4 BlackBerry 8100", "MP4 BlackBerry 8800"
+                    cbxVBitrate.Text = "512"
+                Case "PMP AVC", "MP4 PSP 3.03 OE", "MP4 PSP 3.30", "MP4 iPod 640", "FLV"
+                    cbxVBitrate.Text = "768"
+                Case "MPEG-2 PAL", "MPEG-2 NTSC", "MPG"
+                    cbxVBitrate.Text = "5008"
+                Case Else
+                    cbxVBitrate.Text = "1504"
+            End Select
+        End If
+    End Sub
+    ''' <summary>
+    ''' Audio bitrates in kbps for the chosen codec. PCM, NO and COPY get one numeric entry, so the
+    ''' size can still be worked out: 48 kHz 16-bit stereo, 0, or the source's bitrate.
+    ''' </summary>
+    Private Sub SetABitrateList()
+        Dim list() As Integer
+        Select Case cbxACodec.Text
+            Case "MP3 CBR", "MP3 ABR", "AAC LC" : list = New Integer() {32, 48, 64, 80, 96, 112, 128, 160, 192, 224, 256, 320}
+            Case "AAC HE" : list = New Integer() {16, 24, 32, 48, 64, 80, 96}
+            Case "AAC HEv2" : list = New Integer() {16, 24, 32, 48}
+            Case "MP2" : list = New Integer() {64, 96, 128, 160, 192, 224, 256, 320, 384}
+            Case "AC3" : list = New Integer() {128, 160, 192, 224, 256, 320, 384, 448}
+            Case "PCM" : list = New Integer() {1536}
+            ' Val reads the number at the start of "128 Kbps"; an unknown bitrate gives 0.
+            Case "COPY" : list = New Integer() {CInt(Val(pv.InputABitrate))}
+            Case Else : list = New Integer() {0}
+        End Select
+        cbxABitrate.Items.Clear()
+        For Each b As Integer In list
+            cbxABitrate.Items.Add(b)
+        Next
+    End Sub
+    Private Sub SetABitrate()
+        cbxABitrate.SelectedIndex = 0
+        Select Case cbxACodec.Text
+            Case "MP3 CBR", "MP3 ABR", "AAC LC" : cbxABitrate.Text = "128"
+            Case "AAC HE" : cbxABitrate.Text = "48"
+            Case "AAC HEv2" : cbxABitrate.Text = "32"
+            Case "AC3" : cbxABitrate.Text = "192"
+            Case "MP2" : cbxABitrate.Text = "224"
+        End Select
+    End Sub
+    ''' <summary>
     ''' After this, the cancel button is the only one of these left usable, relabelled with
     ''' Lang.StopMenu.
     ''' </summary>
@@ -172,6 +225,20 @@ Partial Public Class Preview
         btnAudioPath.Enabled = False
         btnSaveAVS.Enabled = False
         btnPreview.Enabled = False
+    End Sub
+    ''' <summary>
+    ''' Undoes DisableButtons when a background job ends, and puts the title back.
+    ''' </summary>
+    Private Sub EnableButtons()
+        btnOk.Enabled = True
+        btnCancel.Text = Lang.Cancel
+        btnEditAVS.Enabled = True
+        btnSubtitles.Enabled = True
+        btnSavePath.Enabled = True
+        btnAudioPath.Enabled = True
+        btnSaveAVS.Enabled = True
+        btnPreview.Enabled = True
+        SetMeText(pv.Import)
     End Sub
     ''' <summary>
     ''' These defaults fall inside the lists built by SetDeNoiseList: T 1..10, S 1..15 and the named

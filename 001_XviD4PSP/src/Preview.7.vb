@@ -7,6 +7,7 @@ Partial Public Class Preview
     Public Gain As String 'Громкость для Normalize
     Private GainDetected As Boolean 'Проверка Gain на динамик
     Private SoundExtracted As Boolean 'Проверка экстракта звука
+    Private GainSoundExtracted As Boolean 'Gain.wav is made for the current audio
     Private ButtonClick As String
     Private Enc As Encode
     Private avs As AviSynthFullWrapper.AviSynth
@@ -161,7 +162,7 @@ Partial Public Class Preview
 
         Select Case cbxFormat.Text
             Case "MPG", "AVI", "MP4", "FLV", "MP4 PS3"
-                Dim h As Integer = Calc.GetValid8(r.Width / aspect)
+                Dim h As Integer = Calc.GetValid16(r.Width / aspect)
 
                 ' Known widths map to fixed presets whatever the aspect, so a 720-wide source
                 ' always gets 720x576.

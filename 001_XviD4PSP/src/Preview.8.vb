@@ -18,13 +18,13 @@ Partial Public Class Preview
 #Region "Заполнение интерфейса"
     Private Sub cbxCodec_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbxCodec.SelectedIndexChanged
         ' Reacting only when the box is focused means values set in code during loading do not set
-        ' off this whole refill chain. The order matters: bitrate and preset lists come before
-        ' audio codec, and audio codec before audio bitrate.
+        ' off this whole refill chain. The order matters: the preset comes before the bitrate list,
+        ' whose mode it picks, both before audio codec, and audio codec before audio bitrate.
         If inFile <> "" And cbxCodec.Focused Then
-            SetVBitrateList()
-            SetVBitrate()
             SetCodecPresetList()
             SetCodecPreset()
+            SetVBitrateList()
+            SetVBitrate()
             SetMatrixList()
             SetMatrix()
             SetACodecList()
@@ -129,7 +129,7 @@ Partial Public Class Preview
     Private Sub chbxDeNoise_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chbxDeNoise.CheckedChanged
         ClearAVS(tbxSavePath.Text)
     End Sub
-    Private Sub cbxDeNoiseString_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbxDeNoiseString.SelectedIndexChanged
+    Private Sub cbxDeNoiseString_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbxDeNoiseString.SelectedIndexChanged, cbxDeNoiseT.SelectedIndexChanged, cbxDeNoiseS.SelectedIndexChanged
         ClearAVS(tbxSavePath.Text)
     End Sub
     Private Sub chbxSharpen_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chbxSharpen.CheckedChanged
@@ -159,7 +159,7 @@ Partial Public Class Preview
             SetCLI()
         End If
     End Sub
-    Private Sub Preview_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Preview_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If wrkGenD2V.IsBusy Then
             ' The object is cancelled before the worker because CancelAsync alone does not stop
             ' the running tool.
@@ -220,13 +220,13 @@ Partial Public Class Preview
         SetProgressBarValue(CStr(0))
         SetProgressBarMaximum(CStr(100))
     End Sub
-    Private Sub _normalizeShell_Done()
+    Private Sub _normalizeShell_Done() Handles normalize.Done
         ResetProgress()
     End Sub
-    Private Sub _normalizeShell_Canceled()
+    Private Sub _normalizeShell_Canceled() Handles normalize.Canceled
         ResetProgress()
     End Sub
-    Private Sub _normalizeShell_Progress(ByRef Progress As normalizeProgress)
+    Private Sub _normalizeShell_Progress(ByRef Progress As normalizeProgress) Handles normalize.Progress
         ' Same reset rule as for DGIndex, but the percentage is not capped here.
         If ProgressBar1.Maximum <> 100 Then
             SetProgressBarValue(CStr(0))
@@ -236,7 +236,7 @@ Partial Public Class Preview
         End If
         SetMeText("Progress: (" & Progress.PercentDone & "%)")
     End Sub
-    Private Sub _normalizeShell_IgnoredLine(ByVal Line As String)
+    Private Sub _normalizeShell_IgnoredLine(ByVal Line As String) Handles normalize.IgnoredLine
         ' The prompt line is deliberately ignored, and only the amplification line sets Gain.
         If Line.Contains("Start normalization?") Then
         ElseIf Line.Contains("Performing amplification of") Then
@@ -262,6 +262,24 @@ Partial Public Class Preview
     End Sub
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         CancelAction()
+    End Sub
+    Private Sub OkAction()
+        ButtonClick = "Ok"
+        SaveSettings()
+        Close()
+    End Sub
+    ''' <summary>
+    ''' While a background job runs the button reads Lang.StopMenu: it then stops the job as closing
+    ''' the window would, and the job's Complete handler puts the buttons back.
+    ''' </summary>
+    Private Sub CancelAction()
+        If btnCancel.Text = Lang.StopMenu Then
+            ButtonClick = "Stop"
+            Preview_FormClosing(Me, Nothing)
+        Else
+            ButtonClick = ""
+            Close()
+        End If
     End Sub
     Private Sub btnSaveAVS_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSaveAVS.Click
         ButtonClick = "SaveAVS"

@@ -1,15 +1,34 @@
 Partial Public Class Preview
     Inherits System.Windows.Forms.Form
 
+    Private Lang As New Language
+    Public inFilesList As New ArrayList
+
+    Public Sub New()
+        ' The helpers exist before InitializeComponent, because the designer's values already
+        ' raise handlers that read pv.
+        Calc = New Calculate
+        Settings = New Settings
+        dvd = New DVD
+        pv = New Pvalues
+        Enc = New Encode
+        avs = New AviSynthFullWrapper.AviSynth
+        normalize = New XviD4PSP.normalize
+        dgindex = New dgindex
+        ' "0.0" means no gain measured yet; AVS_action starts the measurement only then.
+        Gain = "0.0"
+        InitializeComponent()
+    End Sub
+
 #Region "EditJob"
     'Функция принимает задание для редактирования
     Public Sub EditJob(ByVal Crop As String, ByVal InputResolution As String, ByVal Seconds As Integer, ByVal InputFrameRate As String, ByVal Frames As Integer, ByVal FilesList As ArrayList,
                        ByVal InputFile As String, ByVal OutputFile As String, ByVal InputACodec As String, ByVal AChannels As Integer, ByVal InputSampleRate As String, ByVal VDecoder As String, ByVal OutputFormat As String,
-                       ByVal OutputFrameRate As String, ByVal OutputSampleRate As String, ByVal OutputACodec As String, ByVal VBitrate As Integer, ByVal OutputVCodec As String, ByVal Trim As String, ByVal EnhancePAL As Boolean, ByVal ColorMatrix As Boolean, ByVal DeInterlace As Boolean,
+                       ByVal OutputFrameRate As String, ByVal OutputSampleRate As String, ByVal OutputACodec As String, ByVal VBitrate As String, ByVal OutputVCodec As String, ByVal Trim As String, ByVal EnhancePAL As Boolean, ByVal ColorMatrix As Boolean, ByVal DeInterlace As Boolean,
                        ByVal DeInterlaceType As String, ByVal DeNoise As Boolean, ByVal DeNoiseType As String, ByVal DeNoiseString As String, ByVal DeNoiseT As String, ByVal DeNoiseS As String, ByVal Sharpen As Boolean, ByVal SharpenType As String, ByVal SharpenT As String, ByVal SharpenS As String,
-                       ByVal Saturation As String, ByVal Brightness As String, ByVal Contrast As String, ByVal Volume As String, ByVal ABitrate As Integer, ByVal InputAspect As String, ByVal OutputResolution As String, ByVal FilterResize As String, ByVal Time As String, ByVal CodecPreset As String, ByVal Info As String,
+                       ByVal Saturation As String, ByVal Brightness As String, ByVal Contrast As String, ByVal Volume As String, ByVal ABitrate As String, ByVal InputAspect As String, ByVal OutputResolution As String, ByVal FilterResize As String, ByVal Time As String, ByVal CodecPreset As String, ByVal Info As String,
                        ByVal OutputAspect As String, ByVal AspectFix As String, ByVal SharpenString As String, ByVal Delay As Integer, ByVal ForceFilm As Boolean, ByVal ADecoder As String, ByVal audio As String, ByVal VideoCLI As String, ByVal AudioTrack As Integer, ByVal InputAspectString As String, ByVal VideoCLI2 As String, ByVal VideoCLI3 As String, ByVal Black As String, ByVal CropOld As String, ByVal index As String,
-                       ByVal Matrix As String, ByVal Interlace As String)
+                       ByVal Matrix As String, ByVal Interlace As String, Optional ByVal SubTitles As String = "")
 
         ' Fills the edit window from a saved job. Each Set...List call builds a box's items from
         ' the boxes set before it. Each saved value is therefore written only after its own list
@@ -19,6 +38,7 @@ Partial Public Class Preview
         pv.Interlace = Interlace
         pv.Delay = Delay
         tbxAudioPath.Text = audio
+        tbxSubtitles.Text = SubTitles
         ' Audio controls are turned off only when the job has no sample rate ("" or "0") and also
         ' zero channels. Either condition alone leaves them on.
         If InputSampleRate = "" Or InputSampleRate = "0" Then
@@ -114,9 +134,6 @@ Partial Public Class Preview
         SetContrastList()
         cbxContrast.Text = Contrast
         cbxNormalize.Text = Volume
-        tbxVideoCLI.Text = VideoCLI
-        tbxVideoCLI2.Text = VideoCLI2
-        tbxVideoCLI3.Text = VideoCLI3
         ' Black is split on "x" into a width and a height. NumericUpDown.Value throws
         ' ArgumentOutOfRangeException if either part is outside the control's Minimum and Maximum.
         numBlackW.Value = Calc.GetW(Black, "x") 'Black bar
@@ -126,6 +143,10 @@ Partial Public Class Preview
         SetResolutionList()
         cbxResolution.Text = OutputResolution
         cbxAspectFix.Text = AspectFix
+        ' The saved command lines go in after resolution and aspect fix, whose handlers rebuild them.
+        tbxVideoCLI.Text = VideoCLI
+        tbxVideoCLI2.Text = VideoCLI2
+        tbxVideoCLI3.Text = VideoCLI3
         ' DetectMasteringPreset runs only after the denoise and sharpen fields are loaded.
         ' DetectSBC runs only after saturation, brightness and contrast are loaded. Both read
         ' those boxes.
@@ -138,6 +159,128 @@ Partial Public Class Preview
         If Extension = "AVS" Then
             DisableEditing()
         End If
+    End Sub
+
+    'Функция принимает новое задание
+    Public Sub ProcessOneFile(ByVal FilePath As String, ByVal FilesList As ArrayList, ByVal Crop As String, ByVal InputResolution As String, ByVal Seconds As Integer, ByVal Time As String,
+                              ByVal InputVCodec As String, ByVal VBitrate As String, ByVal InputACodec As String, ByVal ABitrate As String, ByVal InputSampleRate As String,
+                              ByVal InputFrameRate As String, ByVal Frames As Integer, ByVal InputAspect As Decimal, ByVal AChannels As Integer, ByVal SampleRate As String,
+                              ByVal InputSize As Integer, ByVal Delay As Integer, ByVal DeInterlaceDetect As String, ByVal audio As String, ByVal Info As String, ByVal AudioTrack As Integer,
+                              ByVal ForceFilm As Boolean, ByVal InputAspectString As String, ByVal Trim As String, ByVal index As String, ByVal SubTitles As String)
+
+        ' Same order as EditJob. Each box first gets the default for the chosen format and codec,
+        ' then the choice SaveSettings kept from the last accepted job. A drop-down list ignores a
+        ' kept value that is not one of its items, such as "" on a first run.
+        SetFormatList()
+
+        pv.Interlace = DeInterlaceDetect
+        pv.Delay = Delay
+        tbxAudioPath.Text = audio
+        If InputSampleRate = "" Or InputSampleRate = "0" Then
+            If AChannels = 0 Then DisableAudio()
+        End If
+        pv.index = index
+        pv.Crop = Crop
+        pv.CropOld = Crop
+        pv.ForceFilm = ForceFilm
+        pv.InputResolution = InputResolution
+        pv.InputAspect = InputAspect
+        pv.InputAspectString = InputAspectString
+        pv.Seconds = Seconds
+        pv.AudioTrack = AudioTrack
+        pv.InputFrameRate = InputFrameRate
+        pv.Frames = Frames
+        pv.InputACodec = InputACodec
+        pv.InputAChannels = AChannels
+        pv.InputSampleRate = InputSampleRate
+        pv.InputVBitrate = VBitrate
+        pv.InputABitrate = ABitrate
+        pv.Trim = Trim
+
+        chbxNormPreview.Checked = CBool(Settings.GetString("NormalizeOnPreview"))
+        chbxAutoLoadSubs.Checked = CBool(Settings.GetString("AutoLoadSubs"))
+
+        Dim Extension As String = Calc.GetExtension(FilePath)
+
+        inFilesList = FilesList
+        inFile = FilePath
+
+        ' SetFormat gives the name the format's extension, or name.recode.ext in the source folder.
+        tbxSavePath.Text = Settings.GetString("SavePath") & "\" & Calc.GetFullName(FilePath)
+        If inFilesList.Count > 1 Then
+            Me.Text = Calc.ArrayToList(inFilesList, "")
+        Else
+            Me.Text = FilePath
+        End If
+        If Extension = "VOB" Or Extension = "TS" Or Extension = "MPG" Or Extension = "MPE" Or Extension = "MPEG" Or Extension = "M2P" Or Extension = "M2V" Or Extension = "MOD" Then
+            pv.DVDName = dvd.GetDVDName(Me.inFile)
+        End If
+        tbxSubtitles.Text = SubTitles
+        If SubTitles = "" And chbxAutoLoadSubs.Checked Then SetSubtitles()
+
+        SetSaved(cbxFormat, "Format")
+        SetFormat()
+        rtbxGeneral.Text = Info
+        SetLang()
+        SetVDecoders(Extension)
+        SetADecoders(Extension, audio, InputACodec)
+        SetSaved(cbxVDecode, "Decoder")
+        ' The video codec comes before the audio codec, whose AVI default follows it.
+        SetSaved(cbxCodec, "Codec")
+        SetInterlace()
+        SetACodecList() : SetACodecs()
+        If cbxACodec.Text <> "NO" Then SetSaved(cbxACodec, "ACodec")
+        SetCodecPresetList() : SetCodecPreset()
+        SetSaved(cbxCodecPreset2, "CodecPreset")
+        SetMatrixList() : SetMatrix()
+        SetSaved(cbxMatrix, "Matrix")
+        SetVBitrateList() : SetVBitrate()
+        If cbxCodecPreset2.Text.Contains("Quantizer") Then SetSaved(cbxVBitrate, "Quantizer") Else SetSaved(cbxVBitrate, "VBitrate")
+        SetABitrateList() : SetABitrate()
+        SetSaved(cbxABitrate, "ABitrate")
+        SetSaved(cbxFilterResize, "ResizeFilter")
+        SetSaved(cbxDeInterlaceType, "DeinterlaceType")
+        chbxDeNoise.Checked = Settings.GetString("DeNoiseChecked") = "True"
+        SetSaved(cbxDenoiseType, "DeNoiseType")
+        SetDeNoiseList() : SetDeNoiseValues()
+        SetSaved(cbxDeNoiseString, "DeNoiseString")
+        SetSaved(cbxDeNoiseT, "DeNoiseT")
+        SetSaved(cbxDeNoiseS, "DeNoiseS")
+        chbxSharpen.Checked = Settings.GetString("SharpenChecked") = "True"
+        SetSaved(cbxSharpenType, "SharpenType")
+        SetSharpenValueList() : SetSharpenValue()
+        SetSaved(cbxSharpenT, "SharpenT")
+        SetSaved(cbxSharpenS, "SharpenS")
+        SetSaved(cbxSharpenString, "SharpenString")
+        SetSaturationList() : SetBrightnessList() : SetContrastList()
+        cbxSBCPreset.Text = "Disabled" : SetSBCPreset()
+        SetSaved(cbxSaturation, "Saturation")
+        SetSaved(cbxBrightness, "Brightness")
+        SetSaved(cbxContrast, "Contrast")
+        SetSaved(cbxNormalize, "Normalize")
+        SetSaved(cbxAspectFix, "AspectFix")
+        SetAspectFix()
+        SetCLI()
+        DetectMasteringPreset()
+        DetectSBC()
+        ' The name tags go on only now that the presets they name are set.
+        chbxRemasteringName.Checked = Settings.GetString("RemasteringName") = "True"
+        chbxSBCName.Checked = Settings.GetString("SBCName") = "True"
+        chbxCodecPresetName.Checked = Settings.GetString("CodecPresetName") = "True"
+        pv.Import = Me.Text
+
+        If Extension = "AVS" Then
+            DisableEditing()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Puts the value kept under Key into the box if it is one of its items. A box that still has
+    ''' no choice then takes its first item.
+    ''' </summary>
+    Private Sub SetSaved(ByVal box As ComboBox, ByVal Key As String)
+        box.Text = Settings.GetString(Key)
+        If box.SelectedIndex < 0 And box.Items.Count > 0 Then box.SelectedIndex = 0
     End Sub
 
 #End Region
@@ -224,6 +367,30 @@ Partial Public Class Preview
         Else
             cbxMasteringPreset.Text = "Manual"
         End If
+    End Sub
+
+    ''' <summary>
+    ''' The inverse of DetectMasteringPreset: turns the chosen preset into the denoise and sharpen
+    ''' choices it stands for. "Manual" leaves them as they are.
+    ''' </summary>
+    Private Sub SetMasteringPreset()
+        Dim dn As String = ""
+        Dim sh As String = ""
+        Select Case cbxMasteringPreset.Text
+            Case "Disabled"
+            Case "LimitedSharpen", "SeeSaw" : sh = cbxMasteringPreset.Text
+            Case "3D Sharp" : sh = "FFT3DFilter"
+            Case "3D GPU Sharp" : sh = "FFT3DGPU"
+            Case "TemporalSharp" : dn = "TemporalCleaner" : sh = "AviSynth"
+            Case "TemporalLimited" : dn = "TemporalCleaner" : sh = "LimitedSharpen"
+            Case "3D DeNoiseSharp" : dn = "FFT3DFilter" : sh = dn
+            Case "3D GPU DeNoiseSharp" : dn = "FFT3DGPU" : sh = dn
+            Case Else : Exit Sub
+        End Select
+        If dn <> "" Then cbxDenoiseType.Text = dn
+        If sh <> "" Then cbxSharpenType.Text = sh
+        chbxDeNoise.Checked = (dn <> "")
+        chbxSharpen.Checked = (sh <> "")
     End Sub
 
     ''' <summary>
@@ -446,6 +613,102 @@ Partial Public Class Preview
             Case "MP4 BlackBerry 8800", "MP4 BlackBerry 8100"
                 cbxCodec.Text = "DivX"
         End Select
+    End Sub
+
+    Private Sub SetFormatList()
+        cbxFormat.Items.Clear()
+        cbxFormat.Items.AddRange(New Object() {"PMP AVC", "MP4", "MP4 PSP 3.03 OE", "MP4 PSP 3.30", "MP4 PS3", "MP4 iPod", "MP4 iPod 640", "MP4 BlackBerry 8100", "MP4 BlackBerry 8800", "AVI", "AVI DV PAL", "AVI DV NTSC", "MPG", "MPEG-2 PAL", "MPEG-2 NTSC", "FLV"})
+    End Sub
+
+    ''' <summary>
+    ''' Lists the AviSynth source filters that open this kind of input, the usual one first and
+    ''' selected. MPEG2Source reads the DGIndex index that AVS_action makes when none exists.
+    ''' </summary>
+    Private Sub SetVDecoders(ByVal ext As String)
+        cbxVDecode.Items.Clear()
+        Select Case ext
+            Case "D2V"
+                cbxVDecode.Items.Add("MPEG2Source")
+            Case "VOB", "TS", "MPG", "MPE", "MPEG", "M2P", "M2V", "MOD"
+                cbxVDecode.Items.Add("MPEG2Source")
+                cbxVDecode.Items.Add("DirectShowSource")
+            Case "AVI", "AVS"
+                cbxVDecode.Items.Add("AVISource")
+                cbxVDecode.Items.Add("DirectShowSource")
+            Case "MOV", "QT"
+                cbxVDecode.Items.Add("QTInput")
+                cbxVDecode.Items.Add("DirectShowSource")
+            Case Else
+                cbxVDecode.Items.Add("DirectShowSource")
+        End Select
+        cbxVDecode.SelectedIndex = 0
+    End Sub
+
+    ''' <summary>
+    ''' An external audio file is decoded by its own type. Without one, AC3 in an AVI gets
+    ''' NicAC3Source (AVS_action first extracts the track), and an MPEG source's track, which
+    ''' DGIndex writes out, gets the NicAudio filter for its codec.
+    ''' </summary>
+    Private Sub SetADecoders(ByVal ext As String, ByVal audio As String, ByVal InputACodec As String)
+        Dim a As String = ""
+        If audio <> "" Then
+            a = Calc.GetExtension(audio)
+        ElseIf ext = "AVI" And InputACodec = "AC3" Then
+            a = "AC3"
+        ElseIf cbxVDecode.Items.Contains("MPEG2Source") Then
+            a = InputACodec
+        End If
+        cbxADecode.Items.Clear()
+        Select Case a
+            Case "AC3" : cbxADecode.Items.Add("NicAC3Source")
+            Case "DTS" : cbxADecode.Items.Add("NicDTSSource")
+            Case "MPA", "MP2" : cbxADecode.Items.Add("NicMPASource")
+        End Select
+        If audio = "" And (ext = "MOV" Or ext = "QT") Then cbxADecode.Items.Add("QTInput")
+        cbxADecode.Items.Add("DirectShowSource")
+        If audio = "" And ext = "AVI" Then
+            cbxADecode.Items.Add("AVISource")
+            cbxADecode.Items.Add("AVIFileSource")
+            cbxADecode.Items.Add("OpenDMLSource")
+        End If
+        cbxADecode.SelectedIndex = 0
+    End Sub
+
+    ''' <summary>
+    ''' An interlaced source keeps its fields for the TV formats, whose command lines then flag
+    ''' them, and is deinterlaced for every other format.
+    ''' </summary>
+    Private Sub SetInterlace()
+        Select Case pv.Interlace
+            Case "TFF", "BFF", "Interlaced"
+                Select Case cbxFormat.Text
+                    Case "MPEG-2 PAL", "MPEG-2 NTSC", "MPG", "AVI DV PAL", "AVI DV NTSC"
+                        chbxDeInterlace.Checked = False
+                    Case Else
+                        chbxDeInterlace.Checked = True
+                End Select
+            Case Else
+                chbxDeInterlace.Checked = False
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' An AVS input is encoded as it is, so the boxes that only feed the generated script are
+    ''' turned off. Their values still show.
+    ''' </summary>
+    Private Sub DisableEditing()
+        gbFilters.Enabled = False
+        gbEnhance.Enabled = False
+        gbResize.Enabled = False
+        gbSize.Enabled = False
+        grBlack.Enabled = False
+        gbRate.Enabled = False
+        gbSBC.Enabled = False
+        gbRemastering.Enabled = False
+        gbSubtitles.Enabled = False
+        gbAudio.Enabled = False
+        cbxSBCPreset.Enabled = False
+        cbxMasteringPreset.Enabled = False
     End Sub
 
 #End Region

@@ -1,0 +1,89 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>The Preview window as MainForm opens it for a new job; needs an X display.</summary>
+Public Class PreviewTests
+    ' The window's controls are Friend, so the tests reach them by name.
+    Private Shared Function C(ByVal p As Preview, ByVal name As String) As Object
+        Return GetType(Preview).GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(p, Nothing)
+    End Function
+
+    ' A 320x240 4:3 clip with stereo AAC at 48 kHz, passed as MainForm passes the player's values.
+    ' The format is the one kept from the last job; the other kept choices are cleared.
+    Private Shared Function NewJob(ByVal format As String, ByVal seconds As Integer) As Preview
+        For Each key As String In {"Codec", "ACodec", "CodecPreset", "VBitrate", "Quantizer", "ABitrate"}
+            Settings.SetString(key, "")
+        Next
+        Settings.SetString("Format", format)
+        Dim clip As String = Path.Combine(Path.GetTempPath(), "x4p_" & Guid.NewGuid().ToString("N")) & "\clip.mp4"
+        Dim p As New Preview
+        p.ProcessOneFile(clip, New ArrayList From {clip}, "0x0x0x0", "320x240", seconds, "00:10:00", "AVC", "500 Kbps", "AAC", "128 Kbps", "48000", _
+                         "25.000", seconds * 25, 4D / 3D, 2, "48000", 1, 0, "PPF", "", "", 1, False, "4:3", "", "", "")
+        p.Show()
+        Return p
+    End Function
+
+    ' A user's pick: the handlers react only to a focused box.
+    Private Shared Sub Pick(ByVal box As Object, ByVal value As Object)
+        box.Focus()
+        If TypeOf box Is NumericUpDown Then box.Value = value Else box.Text = value
+    End Sub
+
+    Private Shared Function Items(ByVal box As Object) As String
+        Return String.Join(",", CType(box.Items, ComboBox.ObjectCollection).Cast(Of Object).Select(Function(i) CStr(i)))
+    End Function
+
+    <Fact>
+    Public Sub NewJobGetsDefaultsOnFirstRunAndOkAcceptsIt()
+        Dim p As Preview = NewJob("", 600)
+        Assert.Contains("MP4 PSP 3.03 OE", Items(C(p, "cbxFormat")))
+        Assert.Equal("PMP AVC", CStr(C(p, "cbxFormat").Text))
+        Assert.Equal("x264", CStr(C(p, "cbxCodec").Text))
+        Assert.Equal("2-pass Ultra", CStr(C(p, "cbxCodecPreset2").Text))
+        Assert.Equal("768", CStr(C(p, "cbxVBitrate").Text))
+        Assert.Equal("AAC LC|128|44100", C(p, "cbxACodec").Text & "|" & C(p, "cbxABitrate").Text & "|" & C(p, "cbxSampleRate").Text)
+        Assert.Equal("320x240", CStr(C(p, "cbxResolution").Text))
+        Assert.Equal("DirectShowSource|DirectShowSource", C(p, "cbxVDecode").Text & "|" & C(p, "cbxADecode").Text)
+        Assert.StartsWith("--pass 2 --stats .stats --bitrate 768 --sar 1:1", CStr(C(p, "tbxVideoCLI2").Text))
+        Assert.EndsWith("\clip.pmp", CStr(C(p, "tbxSavePath").Text))
+        C(p, "cbxCodecPreset2").Text = "1-pass Simple"
+        C(p, "btnOk").PerformClick()
+        Assert.True(p.Accept)
+        Assert.True(p.IsDisposed)
+        ' The next job starts from this one's choices.
+        Assert.Equal("PMP AVC|1-pass Simple", Settings.GetString("Format") & "|" & Settings.GetString("CodecPreset"))
+    End Sub
+
+    <Fact>
+    Public Sub FormatAndCodecChoicesRebuildTheirLists()
+        Dim p As Preview = NewJob("MP4 iPod", 600)
+        Assert.Equal("x264", Items(C(p, "cbxCodec")))
+        Assert.Equal("32,800", C(p, "cbxVBitrate").Items(0) & "," & C(p, "cbxVBitrate").Items(48))
+        Pick(C(p, "cbxFormat"), "AVI")
+        Assert.Equal("XviD,DivX,H263,x264,FFVHuff,FFV1", Items(C(p, "cbxCodec")))
+        Assert.Equal("XviD|1504|MP3 CBR|128", C(p, "cbxCodec").Text & "|" & C(p, "cbxVBitrate").Text & "|" & C(p, "cbxACodec").Text & "|" & C(p, "cbxABitrate").Text)
+        Assert.EndsWith("\clip.avi", CStr(C(p, "tbxSavePath").Text))
+        ' A quantizer preset turns the list into quantizers; a new codec's preset turns it back.
+        Pick(C(p, "cbxCodecPreset2"), "Quantizer Simple")
+        Assert.Equal("2,3,4,5,6,7,8", Items(C(p, "cbxVBitrate")))
+        Pick(C(p, "cbxCodec"), "FFV1")
+        Assert.Equal("1-pass Simple|24140|PCM|1536", C(p, "cbxCodecPreset2").Text & "|" & Items(C(p, "cbxVBitrate")) & "|" & C(p, "cbxACodec").Text & "|" & Items(C(p, "cbxABitrate")))
+        Pick(C(p, "cbxFormat"), "AVI DV PAL")
+        Assert.Equal("SonyDV|28800|PCM|48000|720x576", Items(C(p, "cbxCodec")) & "|" & Items(C(p, "cbxVBitrate")) & "|" & C(p, "cbxACodec").Text & "|" & C(p, "cbxSampleRate").Text & "|" & C(p, "cbxResolution").Text)
+        p.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SizeAndBitrateFollowEachOther()
+        Dim p As Preview = NewJob("AVI", 600)
+        ' 1504 kbps video and 128 kbps audio for 600 s come to 117 MB.
+        Assert.Equal(117D, CDec(C(p, "numSize").Value))
+        Pick(C(p, "cbxABitrate"), "320")
+        Assert.Equal(131D, CDec(C(p, "numSize").Value))
+        ' 700 MB leaves 9472 kbps for the video, a listed bitrate.
+        Pick(C(p, "numSize"), 700D)
+        Assert.Equal("9472", CStr(C(p, "cbxVBitrate").Text))
+        Assert.Equal(700D, CDec(C(p, "numSize").Value))
+        p.Close()
+    End Sub
+End Class
