@@ -205,7 +205,7 @@ Partial Public Class Preview
         inFilesList = FilesList
         inFile = FilePath
 
-        ' SetFormat gives the name the format's extension, or name.recode.ext in the source folder.
+        ' SetFormat then gives it the format's extension (name.recode.ext if that is the source).
         tbxSavePath.Text = Settings.GetString("SavePath") & "\" & Calc.GetFullName(FilePath)
         If inFilesList.Count > 1 Then
             Me.Text = Calc.ArrayToList(inFilesList, "")
@@ -235,9 +235,12 @@ Partial Public Class Preview
         SetMatrixList() : SetMatrix()
         SetSaved(cbxMatrix, "Matrix")
         SetVBitrateList() : SetVBitrate()
-        If cbxCodecPreset2.Text.Contains("Quantizer") Then SetSaved(cbxVBitrate, "Quantizer") Else SetSaved(cbxVBitrate, "VBitrate")
+        ' A kept bitrate is taken only for the codec it was kept with.
+        If cbxCodec.Text = Settings.GetString("Codec") Then
+            If cbxCodecPreset2.Text.Contains("Quantizer") Then SetSaved(cbxVBitrate, "Quantizer") Else SetSaved(cbxVBitrate, "VBitrate")
+        End If
         SetABitrateList() : SetABitrate()
-        SetSaved(cbxABitrate, "ABitrate")
+        If cbxACodec.Text = Settings.GetString("ACodec") Then SetSaved(cbxABitrate, "ABitrate")
         SetSaved(cbxFilterResize, "ResizeFilter")
         SetSaved(cbxDeInterlaceType, "DeinterlaceType")
         chbxDeNoise.Checked = Settings.GetString("DeNoiseChecked") = "True"
