@@ -369,7 +369,7 @@ Partial Public Class Preview
                 End If
             End If
 
-            If temp = "AVI" And cbxADecode.Text = "NicAC3Source" And Not SoundExtracted Then
+            If temp = "AVI" And cbxADecode.Text = "NicAC3Source" And Not SoundExtracted And pv.Audio = "" Then
                 DisableButtons()
                 wrkExtractSound.RunWorkerAsync()
                 Exit Sub
