@@ -208,7 +208,7 @@ Partial Public Class MainForm
             Me.JobP.FilePath, Me.JobP.FileOut, Me.JobP.InputACodec, Me.JobP.AChannels, Me.JobP.InputSampleRate, Me.JobP.Decode, Me.JobP.OutputFormat, Me.JobP.OutputFrameRate, Me.JobP.OutputSRate, Me.JobP.OutputACodec, Me.JobP.VBitrate, Me.JobP.OutputVCodec, _
             Me.JobP.Trim, Me.JobP.EnhancePAL, Me.JobP.ColorMatrix, Me.JobP.DeInterlaceChecked, Me.JobP.DeInterlaceType, Me.JobP.DeNoiseChecked, Me.JobP.DeNoiseType, Me.JobP.DeNoiseString, Me.JobP.DeNoiseNumT, Me.JobP.DeNoiseNumS, _
             Me.JobP.SharpenChecked, Me.JobP.SharpenType, Me.JobP.SharpenNumT, Me.JobP.SharpenNumS, Me.JobP.Saturation, Me.JobP.Brightness, Me.JobP.Contrast, Me.JobP.Volume, Me.JobP.ABitrate, Me.JobP.InputAspect, Me.JobP.OutputResolution, Me.JobP.ResizeFilter, Me.JobP.Time, _
-            Me.JobP.CodecPreset, Me.JobP.Info, Me.JobP.OutputAspect, Me.JobP.AspectFix, Me.JobP.SharpenString, Me.JobP.Delay, Me.JobP.ForceFilm, Me.JobP.ADecoder, Me.JobP.audio, Me.JobP.VideoCLI, Me.JobP.AudioTrack, Me.JobP.InputAspectString, Me.JobP.VideoCLI2, Me.JobP.VideoCLI3, Me.JobP.Black, Me.JobP.CropOld, Me.JobP.index, Me.JobP.Matrix, Me.JobP.Interlace)
+            Me.JobP.CodecPreset, Me.JobP.Info, Me.JobP.OutputAspect, Me.JobP.AspectFix, Me.JobP.SharpenString, Me.JobP.Delay, Me.JobP.ForceFilm, Me.JobP.ADecoder, Me.JobP.audio, Me.JobP.VideoCLI, Me.JobP.AudioTrack, Me.JobP.InputAspectString, Me.JobP.VideoCLI2, Me.JobP.VideoCLI3, Me.JobP.Black, Me.JobP.CropOld, Me.JobP.index, Me.JobP.Matrix, Me.JobP.Interlace, Me.JobP.SubTitles)
             newPreview.ShowDialog()
             If newPreview.Accept Then
                 GetFullName = Me.Calc.GetFullName(newPreview.inFile)

@@ -1,5 +1,8 @@
 Imports System.Diagnostics
 
+' Forms under Mono crash when two test classes create them at once.
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs a test body in a child process started from the test output folder. The program finds its
 ''' tools under Application.StartupPath, which under the test host is the SDK's folder; in the child
