@@ -164,15 +164,19 @@ Namespace Global.ExplorerControls
             If folder Is Nothing Then Exit Sub
             Dim parent As DirectoryInfo = Directory.GetParent(folder)
             If parent IsNot Nothing Then AddItem("..", parent.FullName, True, "")
-            For Each d As String In Directory.GetDirectories(folder).OrderBy(Function(s) s)
-                If IsListed(d) Then AddItem(Path.GetFileName(d), d, True, "")
-            Next
-            For Each f As String In Directory.GetFiles(folder).OrderBy(Function(s) s)
-                Dim name As String = Path.GetFileName(f).ToLower()
-                If IsListed(f) And Filter.Any(Function(p) name Like p.ToLower()) Then
-                    AddItem(Path.GetFileName(f), f, False, (New FileInfo(f).Length + 1023) \ 1024 & " KB")
-                End If
-            Next
+            ' A folder that can't be read shows only "..", the way back.
+            Try
+                For Each d As String In Directory.GetDirectories(folder).OrderBy(Function(s) s)
+                    If IsListed(d) Then AddItem(Path.GetFileName(d), d, True, "")
+                Next
+                For Each f As String In Directory.GetFiles(folder).OrderBy(Function(s) s)
+                    Dim name As String = Path.GetFileName(f).ToLower()
+                    If IsListed(f) And Filter.Any(Function(p) name Like p.ToLower()) Then
+                        AddItem(Path.GetFileName(f), f, False, (New FileInfo(f).Length + 1023) \ 1024 & " KB")
+                    End If
+                Next
+            Catch ex As UnauthorizedAccessException
+            End Try
         End Sub
 
         Private Function IsListed(ByVal path As String) As Boolean
