@@ -262,9 +262,9 @@ Partial Public Class MainForm
             If cbxLanguage.Text = "Russian" Then
                 ' The path is quoted so a startup folder containing spaces stays one argument. A
                 ' failure is shown to the user, not thrown.
-                Process.Start("""" + Application.StartupPath + "\docs\Readme_Rus.htm" + """")
+                Process.Start(Application.StartupPath & "\apps\opener\opener.exe", """" + Application.StartupPath + "\docs\Readme_Rus.htm" + """")
             Else
-                Process.Start("""" + Application.StartupPath + "\docs\Readme_Eng.htm" + """")
+                Process.Start(Application.StartupPath & "\apps\opener\opener.exe", """" + Application.StartupPath + "\docs\Readme_Eng.htm" + """")
             End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
@@ -280,27 +280,27 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub mnHomePage_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnHomePage.Click
-        Process.Start("http://www.videoconverter.example")
+        Process.Start(Application.StartupPath & "\apps\opener\opener.exe", "http://www.videoconverter.example")
     End Sub
 
     Private Sub mnSupport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnSupport.Click
-        Process.Start("http://www.videoconverter.example/support.html")
+        Process.Start(Application.StartupPath & "\apps\opener\opener.exe", "http://www.videoconverter.example/support.html")
     End Sub
 
     Private Sub mnDonate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnDonate.Click
-        Process.Start("http://www.videoconverter.example/donate.html")
+        Process.Start(Application.StartupPath & "\apps\opener\opener.exe", "http://www.videoconverter.example/donate.html")
     End Sub
 
     Private Sub mnCheckUpdates_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnCheckUpdates.Click
-        Process.Start("http://www.videoconverter.example")
+        Process.Start(Application.StartupPath & "\apps\opener\opener.exe", "http://www.videoconverter.example")
     End Sub
 
     Private Sub mnChangesEN_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnChangesEN.Click
-        Process.Start(Application.StartupPath & "\docs\Changes-EN.txt")
+        Process.Start(Application.StartupPath & "\apps\opener\opener.exe", Application.StartupPath & "\docs\Changes-EN.txt")
     End Sub
 
     Private Sub mnChangesRU_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnChangesRU.Click
-        Process.Start(Application.StartupPath & "\docs\Changes-RU.txt")
+        Process.Start(Application.StartupPath & "\apps\opener\opener.exe", Application.StartupPath & "\docs\Changes-RU.txt")
     End Sub
 
     Private Sub btnDVD_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles btnDVD.Click
