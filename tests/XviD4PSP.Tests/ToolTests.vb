@@ -4,15 +4,15 @@ Imports System.Threading
 Public Class ToolTests
     Private Shared ReadOnly Dir As String = MakeClips()
 
-    Private Shared Sub Ffmpeg(ByVal Args As String)
-        Process.Start(New ProcessStartInfo("ffmpeg", "-v error -y " & Args) With {.UseShellExecute = False, .WorkingDirectory = Dir}).WaitForExit()
+    Private Shared Sub Ffmpeg(ByVal Folder As String, ByVal Args As String)
+        Process.Start(New ProcessStartInfo("ffmpeg", "-v error -y " & Args) With {.UseShellExecute = False, .WorkingDirectory = Folder}).WaitForExit()
     End Sub
 
     Private Shared Function MakeClips() As String
         Dim d As String = Path.Combine(Path.GetTempPath(), "x4p_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Path.Combine(d, "VIDEO_TS"))
-        Process.Start(New ProcessStartInfo("sh", "-c ""ffmpeg -v error -f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2 -ac 2 " &
-            "-c:v mpeg2video -c:a ac3 -f vob VIDEO_TS/VTS_01_1.VOB -c:v libx264 video.264 -vn -c:a aac audio.m4a Gain.wav""") With {.UseShellExecute = False, .WorkingDirectory = d}).WaitForExit()
+        Ffmpeg(d, "-f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2 -ac 2 -c:v mpeg2video -c:a ac3 -f vob VIDEO_TS/VTS_01_1.VOB " &
+               "-c:v libx264 video.264 -vn -c:a aac audio.m4a Gain.wav")
         File.WriteAllText(Path.Combine(d, "clip.avs"), "DirectShowSource(""" & d & "\VIDEO_TS\VTS_01_1.VOB"")")
         Return d
     End Function
@@ -139,10 +139,11 @@ Public Class ToolTests
         Dim x As New x264, seen As Integer
         x.Cancel()
         AddHandler x.Progress, Sub(ByRef p As x264Progress) seen += 1
-        Ffmpeg("-f lavfi -i testsrc=d=60:s=640x480:r=25 -c:v mpeg2video long.mpg")
+        Ffmpeg(Dir, "-f lavfi -i testsrc=d=60:s=640x480:r=25 -c:v mpeg2video long.mpg")
         x.InFile = Dir & "\long.mpg"
         x.OutFile = Dir & "\long.264"
         x.Options = "--preset veryslow --crf 20"
+        x.Format = "PMP AVC"
         Dim events As List(Of String) = RunTool(x, Sub()
                                                      x.Start()
                                                      WaitFor(Function() seen > 0)
