@@ -636,7 +636,7 @@ Public Class Encode
         If System.IO.File.Exists(FilePath) = True Then
             Try
                 ' Any failure is swallowed, so the file may still exist after the call.
-                My.Computer.FileSystem.DeleteFile(FilePath, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(FilePath, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
             Catch ex As Exception
             End Try
         End If

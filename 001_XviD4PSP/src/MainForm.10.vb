@@ -9,9 +9,10 @@ Partial Public Class MainForm
 
 #Region "Joblist"
     Private Sub cbxLanguage_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbxLanguage.SelectedIndexChanged
-        ' Only a change made by the user, while the box has focus, is stored and applied to Lang.
-        ' Programmatic changes only refresh the texts.
-        If cbxLanguage.Focused Then
+        ' Only a change to another language is stored and applied to Lang. Setting the box to the
+        ' current language (as Load does) only refreshes the texts. (A box in a menu under Mono
+        ' never has the focus, so Focused can't tell the user's choice.)
+        If cbxLanguage.Text <> Lang.b Then
             Settings.SetString("Language", cbxLanguage.Text)
             Lang.b = cbxLanguage.Text
             SetLang()
@@ -367,7 +368,8 @@ Partial Public Class MainForm
         For Each LI As ExplorerControls.ExpListItem In brTemp.SelectedListItems
             Try
                 ' Folders are not recycled: they are removed for good, with all their contents.
-                If Not LI.CShItem.IsFolder Then My.Computer.FileSystem.DeleteFile(LI.CShItem.Path, FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin) _
+                ' FileIO.FileSystem: Mono's My.Computer.FileSystem.DeleteFile with options deletes a folder.
+                If Not LI.CShItem.IsFolder Then FileIO.FileSystem.DeleteFile(LI.CShItem.Path, FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin) _
                 Else My.Computer.FileSystem.DeleteDirectory(LI.CShItem.Path, FileIO.DeleteDirectoryOption.DeleteAllContents)
             Catch ex As Exception
                 AddIgnoredItem(ex.Message)
@@ -381,7 +383,7 @@ Partial Public Class MainForm
         For Each LI As ExplorerControls.ExpListItem In brOutput.SelectedListItems
             Try
                 If Not LI.CShItem.IsFolder Then
-                    My.Computer.FileSystem.DeleteFile(LI.CShItem.Path, FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
+                    FileIO.FileSystem.DeleteFile(LI.CShItem.Path, FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
 
                     ' Companion files with the same base name are removed only after the main file
                     ' was deleted. If that delete throws, they stay.
@@ -408,7 +410,7 @@ Partial Public Class MainForm
     Private Sub DeleteSubFile(ByVal FilePath As String, ByVal ext As String)
             ' Only existing companions are deleted, e.g. "movie.mp4" with "THM" checks
             ' "movie.THM". Only error dialogs are shown here.
-            If File.Exists(CStr(Calc.RemoveExtention(FilePath) & "." & ext)) Then My.Computer.FileSystem.DeleteFile(CStr(Calc.RemoveExtention(FilePath) & "." & ext), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+            If File.Exists(CStr(Calc.RemoveExtention(FilePath) & "." & ext)) Then FileIO.FileSystem.DeleteFile(CStr(Calc.RemoveExtention(FilePath) & "." & ext), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
     End Sub
 
 #End Region

@@ -68,7 +68,8 @@ Partial Public Class MainForm
                     ' AllDialogs shows the shell progress and overwrite prompts. If the user
                     ' cancels, an exception is thrown and caught below, so every remaining file in
                     ' the batch is skipped.
-                    If CopyMoveString = "CopyToPSP" Then My.Computer.FileSystem.CopyFile(outStr, DirStr & "\" & outSrcDirectory, Microsoft.VisualBasic.FileIO.UIOption.AllDialogs)
+                    ' FileIO.FileSystem: Mono's My.Computer.FileSystem.CopyFile with a UIOption copies a folder.
+                    If CopyMoveString = "CopyToPSP" Then FileIO.FileSystem.CopyFile(outStr, DirStr & "\" & outSrcDirectory, Microsoft.VisualBasic.FileIO.UIOption.AllDialogs)
                     If CopyMoveString = "MoveToPSP" Then My.Computer.FileSystem.MoveFile(outStr, DirStr & "\" & outSrcDirectory, Microsoft.VisualBasic.FileIO.UIOption.AllDialogs)
 
                     ' Sidecar files are looked up beside the source video. In move mode this still

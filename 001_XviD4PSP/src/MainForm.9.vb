@@ -296,11 +296,11 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub mnChangesEN_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnChangesEN.Click
-        Process.Start(Application.StartupPath & "\apps\opener\opener.exe", Application.StartupPath & "\docs\Changes-EN.txt")
+        Process.Start(Application.StartupPath & "\apps\opener\opener.exe", """" & Application.StartupPath & "\docs\Changes-EN.txt""")
     End Sub
 
     Private Sub mnChangesRU_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnChangesRU.Click
-        Process.Start(Application.StartupPath & "\apps\opener\opener.exe", Application.StartupPath & "\docs\Changes-RU.txt")
+        Process.Start(Application.StartupPath & "\apps\opener\opener.exe", """" & Application.StartupPath & "\docs\Changes-RU.txt""")
     End Sub
 
     Private Sub btnDVD_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles btnDVD.Click
