@@ -154,7 +154,8 @@ Namespace Global.DSVideoPlayer
                 Try
                     Dim bmp As New Bitmap(New IO.MemoryStream(Run("ffmpeg", New String() {"-v", "error", "-ss", t.ToString("0.###", CultureInfo.InvariantCulture)}.Concat(args) _
                         .Concat({"-frames:v", "1", "-f", "image2pipe", "-vcodec", "bmp", "-"}).ToArray())))
-                    SetFrame(bmp)
+                    ' Mono makes a Bitmap of no data (no frame there) without a word; its Width then throws.
+                    If bmp.Width > 0 Then SetFrame(bmp)
                 Catch ex As Exception
                     ' No frame there (past the end, sound only): the last one stays.
                 End Try
