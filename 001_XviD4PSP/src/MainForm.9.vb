@@ -596,7 +596,7 @@ Partial Public Class MainForm
             Dim destfile As String = Application.StartupPath + "\logs\Default.txt"
             ' The current job's file name names the log, and Default.txt is used when no job name
             ' is set.
-            If Job.FileName IsNot Nothing Then destfile = Application.StartupPath + "\logs\" & Job.FileName & ".txt"
+            If Job.FileName <> "" Then destfile = Application.StartupPath + "\logs\" & Job.FileName & ".txt"
             ' Written as Unicode plain text, without rich-text formatting.
             rtbxLog.SaveFile(destfile, RichTextBoxStreamType.UnicodePlainText)
         Catch ex As Exception
