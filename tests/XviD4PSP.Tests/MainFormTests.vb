@@ -98,7 +98,8 @@ Public Class MainFormTests
         Do Until Directory.Exists(Path.Combine(stubs, "stubs", "PSP"))
             stubs = Path.GetDirectoryName(stubs.TrimEnd("/"c))
         Loop
-        Dim stick As String = NewFolder()
+        ' Kept beside the tests, not in a tmpfs /tmp: Mono lists no tmpfs mount as a drive.
+        Dim stick As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PSP_" & Guid.NewGuid().ToString("N"))
         FileIO.FileSystem.CopyDirectory(Path.Combine(stubs, "stubs", "PSP"), stick)
         Dim drive As String = NewFolder()
         Assert.Equal(0, Sh("mount", "--bind " & stick & " " & drive))
@@ -117,6 +118,8 @@ Public Class MainFormTests
             Assert.Equal(New String() {"MAQ12345.MP4", "clip.mp4", "clip.srt"}, Directory.GetFiles(out).Select(Function(p) Path.GetFileName(p)).OrderBy(Function(n) n, StringComparer.Ordinal).ToArray())
         Finally
             Sh("umount", drive)
+            Directory.Delete(stick, True)
+            Directory.Delete(drive)
         End Try
     End Sub
 
