@@ -102,7 +102,7 @@ Public Class MainFormTests
         Dim stick As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PSP_" & Guid.NewGuid().ToString("N"))
         FileIO.FileSystem.CopyDirectory(Path.Combine(stubs, "stubs", "PSP"), stick)
         Dim drive As String = NewFolder()
-        Assert.Equal(0, Sh("mount", "--bind " & stick & " " & drive))
+        Assert.Equal(0, Sh("mount", "--bind """ & stick & """ """ & drive & """"))
         Try
             Dim out As String = NewFolder()
             For Each n As String In {"clip.mp4", "clip.srt", "MAQ12345.MP4", "film.pmp"}
@@ -117,7 +117,7 @@ Public Class MainFormTests
             Next
             Assert.Equal(New String() {"MAQ12345.MP4", "clip.mp4", "clip.srt"}, Directory.GetFiles(out).Select(Function(p) Path.GetFileName(p)).OrderBy(Function(n) n, StringComparer.Ordinal).ToArray())
         Finally
-            Sh("umount", drive)
+            Sh("umount", """" & drive & """")
             Directory.Delete(stick, True)
             Directory.Delete(drive)
         End Try
