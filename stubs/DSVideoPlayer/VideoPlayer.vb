@@ -152,8 +152,9 @@ Namespace Global.DSVideoPlayer
                     t = wanted : shown = wanted : args = input
                 End SyncLock
                 Try
-                    Dim bmp As New Bitmap(New IO.MemoryStream(Run("ffmpeg", New String() {"-v", "error", "-ss", t.ToString("0.###", CultureInfo.InvariantCulture)}.Concat(args) _
-                        .Concat({"-frames:v", "1", "-f", "image2pipe", "-vcodec", "bmp", "-"}).ToArray())))
+                    ' Copied off the stream: a bitmap libgdiplus reads from a stream can turn invalid and fail the paint.
+                    Dim bmp As New Bitmap(Image.FromStream(New IO.MemoryStream(Run("ffmpeg", New String() {"-v", "error", "-ss", t.ToString("0.###", CultureInfo.InvariantCulture)}.Concat(args) _
+                        .Concat({"-frames:v", "1", "-f", "image2pipe", "-vcodec", "bmp", "-"}).ToArray()))))
                     SetFrame(bmp)
                 Catch ex As Exception
                     ' No frame there (past the end, sound only): the last one stays.
