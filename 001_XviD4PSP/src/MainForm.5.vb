@@ -153,7 +153,8 @@ Partial Public Class MainForm
             Dim Graf As Graphics = Graphics.FromImage(MyBitmap)
             Graf.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBilinear
             Graf.DrawImage(avsr.ReadFrameBitmap(Frame), 0, 0, 160, 120)
-            MyBitmap.Save(THMPath, Imaging.ImageFormat.Jpeg)
+            ' Through a managed stream: libgdiplus would take the "\" of the path as part of the name.
+            Using fs As Stream = File.Create(THMPath) : MyBitmap.Save(fs, Imaging.ImageFormat.Jpeg) : End Using
             Graf.Dispose()
             MyBitmap.Dispose()
             avsr.Close()
@@ -172,7 +173,7 @@ Partial Public Class MainForm
             Dim Graf As Graphics = Graphics.FromImage(MyBitmap)
             Graf.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBilinear
             Graf.DrawImage(avsr.ReadFrameBitmap(Frame), 0, 0, 144, 80)
-            MyBitmap.Save(PNGPath, Imaging.ImageFormat.Png)
+            Using fs As Stream = File.Create(PNGPath) : MyBitmap.Save(fs, Imaging.ImageFormat.Png) : End Using
             Graf.Dispose()
             MyBitmap.Dispose()
             avsr.Close()

@@ -415,7 +415,8 @@ Partial Public Class MainForm
 
 
                 ' Fill every PtoJ field above before this call.
-                JobListBindingSource.AddNew()
+                CType(JobListBindingSource.AddNew(), DataRowView).EndEdit() ' committed at once and the grid rebuilt: Mono
+                JobListBindingSource.ResetBindings(False) ' drops a pending new row and lists a committed one twice
                 p.Dispose()
             End If
         Catch ex As Exception

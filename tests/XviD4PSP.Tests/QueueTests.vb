@@ -1,0 +1,99 @@
+Imports System.Collections.ObjectModel
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>
+''' MainForm's job queue: jobs added as the Preview's Ok adds them, run by Start to finished files.
+''' The tools start from Application.StartupPath, so the bodies run through InApp.
+''' </summary>
+Public Class QueueTests
+    Private Shared Function M(ByVal o As Object, ByVal name As String) As Object
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+        Dim p As PropertyInfo = o.GetType().GetProperty(name, flags)
+        Return If(p IsNot Nothing, p.GetValue(o, Nothing), o.GetType().GetField(name, flags).GetValue(o))
+    End Function
+
+    ' A 1 s clip with sound in a new folder, which is also where the jobs save.
+    Private Shared Function NewClip() As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "x4p_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Dim clip As String = Path.Combine(dir, "clip.avi")
+        Process.Start("ffmpeg", "-v error -f lavfi -i testsrc=d=1:s=320x240:r=25 -f lavfi -i sine=d=1 -c:v mpeg4 -c:a mp3 """ & clip & """").WaitForExit()
+        Settings.SetString("SavePath", dir)
+        Return clip
+    End Function
+
+    ' The main window as the program opens it (no files on its command line), its list emptied.
+    Private Shared Function NewMainForm() As MainForm
+        Dim app As Object = Type.GetType("XviD4PSP.My.MyProject, XviD4PSP").GetProperty("Application", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing, Nothing)
+        app.GetType().GetProperty("InternalCommandLine", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(app, New ReadOnlyCollection(Of String)(New String() {}), Nothing)
+        Dim f As New MainForm
+        f.Show()
+        CType(M(f, "JobListDataSet"), JobListDataSet).JobList.Clear()
+        Return f
+    End Function
+
+    ' A job as the user adds one: the Preview opened on the clip with the format and preset kept
+    ' from the last job, accepted with Ok, which closes it into MainForm's EndFileSettingsAction.
+    Private Shared Sub AddJob(ByVal f As MainForm, ByVal clip As String, ByVal format As String, ByVal preset As String)
+        For Each key As String In {"Codec", "ACodec", "VBitrate", "Quantizer", "ABitrate"}
+            Settings.SetString(key, "")
+        Next
+        Settings.SetString("Format", format)
+        Settings.SetString("CodecPreset", preset)
+        Dim p As New Preview
+        p.ProcessOneFile(clip, New ArrayList From {clip}, "0x0x0x0", "320x240", 1, "00:00:01", "MPEG4", "", "MP3", "", "44100", _
+                         "25.000", 25, 4D / 3D, 1, "44100", 1, 0, "", "", "", 1, False, "4:3", "", "", "")
+        f.GetType().GetField("JobP", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, New JobP)
+        f.GetType().GetField("FilesGroup", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, New ArrayList)
+        f.GetType().GetProperty("p", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, p, Nothing)
+        p.Show()
+        M(p, "btnOk").PerformClick()
+    End Sub
+
+    ' Start, as the Start button does, then wait until the queue has ended (Stop is disabled again).
+    Private Shared Sub RunQueue(ByVal f As MainForm)
+        f.StartJobs("first")
+        Dim until As Date = Now.AddMinutes(2)
+        Do While M(f, "btnStop").Enabled AndAlso Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Loop
+    End Sub
+
+    Private Shared Function Probe(ByVal file As String) As String
+        Dim p As Process = Process.Start(New ProcessStartInfo("ffprobe", "-v error -show_entries stream=codec_name -of csv=p=0 """ & file & """") _
+            With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim out As String = p.StandardOutput.ReadToEnd().Trim().Replace(vbLf, ",")
+        p.WaitForExit()
+        Return out
+    End Function
+
+    Private Shared Function Grid(ByVal f As MainForm) As DataGridView
+        Return CType(M(f, "DataGridView1"), DataGridView)
+    End Function
+
+    Private Shared Function Log(ByVal f As MainForm) As String
+        Return CType(M(f, "rtbxLog"), RichTextBox).Text
+    End Function
+
+    <Fact>
+    Public Sub PspAndPmpJobsReachTheirFiles()
+        InApp.Run(GetType(QueueTests), "PspAndPmp")
+    End Sub
+
+    Public Shared Sub PspAndPmp()
+        Dim clip As String = NewClip()
+        Dim f As MainForm = NewMainForm()
+        AddJob(f, clip, "MP4 PSP 3.30", "1-pass Simple")
+        AddJob(f, clip, "PMP AVC", "2-pass Simple")
+        Assert.Equal(2, Grid(f).RowCount)
+        RunQueue(f)
+        Dim dir As String = Path.GetDirectoryName(clip)
+        Assert.Equal("h264,aac", Probe(dir & "/clip.mp4"))
+        Assert.Equal("h264,aac", Probe(dir & "/clip.pmp"))
+        ' The PSP's thumbnail beside the file, and the PMP's picture.
+        Assert.True(File.Exists(dir & "/clip.JPG") And File.Exists(dir & "/clip.png"), Log(f))
+        Assert.Equal(0, Grid(f).RowCount)
+    End Sub
+End Class
