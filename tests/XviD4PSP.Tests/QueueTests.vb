@@ -14,10 +14,10 @@ Public Class QueueTests
     End Function
 
     ' A 1 s clip with sound in a new folder, which is also where the jobs save.
-    Private Shared Function NewClip() As String
+    Private Shared Function NewClip(ByVal name As String) As String
         Dim dir As String = Path.Combine(Path.GetTempPath(), "x4p_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
-        Dim clip As String = Path.Combine(dir, "clip.avi")
+        Dim clip As String = Path.Combine(dir, name & ".avi")
         Process.Start("ffmpeg", "-v error -f lavfi -i testsrc=d=1:s=320x240:r=25 -f lavfi -i sine=d=1 -c:v mpeg4 -c:a mp3 """ & clip & """").WaitForExit()
         Settings.SetString("SavePath", dir)
         Return clip
@@ -83,7 +83,7 @@ Public Class QueueTests
     End Sub
 
     Public Shared Sub PspAndPmp()
-        Dim clip As String = NewClip()
+        Dim clip As String = NewClip("clip")
         Dim f As MainForm = NewMainForm()
         AddJob(f, clip, "MP4 PSP 3.30", "1-pass Simple")
         AddJob(f, clip, "PMP AVC", "2-pass Simple")
@@ -95,5 +95,32 @@ Public Class QueueTests
         ' The PSP's thumbnail beside the file, and the PMP's picture.
         Assert.True(File.Exists(dir & "/clip.JPG") And File.Exists(dir & "/clip.png"), Log(f))
         Assert.Equal(0, Grid(f).RowCount)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub FailedJobIsMarkedErrorsAndTheQueueGoesOnToTheShutdownChoice()
+        InApp.Run(GetType(QueueTests), "FailedJob")
+    End Sub
+
+    Public Shared Sub FailedJob()
+        Dim gone As String = NewClip("gone"), clip As String = NewClip("clip")
+        Dim f As MainForm = NewMainForm()
+        AddJob(f, gone, "MP4 iPod", "1-pass Turbo")
+        AddJob(f, clip, "MP4", "Quantizer Simple")
+        File.Delete(gone)
+        M(f, "cbxShutdown").Text = "Standby"
+        Dim power As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "/XviD4PSP/power.log"
+        File.Delete(power)
+        RunQueue(f)
+        Assert.Equal(1, Grid(f).RowCount)
+        Assert.Equal("Errors", CStr(Grid(f).Rows(0).Cells("Status").Value))
+        Assert.Equal("h264,aac", Probe(Path.GetDirectoryName(clip) & "/clip.mp4"))
+        Dim until As Date = Now.AddSeconds(10)
+        Do Until File.Exists(power) OrElse Now > until
+            Threading.Thread.Sleep(100)
+        Loop
+        Assert.EndsWith(" Standby", File.ReadAllText(power).Trim())
+        f.Dispose()
     End Sub
 End Class
