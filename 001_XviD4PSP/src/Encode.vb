@@ -636,7 +636,8 @@ Public Class Encode
         If System.IO.File.Exists(FilePath) = True Then
             Try
                 ' Any failure is swallowed, so the file may still exist after the call.
-                My.Computer.FileSystem.DeleteFile(FilePath, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                ' Not My.Computer.FileSystem.DeleteFile with UI and recycle options: Mono's deletes a folder of that name.
+                System.IO.File.Delete(FilePath)
             Catch ex As Exception
             End Try
         End If

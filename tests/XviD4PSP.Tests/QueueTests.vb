@@ -95,6 +95,9 @@ Public Class QueueTests
         ' The PSP's thumbnail beside the file, and the PMP's picture.
         Assert.True(File.Exists(dir & "/clip.JPG") And File.Exists(dir & "/clip.png"), Log(f))
         Assert.Equal(0, Grid(f).RowCount)
+        ' A finished job leaves no stream or script in the temp folder for the next one to reuse.
+        Dim temp As String = Settings.GetString("TempPath") & "/"
+        Assert.False(File.Exists(temp & "video.264") Or File.Exists(temp & "clip.avs") Or File.Exists(temp & "audio.m4a"))
         f.Dispose()
     End Sub
 
