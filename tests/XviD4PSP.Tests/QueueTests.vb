@@ -13,12 +13,12 @@ Public Class QueueTests
         Return If(p IsNot Nothing, p.GetValue(o, Nothing), o.GetType().GetField(name, flags).GetValue(o))
     End Function
 
-    ' A 1 s clip with sound in a new folder, which is also where the jobs save.
-    Private Shared Function NewClip(ByVal name As String) As String
+    ' A clip with sound (1 s unless said) in a new folder, which is also where the jobs save.
+    Private Shared Function NewClip(ByVal name As String, Optional ByVal seconds As Integer = 1) As String
         Dim dir As String = Path.Combine(Path.GetTempPath(), "x4p_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
         Dim clip As String = Path.Combine(dir, name & ".avi")
-        Process.Start("ffmpeg", "-v error -f lavfi -i testsrc=d=1:s=320x240:r=25 -f lavfi -i sine=d=1 -c:v mpeg4 -c:a mp3 """ & clip & """").WaitForExit()
+        Process.Start("ffmpeg", "-v error -f lavfi -i testsrc=d=" & seconds & ":s=320x240:r=25 -f lavfi -i sine=d=" & seconds & " -c:v mpeg4 -c:a mp3 """ & clip & """").WaitForExit()
         Settings.SetString("SavePath", dir)
         Return clip
     End Function
@@ -54,8 +54,12 @@ Public Class QueueTests
     ' Start, as the Start button does, then wait until the queue has ended (Stop is disabled again).
     Private Shared Sub RunQueue(ByVal f As MainForm)
         f.StartJobs("first")
+        WaitWhile(Function() M(f, "btnStop").Enabled)
+    End Sub
+
+    Private Shared Sub WaitWhile(ByVal busy As Func(Of Boolean))
         Dim until As Date = Now.AddMinutes(2)
-        Do While M(f, "btnStop").Enabled AndAlso Now < until
+        Do While busy() AndAlso Now < until
             Application.DoEvents()
             Threading.Thread.Sleep(50)
         Loop
@@ -90,6 +94,7 @@ Public Class QueueTests
         Assert.Equal(2, Grid(f).RowCount)
         RunQueue(f)
         Dim dir As String = Path.GetDirectoryName(clip)
+        Assert.True(File.Exists(dir & "/clip.pmp"), Log(f))
         Assert.Equal("h264,aac", Probe(dir & "/clip.mp4"))
         Assert.Equal("h264,aac", Probe(dir & "/clip.pmp"))
         ' The PSP's thumbnail beside the file, and the PMP's picture.
@@ -124,6 +129,28 @@ Public Class QueueTests
             Threading.Thread.Sleep(100)
         Loop
         Assert.EndsWith(" Standby", File.ReadAllText(power).Trim())
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub PauseAndStopActOnTheRunningJob()
+        InApp.Run(GetType(QueueTests), "PauseAndStop")
+    End Sub
+
+    Public Shared Sub PauseAndStop()
+        Dim clip As String = NewClip("long", 30)
+        Dim f As MainForm = NewMainForm()
+        AddJob(f, clip, "PMP AVC", "1-pass Simple")
+        f.StartJobs("first")
+        WaitWhile(Function() Not M(f, "x264").IsBusy)
+        ' Start again, while the queue runs, pauses the running encoder.
+        f.StartJobs("first")
+        Assert.True(f.Paused)
+        M(f, "btnStop").PerformClick()
+        WaitWhile(Function() M(f, "btnStop").Enabled)
+        Assert.False(f.Paused Or M(f, "x264").IsBusy)
+        Assert.Equal("Waiting", CStr(Grid(f).Rows(0).Cells("Status").Value))
+        Assert.False(File.Exists(Path.ChangeExtension(clip, ".pmp")), Log(f))
         f.Dispose()
     End Sub
 End Class
