@@ -124,10 +124,7 @@ Public Class QueueTests
         Assert.Equal(1, Grid(f).RowCount)
         Assert.Equal("Errors", CStr(Grid(f).Rows(0).Cells("Status").Value))
         Assert.Equal("h264,aac", Probe(Path.GetDirectoryName(clip) & "/clip.mp4"))
-        Dim until As Date = Now.AddSeconds(10)
-        Do Until File.Exists(power) OrElse Now > until
-            Threading.Thread.Sleep(100)
-        Loop
+        WaitWhile(Function() Not File.Exists(power))
         Assert.EndsWith(" Standby", File.ReadAllText(power).Trim())
         f.Dispose()
     End Sub
