@@ -415,8 +415,9 @@ Partial Public Class MainForm
 
 
                 ' Fill every PtoJ field above before this call.
-                CType(JobListBindingSource.AddNew(), DataRowView).EndEdit() ' committed at once and the grid rebuilt: Mono
-                JobListBindingSource.ResetBindings(False) ' drops a pending new row and lists a committed one twice
+                ' Committed at once and the grid rebuilt: Mono drops a pending new row and lists a committed one twice.
+                CType(JobListBindingSource.AddNew(), DataRowView).EndEdit()
+                JobListBindingSource.ResetBindings(False)
                 p.Dispose()
             End If
         Catch ex As Exception
