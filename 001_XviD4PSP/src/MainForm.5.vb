@@ -98,7 +98,7 @@ Partial Public Class MainForm
         End If
         Try
             ' For a codec not listed here, this method does not set InFileV. The same holds for
-            ' InFileA and an unlisted audio codec.
+            ' InFileA and an unlisted audio codec; with no sound ("NO") it is cleared, so no earlier job's is added.
             Select Case Job.OutputVCodec
                 Case "x264", "H264"
                     mp4box.InFileV = Settings.GetString("TempPath") & "\video.264"
@@ -112,6 +112,8 @@ Partial Public Class MainForm
                     mp4box.InFileA = Settings.GetString("TempPath") & "\audio.mp3"
                 Case "COPY"
                     mp4box.InFileA = Job.audio
+                Case "NO"
+                    mp4box.InFileA = ""
             End Select
             mp4box.OutFile = Job.FileOut
             mp4box.Format = Job.OutputFormat
