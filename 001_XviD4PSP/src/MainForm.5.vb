@@ -98,7 +98,7 @@ Partial Public Class MainForm
         End If
         Try
             ' For a codec not listed here, this method does not set InFileV. The same holds for
-            ' InFileA and an unlisted audio codec.
+            ' InFileA and an unlisted audio codec; with no sound ("NO") it is cleared, so no earlier job's is added.
             Select Case Job.OutputVCodec
                 Case "x264", "H264"
                     mp4box.InFileV = Settings.GetString("TempPath") & "\video.264"
@@ -112,6 +112,8 @@ Partial Public Class MainForm
                     mp4box.InFileA = Settings.GetString("TempPath") & "\audio.mp3"
                 Case "COPY"
                     mp4box.InFileA = Job.audio
+                Case "NO"
+                    mp4box.InFileA = ""
             End Select
             mp4box.OutFile = Job.FileOut
             mp4box.Format = Job.OutputFormat
@@ -153,7 +155,8 @@ Partial Public Class MainForm
             Dim Graf As Graphics = Graphics.FromImage(MyBitmap)
             Graf.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBilinear
             Graf.DrawImage(avsr.ReadFrameBitmap(Frame), 0, 0, 160, 120)
-            MyBitmap.Save(THMPath, Imaging.ImageFormat.Jpeg)
+            ' Through a managed stream: libgdiplus would take the "\" of the path as part of the name.
+            Using fs As Stream = File.Create(THMPath) : MyBitmap.Save(fs, Imaging.ImageFormat.Jpeg) : End Using
             Graf.Dispose()
             MyBitmap.Dispose()
             avsr.Close()
@@ -172,7 +175,7 @@ Partial Public Class MainForm
             Dim Graf As Graphics = Graphics.FromImage(MyBitmap)
             Graf.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBilinear
             Graf.DrawImage(avsr.ReadFrameBitmap(Frame), 0, 0, 144, 80)
-            MyBitmap.Save(PNGPath, Imaging.ImageFormat.Png)
+            Using fs As Stream = File.Create(PNGPath) : MyBitmap.Save(fs, Imaging.ImageFormat.Png) : End Using
             Graf.Dispose()
             MyBitmap.Dispose()
             avsr.Close()
