@@ -152,9 +152,11 @@ Namespace Global.DSVideoPlayer
                     t = wanted : shown = wanted : args = input
                 End SyncLock
                 Try
-                    Dim bmp As New Bitmap(New IO.MemoryStream(Run("ffmpeg", New String() {"-v", "error", "-ss", t.ToString("0.###", CultureInfo.InvariantCulture)}.Concat(args) _
+                    ' A Bitmap read from a stream needs that stream for its life: the frame is a copy.
+                    Using bmp As New Bitmap(New IO.MemoryStream(Run("ffmpeg", New String() {"-v", "error", "-ss", t.ToString("0.###", CultureInfo.InvariantCulture)}.Concat(args) _
                         .Concat({"-frames:v", "1", "-f", "image2pipe", "-vcodec", "bmp", "-"}).ToArray())))
-                    SetFrame(bmp)
+                        SetFrame(New Bitmap(bmp))
+                    End Using
                 Catch ex As Exception
                     ' No frame there (past the end, sound only): the last one stays.
                 End Try
@@ -166,14 +168,18 @@ Namespace Global.DSVideoPlayer
                 BeginInvoke(New Action(Of Bitmap)(AddressOf SetFrame), bmp)
                 Return
             End If
-            If frame IsNot Nothing Then frame.Dispose()
-            frame = bmp
+            SyncLock lock ' before the handle exists this runs on the extracting thread, while a paint may run
+                If frame IsNot Nothing Then frame.Dispose()
+                frame = bmp
+            End SyncLock
             Invalidate()
         End Sub
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             e.Graphics.Clear(Color.Black)
-            If frame IsNot Nothing Then e.Graphics.DrawImage(frame, ClientRectangle)
+            SyncLock lock
+                If frame IsNot Nothing Then e.Graphics.DrawImage(frame, ClientRectangle)
+            End SyncLock
         End Sub
 
         ''' <summary>Runs a program and returns what it wrote; a failure raises its message.</summary>
