@@ -234,7 +234,7 @@ Partial Public Class MainForm
         'чтобы пустое не выводилось
         If [text] = "" Then
         ElseIf [text] Is Nothing Then
-        ElseIf rtbxLog.InvokeRequired Then
+        ElseIf Me.InvokeRequired Then
             Dim d As New SetTextCallback(AddressOf AddIgnoredItem)
             Me.Invoke(d, New Object() {[text]})
         Else

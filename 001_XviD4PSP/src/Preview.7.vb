@@ -403,7 +403,7 @@ Partial Public Class Preview
             ElseIf ButtonClick = "EditAVS" Then
                 Dim aProcMon As New Process()
                 aProcMon.StartInfo.FileName = Application.StartupPath & "\apps\notepad\notepad.exe"
-                aProcMon.StartInfo.Arguments = Settings.GetString("TempPath") & "\" & Calc.GetName(tbxSavePath.Text) & ".avs"
+                aProcMon.StartInfo.Arguments = """" & Settings.GetString("TempPath") & "\" & Calc.GetName(tbxSavePath.Text) & ".avs"""
                 aProcMon.Start()
                 ' Close only releases the process handle. Notepad keeps running, and nothing waits
                 ' for the edit.
