@@ -1,0 +1,206 @@
+Imports System.Drawing
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>
+''' Adding a job as a user does: a file on the command line goes through the player window and the
+''' Preview window into the job grid; the Preview window's buttons; the thumbnail creator. Each runs
+''' in the program's folder (InApp) and needs an X display.
+''' </summary>
+Public Class AddJobTests
+    Private Const Any As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
+
+    ' The forms' controls are Friend and their helpers Private, so the tests reach them by name.
+    Private Shared Function F(ByVal o As Object, ByVal name As String) As Object
+        Dim p As PropertyInfo = o.GetType().GetProperty(name, Any)
+        Return If(p IsNot Nothing, p.GetValue(o, Nothing), o.GetType().GetField(name, Any).GetValue(o))
+    End Function
+
+    Private Shared Sub Click(ByVal o As Object, ByVal button As String, Optional ByVal times As Integer = 1)
+        For i As Integer = 1 To times
+            F(o, button).PerformClick()
+        Next
+    End Sub
+
+    ' A user's pick: the handlers react only to a focused box.
+    Private Shared Sub Pick(ByVal o As Object, ByVal box As String, ByVal index As Integer)
+        F(o, box).Focus()
+        F(o, box).SelectedIndex = index
+    End Sub
+
+    ' Runs a shell command in a new folder and gives the path of name there.
+    Private Shared Function Make(ByVal name As String, ByVal command As String) As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "x4p_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Process.Start(New ProcessStartInfo("sh", "-c '" & command & "'") With {.UseShellExecute = False, .WorkingDirectory = dir}).WaitForExit()
+        Return Path.Combine(dir, name)
+    End Function
+
+    ''' <summary>A user at the screen: each step waits until its window is shown and ready, then acts.</summary>
+    Private Class User
+        Private ReadOnly steps As New Queue(Of KeyValuePair(Of Func(Of Boolean), Action))
+        Private WithEvents clock As New Timer With {.Interval = 100}
+        Private failure As Exception
+        Private acting As Boolean
+        Private until As Date
+
+        Public Shared Function Shown(Of T As Form)() As T
+            Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+        End Function
+
+        ' The act is posted to the window and runs after the tick: a dialog it opens gets the next steps.
+        Public Sub [When](Of T As Form)(ByVal ready As Func(Of T, Boolean), ByVal act As Action(Of T))
+            steps.Enqueue(New KeyValuePair(Of Func(Of Boolean), Action)(Function() Shown(Of T)() IsNot Nothing AndAlso ready(Shown(Of T)()), Sub()
+                Dim f As T = Shown(Of T)()
+                f.BeginInvoke(New Action(Sub() Guard(Sub()
+                                                         acting = False
+                                                         act(f)
+                                                     End Sub)))
+            End Sub))
+        End Sub
+
+        Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs) Handles clock.Tick
+            Guard(Sub()
+                      If Now > until Then Throw New TimeoutException(steps.Count & " steps left")
+                      If Not acting AndAlso steps.Count > 0 AndAlso steps.Peek().Key.Invoke() Then
+                          acting = True
+                          steps.Dequeue().Value.Invoke()
+                      End If
+                  End Sub)
+        End Sub
+
+        ' A failure ends the run: the steps left are dropped and the dialogs closed.
+        Private Sub Guard(ByVal action As Action)
+            Try
+                action()
+            Catch ex As Exception
+                If failure Is Nothing Then failure = ex
+                steps.Clear()
+                For Each open As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                    open.Close()
+                Next
+            End Try
+        End Sub
+
+        ''' <summary>Starts the program's action and pumps messages until every step has run.</summary>
+        Public Sub Run(ByVal start As Action)
+            until = Now.AddSeconds(120)
+            clock.Start()
+            start()
+            Do While steps.Count > 0 OrElse acting
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            Loop
+            clock.Stop()
+            If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+        End Sub
+    End Class
+
+    ''' <summary>The program started with files on its command line, as a user starts it.</summary>
+    Private Shared Function StartWith(ByVal file As String) As MainForm
+        Dim app As Object = GetType(MainForm).Assembly.GetType("XviD4PSP.My.MyProject").GetProperty("Application", Any).GetValue(Nothing, Nothing)
+        app.GetType().GetProperty("InternalCommandLine", Any).SetValue(app, New ObjectModel.ReadOnlyCollection(Of String)({file}), Nothing)
+        Return New MainForm
+    End Function
+
+    Private Shared Function CurrentRow(ByVal main As MainForm) As JobListDataSet.JobListRow
+        Return CType(CType(F(main, "JobListBindingSource"), BindingSource).Current, DataRowView).Row
+    End Function
+
+    <Fact>
+    Public Sub CommandLineClipGoesThroughThePlayerAndPreviewIntoTheGridAndEditKeepsChanges()
+        InApp.Run(GetType(AddJobTests), "AddClipWithTwoTracks")
+    End Sub
+
+    Public Shared Sub AddClipWithTwoTracks()
+        ' White picture in black borders (40 left and right, 32 top and bottom), two MP3 tracks.
+        ' The name is new each run: an extracted track is kept in the temp folder under the clip's name.
+        Dim name As String = "c" & Guid.NewGuid().ToString("N").Remove(8) & ".mkv"
+        Dim clip As String = Make(name, "ffmpeg -v error -f lavfi -i color=c=white:s=320x240:r=25:d=2,pad=400:300:40:32 " & _
+            "-f lavfi -i sine=d=2:f=440 -f lavfi -i sine=d=2:f=880 -map 0 -map 1 -map 2 -c:v mpeg4 -c:a libmp3lame " & name)
+        Dim main As MainForm = StartWith(clip)
+        Dim found As String = "", cropped As String = "", trim As String = "", audio As String = "", preview As String = "", bitrates As String = ""
+        Dim u As New User
+        u.When(Of VideoPlayer)(Function(v) F(v, "btnOk").Enabled, Sub(v)
+            found = Math.Round(v.Seconds, 1) & " " & v.InputFrameRate & " " & v.InputResolution & " " & String.Join("|", CType(F(v, "cbxTracks"), ComboBox).Items.Cast(Of String))
+            Click(v, "btnAutocrop")
+        End Sub)
+        u.When(Of VideoPlayer)(Function(v) F(v, "btnOk").Enabled, Sub(v)
+            cropped = String.Join("x", {"L", "R", "T", "B"}.Select(Function(n) F(v, "numCrop" & n).Value))
+            F(v, "numCropT").Value = 30
+            ' From the start, 25 frames forward is 1 s, 12 more end the part at 1.48 s.
+            Click(v, "btnStop")
+            Click(v, "btnRight", 25)
+            Click(v, "btnSetStart")
+            Click(v, "btnRight", 12)
+            Click(v, "btnSetEnd")
+            trim = v.Trim
+            Pick(v, "cbxTracks", 1)
+        End Sub)
+        u.When(Of VideoPlayer)(Function(v) F(v, "btnOk").Enabled AndAlso Not F(v, "wrkInfoScan").IsBusy, Sub(v)
+            audio = v.audio
+            Pick(v, "cbxAspect", CType(F(v, "cbxAspect"), ComboBox).Items.IndexOf("1.765 (16:9)"))
+            Click(v, "btnOk")
+        End Sub)
+        u.When(Of Preview)(Function(p) F(p, "btnOk").Enabled, Sub(p)
+            preview = p.pv.Crop & " " & p.pv.Trim & " " & p.pv.AudioTrack & " " & p.pv.InputAspect & " " & F(p, "tbxAudioPath").Text
+            Click(p, "btnOk")
+        End Sub)
+        u.When(Of MainForm)(Function(m) True, Sub(m) Click(m, "mbtnEdit"))
+        u.When(Of Preview)(Function(p) F(p, "btnOk").Enabled, Sub(p)
+            bitrates = F(p, "cbxVBitrate").Text
+            Pick(p, "cbxVBitrate", F(p, "cbxVBitrate").SelectedIndex + 1)
+            bitrates &= ">" & F(p, "cbxVBitrate").Text
+            Click(p, "btnOk")
+        End Sub)
+        u.Run(AddressOf main.Show)
+
+        Assert.Equal("2 25.000 400x300 01. Unknown MP3 1ch|02. Unknown MP3 1ch", found)
+        Assert.Equal("40x40x32x32", cropped)
+        Assert.Equal("25:37", trim)
+        Assert.EndsWith("_02.mp3", audio)
+        Assert.Equal("40x40x30x32 25:37 2 1.765 " & audio, preview)
+        Dim row As JobListDataSet.JobListRow = CurrentRow(main)
+        Assert.Equal(clip & "|40x40x30x32|25:37|2|" & audio, String.Join("|", row.FilePath, row.Crop, row.Trim, row.AudioTrack, row.audio))
+        Assert.Equal(bitrates.Split(">"c)(1), row.VBitrate)
+        Assert.NotEqual(bitrates.Split(">"c)(0), row.VBitrate)
+        main.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub DvdTitleIsIndexedThenListsItsTracksAndTheJobTakesTheChosenOne()
+        InApp.Run(GetType(AddJobTests), "AddDvdTitle")
+    End Sub
+
+    Public Shared Sub AddDvdTitle()
+        Dim vob As String = Make("dvd/VIDEO_TS/VTS_01_1.VOB", "ffmpeg -v error -f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2:f=440 " & _
+            "-f lavfi -i sine=d=2:f=880 -map 0 -map 1 -map 2 -target pal-dvd t.mpg && export VIDEO_FORMAT=PAL && dvdauthor -o dvd -t t.mpg 2>/dev/null && dvdauthor -o dvd -T 2>/dev/null")
+        ' The decoder kept from the last job would stand before MPEG2Source.
+        Settings.SetString("Decoder", "")
+        Dim main As MainForm = StartWith(vob)
+        Dim found As String = "", audio As String = "", preview As String = ""
+        Dim u As New User
+        u.When(Of Indexing)(Function(i) True, Sub(i) i.AcceptButton.PerformClick())
+        u.When(Of VideoPlayer)(Function(v) F(v, "btnOk").Enabled AndAlso Not F(v, "wrkInfoScan").IsBusy, Sub(v)
+            found = String.Join("|", {"cbxTitles", "cbxTracks"}.SelectMany(Function(c) CType(F(v, c), ComboBox).Items.Cast(Of String)))
+            Pick(v, "cbxTracks", 1)
+        End Sub)
+        u.When(Of VideoPlayer)(Function(v) F(v, "btnOk").Enabled AndAlso Not F(v, "wrkInfoScan").IsBusy, Sub(v)
+            audio = v.AudioTrack & " " & v.audio
+            Click(v, "btnOk")
+        End Sub)
+        u.When(Of Preview)(Function(p) F(p, "btnOk").Enabled, Sub(p)
+            preview = F(p, "cbxVDecode").Text & " " & p.pv.AudioTrack & " " & F(p, "tbxAudioPath").Text
+            Click(p, "btnOk")
+        End Sub)
+        u.Run(AddressOf main.Show)
+
+        Assert.Matches("^01\. 00:00:0[12]\.\d+ 0Mb\|01\. Unknown AC3 1ch\|02\. Unknown AC3 1ch$", found)
+        Assert.Matches("^2 .*/VIDEO_TS\\dvd\.index/dvd_T01 T02 .*\.ac3$", audio)
+        Assert.Equal("MPEG2Source " & audio, preview)
+        Dim row As JobListDataSet.JobListRow = CurrentRow(main)
+        Assert.True(File.Exists(row.index & ".d2v"))
+        Assert.Equal("DVD dvd T01|2|" & audio.Substring(2), String.Join("|", row.FileName, row.AudioTrack, row.audio))
+        main.Dispose()
+    End Sub
+End Class
