@@ -203,4 +203,105 @@ Public Class AddJobTests
         Assert.Equal("DVD dvd T01|2|" & audio.Substring(2), String.Join("|", row.FileName, row.AudioTrack, row.audio))
         main.Dispose()
     End Sub
+
+    ' A new job's Preview window for a 2 s 320x240 clip at 25 fps with mono 44.1 kHz sound.
+    Private Shared Function NewPreview(ByVal clip As String, ByVal acodec As String) As Preview
+        Dim p As New Preview
+        p.ProcessOneFile(clip, New ArrayList From {clip}, "0x0x0x0", "320x240", 2, "00:00:02", "", "", acodec, "", "44100", _
+                         "25.000", 50, 4D / 3D, 1, "44100", 0, 0, "", "", "", 1, False, "4:3", "", "", "")
+        Return p
+    End Function
+
+    <Fact>
+    Public Sub PreviewButtonsExtractAc3MeasureGainIndexMpegAndOpenTheScript()
+        InApp.Run(GetType(AddJobTests), "PreviewButtons")
+    End Sub
+
+    Public Shared Sub PreviewButtons()
+        ' The notepad stand-in records in XDG_DATA_HOME, where the temp folder's default lies too.
+        Dim temp As String = Settings.GetString("TempPath")
+        Settings.SetString("TempPath", temp)
+        Dim log As String = Make("XviD4PSP/notepad.log", "true")
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.GetDirectoryName(Path.GetDirectoryName(log)))
+        Dim avi As String = Make("a.avi", "ffmpeg -v error -f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2 -c:v mpeg4 -c:a ac3 a.avi")
+        Dim p As Preview = NewPreview(avi, "AC3")
+        Dim audio As String = "", player As String = ""
+        Dim u As New User
+        ' Edit AVS with normalizing on: the AC3 track is extracted, the gain measured, then the script opened.
+        u.When(Of Preview)(Function(x) F(x, "btnOk").Enabled, Sub(x)
+            Pick(x, "cbxNormalize", 1)
+            F(x, "chbxNormPreview").Checked = False
+            Click(x, "btnEditAVS")
+        End Sub)
+        u.When(Of Preview)(Function(x) F(x, "btnOk").Enabled AndAlso File.Exists(log), Sub(x)
+            audio = F(x, "tbxAudioPath").Text
+            Click(x, "btnPreview")
+        End Sub)
+        u.When(Of PreviewPlayer)(Function(x) True, Sub(x)
+            player = F(x, "FilePath") & " " & F(x, "VideoPlayer1").status
+            x.Close()
+        End Sub)
+        u.When(Of Preview)(Function(x) F(x, "btnOk").Enabled, Sub(x) Click(x, "btnCancel"))
+        u.Run(Sub() p.ShowDialog())
+
+        Assert.False(p.Accept)
+        Assert.Equal(temp & "\audio.ac3", audio)
+        Dim info As New MediaInfo()
+        info.Open(audio)
+        Assert.Equal("AC3", info.AudioCodecString(0))
+        info.Close()
+        ' The sine is at -18 dBFS; 90% is 0.9 dB under full scale.
+        Assert.InRange(Double.Parse(p.Gain, Globalization.CultureInfo.InvariantCulture), 16.5, 17.5)
+        Assert.Equal(temp & "\Preview.avs Running", player)
+        Assert.Contains("AmplifydB(audio, " & p.Gain & ")", File.ReadAllText(temp & "\Preview.avs"))
+        Assert.EndsWith(" " & temp & "\a.avs", File.ReadAllText(log).Trim())
+
+        ' An MPEG file decoded by MPEG2Source is indexed first; the script then reads the index.
+        Settings.SetString("Decoder", "")
+        Dim mpg As String = Make("m.mpg", "ffmpeg -v error -f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2 -target pal-dvd m.mpg")
+        p = NewPreview(mpg, "AC3")
+        u = New User
+        u.When(Of Preview)(Function(x) F(x, "btnOk").Enabled, Sub(x) Click(x, "btnEditAVS"))
+        u.When(Of Preview)(Function(x) F(x, "btnOk").Enabled AndAlso File.ReadAllLines(log).Length = 2, Sub(x)
+            audio = F(x, "tbxAudioPath").Text
+            Click(x, "btnCancel")
+        End Sub)
+        u.Run(Sub() p.ShowDialog())
+
+        Assert.Matches("[\\/]m\.index[\\/]m T01 .*\.ac3$", audio)
+        Assert.Contains("MPEG2Source(""" & p.pv.index & ".d2v""", File.ReadAllText(temp & "\m.avs"))
+        Assert.True(File.Exists(p.pv.index & ".d2v"))
+    End Sub
+
+    <Fact>
+    Public Sub ThumbnailsAreTheChosenFrameAtTheirSize()
+        InApp.Run(GetType(AddJobTests), "Thumbnails")
+    End Sub
+
+    Public Shared Sub Thumbnails()
+        ' One red second, then one blue.
+        Dim mp4 As String = Make("MAQ12345.mp4", "ffmpeg -v error -filter_complex ""color=c=red:s=320x240:r=25:d=1[a];color=c=blue:s=320x240:r=25:d=1[b];[a][b]concat"" MAQ12345.mp4 && cp MAQ12345.mp4 b.pmp")
+        Dim pmp As String = Path.Combine(Path.GetDirectoryName(mp4), "b.pmp")
+        Dim u As New User
+        For Each file As String In {mp4, pmp}
+            ' Frame 38 (1.52 s) from the start.
+            u.When(Of THMCreator)(Function(x) F(x, "VideoPlayer1").m_objMediaPosition IsNot Nothing, Sub(x)
+                Click(x, "btnStop")
+                Click(x, "btnRight", 38)
+                Click(x, "btnOk")
+            End Sub)
+        Next
+        Dim main As New MainForm
+        u.Run(Sub() GetType(MainForm).GetMethod("CreateTHMaction", Any).Invoke(main, {New String() {mp4, pmp}}))
+        main.Dispose()
+
+        For Each thumb As KeyValuePair(Of String, Size) In {New KeyValuePair(Of String, Size)(Path.ChangeExtension(mp4, "THM"), New Size(160, 120)), _
+                                                             New KeyValuePair(Of String, Size)(Path.ChangeExtension(pmp, "png"), New Size(144, 80))}
+            Using b As New Bitmap(thumb.Key)
+                Assert.Equal(thumb.Value, b.Size)
+                Assert.True(b.GetPixel(70, 40).B > 200 AndAlso b.GetPixel(70, 40).R < 60, thumb.Key)
+            End Using
+        Next
+        Assert.Equal(Imaging.ImageFormat.Jpeg.Guid, Image.FromFile(Path.ChangeExtension(mp4, "THM")).RawFormat.Guid)
+    End Sub
 End Class
