@@ -1333,7 +1333,7 @@ Public Class VideoPlayer
     ''' </summary>
     Public Sub SetProgressBarValue(ByVal [text] As String)
         'Проверяем требуется ли вызов из другого потока
-        If TrackBar1.InvokeRequired Then
+        If Me.InvokeRequired Then
             'Создаем делегат
             Dim d As New SetTextCallback(AddressOf SetProgressBarValue)
             'С помощью Invoke вызываем себя
@@ -1344,7 +1344,7 @@ Public Class VideoPlayer
     End Sub
     Public Sub SetProgressBarMaximum(ByVal [text] As String)
         'Проверяем требуется ли вызов из другого потока
-        If TrackBar1.InvokeRequired Then
+        If Me.InvokeRequired Then
             'Создаем делегат
             Dim d As New SetTextCallback(AddressOf SetProgressBarMaximum)
             'С помощью Invoke вызываем себя
