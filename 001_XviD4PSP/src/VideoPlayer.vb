@@ -86,7 +86,7 @@ Public Class VideoPlayer
             Dim ext As String = Calc.GetExtension(FilePath)
             If ext = "D2V" Then 'Если d2v файл, то проверяем возможность распознавания дорожек (если вообще возможно)
                 audio = DVD.GetIndexAudio(FilePath, 1) 'Для двд достаем дорожку из индекса
-                If audio = "" Then audio = DVD.GetRealTrack(index) 'Если же не двд - смотрим в описании - если аудио не указано - аудио дорожки нет
+                If audio = "" Then audio = DVD.GetRealTrack(FilePath) 'Если же не двд - смотрим в описании - если аудио не указано - аудио дорожки нет
                 If Not System.IO.File.Exists(audio) Then 'Если файла дорожки нет - дальше не идем
                     Exit Sub 'Выходим чтобы не запускать LoadActionLevel2()
                 End If

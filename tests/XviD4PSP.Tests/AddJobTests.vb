@@ -202,6 +202,14 @@ Public Class AddJobTests
         Assert.True(File.Exists(row.index & ".d2v"))
         Assert.Equal("DVD dvd T01|2|" & audio.Substring(2), String.Join("|", row.FileName, row.AudioTrack, row.audio))
         main.Dispose()
+
+        ' The index itself opens with its first demuxed track.
+        Dim d2v As New VideoPlayer With {.FilePath = row.index & ".d2v", .FilesList = New ArrayList From {row.index & ".d2v"}}
+        u = New User
+        u.When(Of VideoPlayer)(Function(v) F(v, "btnOk").Enabled AndAlso Not F(v, "wrkInfoScan").IsBusy, Sub(v) Click(v, "btnOk"))
+        u.Run(Sub() d2v.ShowDialog())
+        Assert.Equal("|True", d2v.er & "|" & d2v.Accept)
+        Assert.Matches("dvd_T01 T01 .*\.ac3$", d2v.audio)
     End Sub
 
     ' A new job's Preview window for a 2 s 320x240 clip at 25 fps with mono 44.1 kHz sound.
