@@ -169,9 +169,9 @@ Public Class VideoPlayer
                     Dim ifo As New VStrip()
                     ifo.Open(ifoname)
                     sr = Format(i, "00") + ". " & ifo.GetTimeLineString()
-                    ' Only title 1 fills the source fields and the audio list; later titles only
-                    ' add their own entry with duration and size.
-                    If i = 1 Then
+                    ' Only the opened title fills the source fields and the audio list; the others
+                    ' only add their own entry with duration and size.
+                    If i = DVD.GetTitleNum(FilePath) Then
                         Seconds = ifo.GetSeconds
                         Time = ifo.GetTimeString
                         InputFrames = ifo.GetFrames

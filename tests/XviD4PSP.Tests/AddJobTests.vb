@@ -173,8 +173,10 @@ Public Class AddJobTests
     End Sub
 
     Public Shared Sub AddDvdTitle()
-        Dim vob As String = Make("dvd/VIDEO_TS/VTS_01_1.VOB", "ffmpeg -v error -f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2:f=440 " & _
-            "-f lavfi -i sine=d=2:f=880 -map 0 -map 1 -map 2 -target pal-dvd t.mpg && export VIDEO_FORMAT=PAL && dvdauthor -o dvd -t t.mpg 2>/dev/null && dvdauthor -o dvd -T 2>/dev/null")
+        ' Title 1 is 1 s with one track; title 2, the one opened, is 2 s with two.
+        Dim vob As String = Make("dvd/VIDEO_TS/VTS_02_1.VOB", "ffmpeg -v error -f lavfi -i testsrc=d=1:s=320x240:r=25 -f lavfi -i sine=d=1 -target pal-dvd t1.mpg && " & _
+            "ffmpeg -v error -f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2:f=440 -f lavfi -i sine=d=2:f=880 -map 0 -map 1 -map 2 -target pal-dvd t2.mpg && " & _
+            "export VIDEO_FORMAT=PAL && dvdauthor -o dvd -t t1.mpg 2>/dev/null && dvdauthor -o dvd -t t2.mpg 2>/dev/null && dvdauthor -o dvd -T 2>/dev/null")
         ' The decoder kept from the last job would stand before MPEG2Source.
         Settings.SetString("Decoder", "")
         Dim main As MainForm = StartWith(vob)
@@ -182,7 +184,7 @@ Public Class AddJobTests
         Dim u As New User
         u.When(Of Indexing)(Function(i) True, Sub(i) i.AcceptButton.PerformClick())
         u.When(Of VideoPlayer)(Function(v) F(v, "btnOk").Enabled AndAlso Not F(v, "wrkInfoScan").IsBusy, Sub(v)
-            found = String.Join("|", {"cbxTitles", "cbxTracks"}.SelectMany(Function(c) CType(F(v, c), ComboBox).Items.Cast(Of String)))
+            found = F(v, "cbxTitles").Text & "|" & String.Join("|", {"cbxTitles", "cbxTracks"}.SelectMany(Function(c) CType(F(v, c), ComboBox).Items.Cast(Of String))) & "|" & v.Seconds & "|" & v.FilesList(0).Replace("\", "/")
             Pick(v, "cbxTracks", 1)
         End Sub)
         u.When(Of VideoPlayer)(Function(v) F(v, "btnOk").Enabled AndAlso Not F(v, "wrkInfoScan").IsBusy, Sub(v)
@@ -195,12 +197,12 @@ Public Class AddJobTests
         End Sub)
         u.Run(AddressOf main.Show)
 
-        Assert.Matches("^01\. 00:00:0[12]\.\d+ 0Mb\|01\. Unknown AC3 1ch\|02\. Unknown AC3 1ch$", found)
-        Assert.Matches("^2 .*/VIDEO_TS\\dvd\.index/dvd_T01 T02 .*\.ac3$", audio)
+        Assert.Equal("02. 00:00:02.000 0Mb|01. 00:00:01.000 0Mb|02. 00:00:02.000 0Mb|01. Unknown AC3 1ch|02. Unknown AC3 1ch|2|" & vob, found)
+        Assert.Matches("^2 .*/VIDEO_TS\\dvd\.index/dvd_T02 T02 .*\.ac3$", audio)
         Assert.Equal("MPEG2Source " & audio, preview)
         Dim row As JobListDataSet.JobListRow = CurrentRow(main)
         Assert.True(File.Exists(row.index & ".d2v"))
-        Assert.Equal("DVD dvd T01|2|" & audio.Substring(2), String.Join("|", row.FileName, row.AudioTrack, row.audio))
+        Assert.Equal("DVD dvd T02|2|" & audio.Substring(2), String.Join("|", row.FileName, row.AudioTrack, row.audio))
         main.Dispose()
 
         ' The index itself opens with its first demuxed track.
@@ -209,7 +211,7 @@ Public Class AddJobTests
         u.When(Of VideoPlayer)(Function(v) F(v, "btnOk").Enabled AndAlso Not F(v, "wrkInfoScan").IsBusy, Sub(v) Click(v, "btnOk"))
         u.Run(Sub() d2v.ShowDialog())
         Assert.Equal("|True", d2v.er & "|" & d2v.Accept)
-        Assert.Matches("dvd_T01 T01 .*\.ac3$", d2v.audio)
+        Assert.Matches("dvd_T02 T01 .*\.ac3$", d2v.audio)
     End Sub
 
     ' A new job's Preview window for a 2 s 320x240 clip at 25 fps with mono 44.1 kHz sound.
