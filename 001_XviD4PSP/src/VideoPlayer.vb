@@ -66,7 +66,8 @@ Public Class VideoPlayer
     Public er As String = "" 'Возвращает ошибку при использовании ф-и GetInfoFromAVS
     ''' <summary>
     ''' Also marks a running background job. It is set when a job starts and cleared by
-    ''' CancelAction, and the completion handlers keep the job's result only while it is True.
+    ''' CancelAction or when the job ends, and the completion handlers keep the job's result only
+    ''' while it is True.
     ''' </summary>
     Public Accept As Boolean = False  'Возвращает True - если файлы были загружены
     Private Lang As New Language()
@@ -636,7 +637,6 @@ Public Class VideoPlayer
         TrackBar1.Maximum = VideoPlayer1.m_objMediaPosition.Duration
         EndPos = Seconds
         SetProgressBarMaximum(Seconds)
-        Accept = True
         DisableButtons()
         btnExit.Text = Lang.StopMenu
         wrkInfoScan.RunWorkerAsync()
@@ -1271,6 +1271,7 @@ Public Class VideoPlayer
             DVD.ClearIndex(DVD.GetIndex(FilePath, DVDName))
             index = ""
         Else
+            Accept = False
             ' This local Integer hides the index field, so the field is written as Me.index below.
             Dim index As Integer = 1
             If Not cbxTitles.Text = "" Then index = cbxTitles.Text.Remove(2)

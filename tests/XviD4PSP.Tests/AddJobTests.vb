@@ -182,9 +182,10 @@ Public Class AddJobTests
         Dim main As MainForm = StartWith(vob)
         Dim found As String = "", audio As String = "", preview As String = ""
         Dim u As New User
+        ' Loaded after indexing, the window is not yet accepted: closing it adds no job.
         u.When(Of Indexing)(Function(i) True, Sub(i) i.AcceptButton.PerformClick())
         u.When(Of VideoPlayer)(Function(v) F(v, "btnOk").Enabled AndAlso Not F(v, "wrkInfoScan").IsBusy, Sub(v)
-            found = F(v, "cbxTitles").Text & "|" & String.Join("|", {"cbxTitles", "cbxTracks"}.SelectMany(Function(c) CType(F(v, c), ComboBox).Items.Cast(Of String))) & "|" & v.Seconds & "|" & v.FilesList(0).Replace("\", "/")
+            found = F(v, "cbxTitles").Text & "|" & String.Join("|", {"cbxTitles", "cbxTracks"}.SelectMany(Function(c) CType(F(v, c), ComboBox).Items.Cast(Of String))) & "|" & v.Seconds & "|" & v.FilesList(0).Replace("\", "/") & "|" & v.Accept
             Pick(v, "cbxTracks", 1)
         End Sub)
         u.When(Of VideoPlayer)(Function(v) F(v, "btnOk").Enabled AndAlso Not F(v, "wrkInfoScan").IsBusy, Sub(v)
@@ -197,7 +198,7 @@ Public Class AddJobTests
         End Sub)
         u.Run(AddressOf main.Show)
 
-        Assert.Equal("02. 00:00:02.000 0Mb|01. 00:00:01.000 0Mb|02. 00:00:02.000 0Mb|01. Unknown AC3 1ch|02. Unknown AC3 1ch|2|" & vob, found)
+        Assert.Equal("02. 00:00:02.000 0Mb|01. 00:00:01.000 0Mb|02. 00:00:02.000 0Mb|01. Unknown AC3 1ch|02. Unknown AC3 1ch|2|" & vob & "|False", found)
         Assert.Matches("^2 .*/VIDEO_TS\\dvd\.index/dvd_T02 T02 .*\.ac3$", audio)
         Assert.Equal("MPEG2Source " & audio, preview)
         Dim row As JobListDataSet.JobListRow = CurrentRow(main)
