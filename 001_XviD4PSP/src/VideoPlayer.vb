@@ -988,6 +988,8 @@ Public Class VideoPlayer
             ' VideoPlayer_Resize recomputes them.
             WDif = VideoPlayer1.Size.Width / Calc.GetW(InputResolution, "x")
             HDif = VideoPlayer1.Size.Height / Calc.GetH(InputResolution, "x")
+            ' A rescan (track or title switch) starts again from the plain frame ratio.
+            InputAspect = Calc.GetW(InputResolution, "x") / Calc.GetH(InputResolution, "x")
             FixInputAspect()
             SetAspect() 'Выставляем текущий аспект окна
             CorrectWindowsAspect() 'Подгоняем размер окна

@@ -173,9 +173,9 @@ Public Class AddJobTests
     End Sub
 
     Public Shared Sub AddDvdTitle()
-        ' Title 1 is 1 s with one track; title 2, the one opened, is 2 s with two.
+        ' Title 1 is 1 s with one track; title 2, the one opened, is 2 s of 16:9 with two.
         Dim vob As String = Make("dvd/VIDEO_TS/VTS_02_1.VOB", "ffmpeg -v error -f lavfi -i testsrc=d=1:s=320x240:r=25 -f lavfi -i sine=d=1 -target pal-dvd t1.mpg && " & _
-            "ffmpeg -v error -f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2:f=440 -f lavfi -i sine=d=2:f=880 -map 0 -map 1 -map 2 -target pal-dvd t2.mpg && " & _
+            "ffmpeg -v error -f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2:f=440 -f lavfi -i sine=d=2:f=880 -map 0 -map 1 -map 2 -target pal-dvd -aspect 16:9 t2.mpg && " & _
             "export VIDEO_FORMAT=PAL && dvdauthor -o dvd -t t1.mpg 2>/dev/null && dvdauthor -o dvd -t t2.mpg 2>/dev/null && dvdauthor -o dvd -T 2>/dev/null")
         ' The decoder kept from the last job would stand before MPEG2Source.
         Settings.SetString("Decoder", "")
@@ -190,6 +190,7 @@ Public Class AddJobTests
         End Sub)
         u.When(Of VideoPlayer)(Function(v) F(v, "btnOk").Enabled AndAlso Not F(v, "wrkInfoScan").IsBusy, Sub(v)
             audio = v.AudioTrack & " " & v.audio
+            found &= "|" & F(v, "cbxAspect").Text
             Click(v, "btnOk")
         End Sub)
         u.When(Of Preview)(Function(p) F(p, "btnOk").Enabled, Sub(p)
@@ -198,7 +199,7 @@ Public Class AddJobTests
         End Sub)
         u.Run(AddressOf main.Show)
 
-        Assert.Equal("02. 00:00:02.000 0Mb|01. 00:00:01.000 0Mb|02. 00:00:02.000 0Mb|01. Unknown AC3 1ch|02. Unknown AC3 1ch|2|" & vob & "|False", found)
+        Assert.Equal("02. 00:00:02.000 0Mb|01. 00:00:01.000 0Mb|02. 00:00:02.000 0Mb|01. Unknown AC3 1ch|02. Unknown AC3 1ch|2|" & vob & "|False|1.778", found)
         Assert.Matches("^2 .*/VIDEO_TS\\dvd\.index/dvd_T02 T02 .*\.ac3$", audio)
         Assert.Equal("MPEG2Source " & audio, preview)
         Dim row As JobListDataSet.JobListRow = CurrentRow(main)
