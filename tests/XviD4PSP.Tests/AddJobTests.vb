@@ -97,9 +97,9 @@ Public Class AddJobTests
     End Class
 
     ''' <summary>The program started with files on its command line, as a user starts it.</summary>
-    Private Shared Function StartWith(ByVal file As String) As MainForm
+    Private Shared Function StartWith(ByVal ParamArray files() As String) As MainForm
         Dim app As Object = GetType(MainForm).Assembly.GetType("XviD4PSP.My.MyProject").GetProperty("Application", Any).GetValue(Nothing, Nothing)
-        app.GetType().GetProperty("InternalCommandLine", Any).SetValue(app, New ObjectModel.ReadOnlyCollection(Of String)({file}), Nothing)
+        app.GetType().GetProperty("InternalCommandLine", Any).SetValue(app, New ObjectModel.ReadOnlyCollection(Of String)(files), Nothing)
         Return New MainForm
     End Function
 
@@ -295,7 +295,7 @@ Public Class AddJobTests
         Dim mp4 As String = Make("MAQ12345.mp4", "ffmpeg -v error -filter_complex ""color=c=red:s=320x240:r=25:d=1[a];color=c=blue:s=320x240:r=25:d=1[b];[a][b]concat"" MAQ12345.mp4 && cp MAQ12345.mp4 b.pmp")
         Dim pmp As String = Path.Combine(Path.GetDirectoryName(mp4), "b.pmp")
         Dim u As New User
-        For Each file As String In {mp4, pmp}
+        For i As Integer = 1 To 2
             ' Frame 38 (1.52 s) from the start.
             u.When(Of THMCreator)(Function(x) F(x, "VideoPlayer1").m_objMediaPosition IsNot Nothing, Sub(x)
                 Click(x, "btnStop")
@@ -303,8 +303,18 @@ Public Class AddJobTests
                 Click(x, "btnOk")
             End Sub)
         Next
-        Dim main As New MainForm
+        Dim main As MainForm = StartWith()
+        main.Show()
         u.Run(Sub() GetType(MainForm).GetMethod("CreateTHMaction", Any).Invoke(main, {New String() {mp4, pmp}}))
+
+        ' The output folder's Play opens the picked file in a PreviewPlayer, playing.
+        Dim output As ExplorerControls.Browser = F(main, "brOutput")
+        output.SelectFolder(Path.GetDirectoryName(mp4))
+        output.Controls.OfType(Of ListView).First().Items.Cast(Of ListViewItem).First(Function(i) i.Text = "MAQ12345.mp4").Selected = True
+        GetType(MainForm).GetMethod("PlayFromExplorerOut", Any).Invoke(main, Nothing)
+        Dim player As PreviewPlayer = User.Shown(Of PreviewPlayer)()
+        Assert.Equal(mp4 & " Running", F(player, "FilePath") & " " & F(player, "VideoPlayer1").status)
+        player.Close()
         main.Dispose()
 
         For Each thumb As KeyValuePair(Of String, Size) In {New KeyValuePair(Of String, Size)(Path.ChangeExtension(mp4, "THM"), New Size(160, 120)), _
