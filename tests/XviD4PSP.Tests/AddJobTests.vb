@@ -309,7 +309,9 @@ Public Class AddJobTests
 
         ' The output folder's Play opens the picked file in a PreviewPlayer, playing.
         Dim output As ExplorerControls.Browser = F(main, "brOutput")
+        Dim kept As String = Settings.GetString("SavePath")
         output.SelectFolder(Path.GetDirectoryName(mp4))
+        Settings.SetString("SavePath", kept)
         output.Controls.OfType(Of ListView).First().Items.Cast(Of ListViewItem).First(Function(i) i.Text = "MAQ12345.mp4").Selected = True
         GetType(MainForm).GetMethod("PlayFromExplorerOut", Any).Invoke(main, Nothing)
         Dim player As PreviewPlayer = User.Shown(Of PreviewPlayer)()
