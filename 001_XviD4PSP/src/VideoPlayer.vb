@@ -66,7 +66,8 @@ Public Class VideoPlayer
     Public er As String = "" 'Возвращает ошибку при использовании ф-и GetInfoFromAVS
     ''' <summary>
     ''' Also marks a running background job. It is set when a job starts and cleared by
-    ''' CancelAction, and the completion handlers keep the job's result only while it is True.
+    ''' CancelAction or when the job ends, and the completion handlers keep the job's result only
+    ''' while it is True.
     ''' </summary>
     Public Accept As Boolean = False  'Возвращает True - если файлы были загружены
     Private Lang As New Language()
@@ -86,7 +87,7 @@ Public Class VideoPlayer
             Dim ext As String = Calc.GetExtension(FilePath)
             If ext = "D2V" Then 'Если d2v файл, то проверяем возможность распознавания дорожек (если вообще возможно)
                 audio = DVD.GetIndexAudio(FilePath, 1) 'Для двд достаем дорожку из индекса
-                If audio = "" Then audio = DVD.GetRealTrack(index) 'Если же не двд - смотрим в описании - если аудио не указано - аудио дорожки нет
+                If audio = "" Then audio = DVD.GetRealTrack(FilePath) 'Если же не двд - смотрим в описании - если аудио не указано - аудио дорожки нет
                 If Not System.IO.File.Exists(audio) Then 'Если файла дорожки нет - дальше не идем
                     Exit Sub 'Выходим чтобы не запускать LoadActionLevel2()
                 End If
@@ -169,9 +170,9 @@ Public Class VideoPlayer
                     Dim ifo As New VStrip()
                     ifo.Open(ifoname)
                     sr = Format(i, "00") + ". " & ifo.GetTimeLineString()
-                    ' Only title 1 fills the source fields and the audio list; later titles only
-                    ' add their own entry with duration and size.
-                    If i = 1 Then
+                    ' Only the opened title fills the source fields and the audio list; the others
+                    ' only add their own entry with duration and size.
+                    If i = DVD.GetTitleNum(FilePath) Then
                         Seconds = ifo.GetSeconds
                         Time = ifo.GetTimeString
                         InputFrames = ifo.GetFrames
@@ -636,7 +637,6 @@ Public Class VideoPlayer
         TrackBar1.Maximum = VideoPlayer1.m_objMediaPosition.Duration
         EndPos = Seconds
         SetProgressBarMaximum(Seconds)
-        Accept = True
         DisableButtons()
         btnExit.Text = Lang.StopMenu
         wrkInfoScan.RunWorkerAsync()
@@ -988,6 +988,8 @@ Public Class VideoPlayer
             ' VideoPlayer_Resize recomputes them.
             WDif = VideoPlayer1.Size.Width / Calc.GetW(InputResolution, "x")
             HDif = VideoPlayer1.Size.Height / Calc.GetH(InputResolution, "x")
+            ' A rescan (track or title switch) starts again from the plain frame ratio.
+            InputAspect = Calc.GetW(InputResolution, "x") / Calc.GetH(InputResolution, "x")
             FixInputAspect()
             SetAspect() 'Выставляем текущий аспект окна
             CorrectWindowsAspect() 'Подгоняем размер окна
@@ -1271,6 +1273,7 @@ Public Class VideoPlayer
             DVD.ClearIndex(DVD.GetIndex(FilePath, DVDName))
             index = ""
         Else
+            Accept = False
             ' This local Integer hides the index field, so the field is written as Me.index below.
             Dim index As Integer = 1
             If Not cbxTitles.Text = "" Then index = cbxTitles.Text.Remove(2)
@@ -1333,7 +1336,7 @@ Public Class VideoPlayer
     ''' </summary>
     Public Sub SetProgressBarValue(ByVal [text] As String)
         'Проверяем требуется ли вызов из другого потока
-        If TrackBar1.InvokeRequired Then
+        If Me.InvokeRequired Then
             'Создаем делегат
             Dim d As New SetTextCallback(AddressOf SetProgressBarValue)
             'С помощью Invoke вызываем себя
@@ -1344,7 +1347,7 @@ Public Class VideoPlayer
     End Sub
     Public Sub SetProgressBarMaximum(ByVal [text] As String)
         'Проверяем требуется ли вызов из другого потока
-        If TrackBar1.InvokeRequired Then
+        If Me.InvokeRequired Then
             'Создаем делегат
             Dim d As New SetTextCallback(AddressOf SetProgressBarMaximum)
             'С помощью Invoke вызываем себя

@@ -168,14 +168,18 @@ Namespace Global.DSVideoPlayer
                 BeginInvoke(New Action(Of Bitmap)(AddressOf SetFrame), bmp)
                 Return
             End If
-            If frame IsNot Nothing Then frame.Dispose()
-            frame = bmp
+            SyncLock lock ' before the handle exists this runs on the extracting thread, while a paint may run
+                If frame IsNot Nothing Then frame.Dispose()
+                frame = bmp
+            End SyncLock
             Invalidate()
         End Sub
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             e.Graphics.Clear(Color.Black)
-            If frame IsNot Nothing Then e.Graphics.DrawImage(frame, ClientRectangle)
+            SyncLock lock
+                If frame IsNot Nothing Then e.Graphics.DrawImage(frame, ClientRectangle)
+            End SyncLock
         End Sub
 
         ''' <summary>Runs a program and returns what it wrote; a failure raises its message.</summary>
