@@ -15,10 +15,12 @@ Partial Public Class MainForm
     Private Function GetSaveName()
         ' Picks where the encoded video goes. Some codec and container pairs write straight to
         ' FileOut, others to a temporary stream in TempPath.
+        ' x264 in AVI always writes video.264 (MakeX264), wrapped and muxed with any audio.
+        If Job.OutputVCodec = "x264" And Job.OutputFormat = "AVI" Then Return Settings.GetString("TempPath") & "\video.264"
         Select Case Job.OutputACodec
-            Case "PCM", "MP2"
+            Case "PCM"
                 Return Job.FileOut
-            Case "AC3"
+            Case "AC3", "MP2"
                 Select Case Job.OutputFormat
                     Case "AVI"
                         Return Settings.GetString("TempPath") & "\video.avi"
@@ -203,7 +205,11 @@ Partial Public Class MainForm
 
     'Creating audio
     Private Sub MakeSound(ByVal InputAudio As String, ByVal AVSfile As String)
-        If Job.OutputACodec = "PCM" Then Exit Sub
+        ' PCM is written by mencoder with the video; beside x264 it is taken from the script as a WAV.
+        If Job.OutputACodec = "PCM" Then
+            If Job.OutputVCodec = "x264" Then ExtractSoundFromAVS(AVSfile, Settings.GetString("TempPath") & "\audio.wav")
+            Exit Sub
+        End If
         ' COPY with Job.audio already set means the sound was extracted before, so there is
         ' nothing to do.
         If Job.OutputACodec = "COPY" And Job.audio <> "" Then Exit Sub

@@ -49,8 +49,8 @@ Partial Public Class MainForm
         AVCProcess.Dispose()
     End Sub
     Private Sub MakeMuxedAVI()
-        ' For PCM, this method neither muxes nor moves a file.
-        If Job.OutputACodec = "PCM" Then
+        ' For PCM beside a mencoder codec, this method neither muxes nor moves a file.
+        If Job.OutputACodec = "PCM" And Job.OutputVCodec <> "x264" Then
         Else
             If Job.OutputACodec.Contains("MP3") Then avimux.InFileA = Settings.GetString("TempPath") & "\audio.mp3"
             If Job.OutputACodec.Contains("AAC") Then avimux.InFileA = Settings.GetString("TempPath") & "\audio.aac"
@@ -59,6 +59,7 @@ Partial Public Class MainForm
             If Job.OutputACodec = "AC3" Then avimux.InFileA = Settings.GetString("TempPath") & "\audio.ac3"
             ' COPY takes the job's own audio path instead of a file in TempPath.
             If Job.OutputACodec = "COPY" Then avimux.InFileA = Job.audio
+            If Job.OutputACodec = "NO" Then avimux.InFileA = ""
             avimux.InFileV = Settings.GetString("TempPath") & "\video.avi"
             avimux.OutFile = Settings.GetString("TempPath") & "\muxed.avi"
             avimux.CreateScript()

@@ -29,6 +29,7 @@ Partial Public Class Preview
             Case "FLV"
                 If cbxACodec.Text = "MP3 ABR" Then audio_opts = " -oac mp3lame -lameopts vbr=3:q=0:br=" + cbxABitrate.Text
                 If cbxACodec.Text = "MP3 CBR" Then audio_opts = " -oac mp3lame -lameopts vbr=0:q=0:br=" + cbxABitrate.Text
+                If cbxACodec.Text = "COPY" Then audio_opts = " -oac copy"
         End Select
         '
         passmode = cbxCodecPreset2.Text.Remove(6)
