@@ -4,7 +4,7 @@
 It resolves an .avs script to the media that its source calls open and gives them as ffmpeg input
 arguments; the script's filters are not applied. Every stand-in that is handed an .avs uses this file:
 the programs under apps/ import it, the .NET stand-ins run it as
-    python3 avs_source.py SCRIPT.avs      -> prints {"video": [...], "audio": [...], "files": [...]} as JSON
+    python3 avs_source.py SCRIPT.avs      -> prints {"video": [...], "audio": [...], "files": [...], "vf": "..."} as JSON
 A script that opens nothing readable raises an error, as AviSynth would.
 """
 import json, os, re, sys, tempfile
@@ -13,6 +13,7 @@ VIDEO_CALLS = ("directshowsource", "avisource", "avifilesource", "opendmlsource"
                "mpeg2source", "ffvideosource", "directshowsource2")
 AUDIO_CALLS = ("nicac3source", "nicdtssource", "nicmpasource", "wavsource", "ffaudiosource")
 BLANK_CALLS = ("blackness", "blankclip")
+RESIZE = re.compile(r"Resize\s*\(\s*(\d+)\s*,\s*(\d+)")
 CALL = re.compile(r'\b([A-Za-z_][A-Za-z0-9_]*)\s*\(\s*"([^"]*)"([^)]*)\)')
 
 
@@ -77,7 +78,11 @@ def resolve(script, depth=0):
     else:
         vargs = input_args(video) if video else None
     aargs = input_args(audio) if audio else (vargs if video else None)
-    return {"video": vargs, "audio": aargs, "files": video + audio}
+    # The frame size of the script's last resize (Weave doubles the fields' height) and its last ChangeFPS, as an
+    # ffmpeg filter, for formats that take only their own sizes and rates (DV).
+    vf = ["scale=%s:%d" % (w, int(h) * (2 if re.search(r"\bWeave\s*\(", text) else 1)) for w, h in RESIZE.findall(text)][-1:]
+    vf += ["fps=" + f for f in re.findall(r"ChangeFPS\s*\(\s*([\d.]+)", text)][-1:]
+    return {"video": vargs, "audio": aargs, "files": video + audio, "vf": ",".join(vf) or None}
 
 
 def media_input(path):
