@@ -69,6 +69,7 @@ Public Class QueueFormatTests
         Application.DoEvents()
         Dim log As String = M(main, "rtbxLog").Text
         main.Close()
+        Application.DoEvents()
         Settings.SetString("TempPath", old(0))
         Settings.SetString("SavePath", old(1))
         Dim out As String = Directory.GetFiles(dir, "clip.*").FirstOrDefault()
