@@ -13,6 +13,7 @@ VIDEO_CALLS = ("directshowsource", "avisource", "avifilesource", "opendmlsource"
                "mpeg2source", "ffvideosource", "directshowsource2")
 AUDIO_CALLS = ("nicac3source", "nicdtssource", "nicmpasource", "wavsource", "ffaudiosource")
 BLANK_CALLS = ("blackness", "blankclip")
+AUDIO_FILES = (".ac3", ".dts", ".mp3", ".mp2", ".mpa", ".wav", ".m4a", ".aac")  # opened by a video call, still sound only
 RESIZE = re.compile(r"Resize\s*\(\s*(\d+)\s*,\s*(\d+)")
 CALL = re.compile(r'\b([A-Za-z_][A-Za-z0-9_]*)\s*\(\s*"([^"]*)"([^)]*)\)')
 
@@ -58,7 +59,7 @@ def resolve(script, depth=0):
         if low == "mpeg2source" or path.lower().endswith(".d2v"):
             video += d2v_files(path)
         elif low in VIDEO_CALLS:
-            if "video=false" in rest.replace(" ", "").lower():
+            if "video=false" in rest.replace(" ", "").lower() or os.path.splitext(path)[1].lower() in AUDIO_FILES:
                 audio.append(path)
             else:
                 video.append(path)
