@@ -11,7 +11,7 @@ Partial Public Class Preview
         Dim mp2PAR, vparams, std_res As String
         Dim mp4opts As Integer
         Dim passmode As String
-        ' Audio defaults to no sound. Only AVI with PCM, or FLV with an MP3 mode, replaces it
+        ' Audio defaults to no sound. Only AVI with PCM, or FLV with an MP3 mode or COPY, replaces it
         ' here. The MPEG2 branch sets it again.
         Dim audio_opts As String = " -nosound"
         Dim sysinfo As SysInfo
