@@ -11,7 +11,7 @@ Partial Public Class Preview
         Dim mp2PAR, vparams, std_res As String
         Dim mp4opts As Integer
         Dim passmode As String
-        ' Audio defaults to no sound. Only AVI with PCM, or FLV with an MP3 mode, replaces it
+        ' Audio defaults to no sound. Only AVI with PCM, or FLV with an MP3 mode or COPY, replaces it
         ' here. The MPEG2 branch sets it again.
         Dim audio_opts As String = " -nosound"
         Dim sysinfo As SysInfo
@@ -29,6 +29,7 @@ Partial Public Class Preview
             Case "FLV"
                 If cbxACodec.Text = "MP3 ABR" Then audio_opts = " -oac mp3lame -lameopts vbr=3:q=0:br=" + cbxABitrate.Text
                 If cbxACodec.Text = "MP3 CBR" Then audio_opts = " -oac mp3lame -lameopts vbr=0:q=0:br=" + cbxABitrate.Text
+                If cbxACodec.Text = "COPY" Then audio_opts = " -oac copy"
         End Select
         '
         passmode = cbxCodecPreset2.Text.Remove(6)
