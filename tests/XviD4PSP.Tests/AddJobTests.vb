@@ -1,5 +1,4 @@
 Imports System.Drawing
-Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
@@ -8,33 +7,17 @@ Imports System.Windows.Forms
 ''' in the program's folder (InApp) and needs an X display.
 ''' </summary>
 Public Class AddJobTests
-    Private Const Any As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
-
-    ' The forms' controls are Friend and their helpers Private, so the tests reach them by name.
-    Private Shared Function F(ByVal o As Object, ByVal name As String) As Object
-        Dim p As PropertyInfo = o.GetType().GetProperty(name, Any)
-        Return If(p IsNot Nothing, p.GetValue(o, Nothing), o.GetType().GetField(name, Any).GetValue(o))
-    End Function
-
     Private Shared Sub Click(ByVal o As Object, ByVal button As String, Optional ByVal times As Integer = 1)
         For i As Integer = 1 To times
-            F(o, button).PerformClick()
+            M(o, button).PerformClick()
         Next
     End Sub
 
     ' A user's pick: the handlers react only to a focused box.
     Private Shared Sub Pick(ByVal o As Object, ByVal box As String, ByVal index As Integer)
-        F(o, box).Focus()
-        F(o, box).SelectedIndex = index
+        M(o, box).Focus()
+        M(o, box).SelectedIndex = index
     End Sub
-
-    ' Runs a shell command in a new folder and gives the path of name there.
-    Private Shared Function Make(ByVal name As String, ByVal command As String) As String
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "x4p_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
-        Process.Start(New ProcessStartInfo("sh", "-c '" & command & "'") With {.UseShellExecute = False, .WorkingDirectory = dir}).WaitForExit()
-        Return Path.Combine(dir, name)
-    End Function
 
     ''' <summary>A user at the screen: each step waits until its window is shown and ready, then acts.</summary>
     Private Class User
@@ -96,15 +79,8 @@ Public Class AddJobTests
         End Sub
     End Class
 
-    ''' <summary>The program started with files on its command line, as a user starts it.</summary>
-    Private Shared Function StartWith(ByVal ParamArray files() As String) As MainForm
-        Dim app As Object = GetType(MainForm).Assembly.GetType("XviD4PSP.My.MyProject").GetProperty("Application", Any).GetValue(Nothing, Nothing)
-        app.GetType().GetProperty("InternalCommandLine", Any).SetValue(app, New ObjectModel.ReadOnlyCollection(Of String)(files), Nothing)
-        Return New MainForm
-    End Function
-
     Private Shared Function CurrentRow(ByVal main As MainForm) As JobListDataSet.JobListRow
-        Return CType(CType(F(main, "JobListBindingSource"), BindingSource).Current, DataRowView).Row
+        Return CType(CType(M(main, "JobListBindingSource"), BindingSource).Current, DataRowView).Row
     End Function
 
     <Fact>
@@ -121,13 +97,13 @@ Public Class AddJobTests
         Dim main As MainForm = StartWith(clip)
         Dim found As String = "", cropped As String = "", trim As String = "", audio As String = "", preview As String = "", bitrates As String = ""
         Dim u As New User
-        u.When(Of VideoPlayer)(Function(v) F(v, "btnOk").Enabled, Sub(v)
-            found = Math.Round(v.Seconds, 1) & " " & v.InputFrameRate & " " & v.InputResolution & " " & String.Join("|", CType(F(v, "cbxTracks"), ComboBox).Items.Cast(Of String))
+        u.When(Of VideoPlayer)(Function(v) M(v, "btnOk").Enabled, Sub(v)
+            found = Math.Round(v.Seconds, 1) & " " & v.InputFrameRate & " " & v.InputResolution & " " & String.Join("|", CType(M(v, "cbxTracks"), ComboBox).Items.Cast(Of String))
             Click(v, "btnAutocrop")
         End Sub)
-        u.When(Of VideoPlayer)(Function(v) F(v, "btnOk").Enabled, Sub(v)
-            cropped = String.Join("x", {"L", "R", "T", "B"}.Select(Function(n) F(v, "numCrop" & n).Value))
-            F(v, "numCropT").Value = 30
+        u.When(Of VideoPlayer)(Function(v) M(v, "btnOk").Enabled, Sub(v)
+            cropped = String.Join("x", {"L", "R", "T", "B"}.Select(Function(n) M(v, "numCrop" & n).Value))
+            M(v, "numCropT").Value = 30
             ' From the start, 25 frames forward is 1 s, 12 more end the part at 1.48 s.
             Click(v, "btnStop")
             Click(v, "btnRight", 25)
@@ -137,20 +113,20 @@ Public Class AddJobTests
             trim = v.Trim
             Pick(v, "cbxTracks", 1)
         End Sub)
-        u.When(Of VideoPlayer)(Function(v) F(v, "btnOk").Enabled AndAlso Not F(v, "wrkInfoScan").IsBusy, Sub(v)
+        u.When(Of VideoPlayer)(Function(v) M(v, "btnOk").Enabled AndAlso Not M(v, "wrkInfoScan").IsBusy, Sub(v)
             audio = v.audio
-            Pick(v, "cbxAspect", CType(F(v, "cbxAspect"), ComboBox).Items.IndexOf("1.765 (16:9)"))
+            Pick(v, "cbxAspect", CType(M(v, "cbxAspect"), ComboBox).Items.IndexOf("1.765 (16:9)"))
             Click(v, "btnOk")
         End Sub)
-        u.When(Of Preview)(Function(p) F(p, "btnOk").Enabled, Sub(p)
-            preview = p.pv.Crop & " " & p.pv.Trim & " " & p.pv.AudioTrack & " " & p.pv.InputAspect & " " & F(p, "tbxAudioPath").Text
+        u.When(Of Preview)(Function(p) M(p, "btnOk").Enabled, Sub(p)
+            preview = p.pv.Crop & " " & p.pv.Trim & " " & p.pv.AudioTrack & " " & p.pv.InputAspect & " " & M(p, "tbxAudioPath").Text
             Click(p, "btnOk")
         End Sub)
         u.When(Of MainForm)(Function(m) True, Sub(m) Click(m, "mbtnEdit"))
-        u.When(Of Preview)(Function(p) F(p, "btnOk").Enabled, Sub(p)
-            bitrates = F(p, "cbxVBitrate").Text
-            Pick(p, "cbxVBitrate", F(p, "cbxVBitrate").SelectedIndex + 1)
-            bitrates &= ">" & F(p, "cbxVBitrate").Text
+        u.When(Of Preview)(Function(p) M(p, "btnOk").Enabled, Sub(p)
+            bitrates = M(p, "cbxVBitrate").Text
+            Pick(p, "cbxVBitrate", M(p, "cbxVBitrate").SelectedIndex + 1)
+            bitrates &= ">" & M(p, "cbxVBitrate").Text
             Click(p, "btnOk")
         End Sub)
         u.Run(AddressOf main.Show)
@@ -184,17 +160,17 @@ Public Class AddJobTests
         Dim u As New User
         ' Loaded after indexing, the window is not yet accepted: closing it adds no job.
         u.When(Of Indexing)(Function(i) True, Sub(i) i.AcceptButton.PerformClick())
-        u.When(Of VideoPlayer)(Function(v) F(v, "btnOk").Enabled AndAlso Not F(v, "wrkInfoScan").IsBusy, Sub(v)
-            found = F(v, "cbxTitles").Text & "|" & String.Join("|", {"cbxTitles", "cbxTracks"}.SelectMany(Function(c) CType(F(v, c), ComboBox).Items.Cast(Of String))) & "|" & v.Seconds & "|" & v.FilesList(0).Replace("\", "/") & "|" & v.Accept
+        u.When(Of VideoPlayer)(Function(v) M(v, "btnOk").Enabled AndAlso Not M(v, "wrkInfoScan").IsBusy, Sub(v)
+            found = M(v, "cbxTitles").Text & "|" & String.Join("|", {"cbxTitles", "cbxTracks"}.SelectMany(Function(c) CType(M(v, c), ComboBox).Items.Cast(Of String))) & "|" & v.Seconds & "|" & v.FilesList(0).Replace("\", "/") & "|" & v.Accept
             Pick(v, "cbxTracks", 1)
         End Sub)
-        u.When(Of VideoPlayer)(Function(v) F(v, "btnOk").Enabled AndAlso Not F(v, "wrkInfoScan").IsBusy, Sub(v)
+        u.When(Of VideoPlayer)(Function(v) M(v, "btnOk").Enabled AndAlso Not M(v, "wrkInfoScan").IsBusy, Sub(v)
             audio = v.AudioTrack & " " & v.audio
-            found &= "|" & F(v, "cbxAspect").Text
+            found &= "|" & M(v, "cbxAspect").Text
             Click(v, "btnOk")
         End Sub)
-        u.When(Of Preview)(Function(p) F(p, "btnOk").Enabled, Sub(p)
-            preview = F(p, "cbxVDecode").Text & " " & p.pv.AudioTrack & " " & F(p, "tbxAudioPath").Text
+        u.When(Of Preview)(Function(p) M(p, "btnOk").Enabled, Sub(p)
+            preview = M(p, "cbxVDecode").Text & " " & p.pv.AudioTrack & " " & M(p, "tbxAudioPath").Text
             Click(p, "btnOk")
         End Sub)
         u.Run(AddressOf main.Show)
@@ -210,7 +186,7 @@ Public Class AddJobTests
         ' The index itself opens with its first demuxed track.
         Dim d2v As New VideoPlayer With {.FilePath = row.index & ".d2v", .FilesList = New ArrayList From {row.index & ".d2v"}}
         u = New User
-        u.When(Of VideoPlayer)(Function(v) F(v, "btnOk").Enabled AndAlso Not F(v, "wrkInfoScan").IsBusy, Sub(v) Click(v, "btnOk"))
+        u.When(Of VideoPlayer)(Function(v) M(v, "btnOk").Enabled AndAlso Not M(v, "wrkInfoScan").IsBusy, Sub(v) Click(v, "btnOk"))
         u.Run(Sub() d2v.ShowDialog())
         Assert.Equal("|True", d2v.er & "|" & d2v.Accept)
         Assert.Matches("dvd_T02 T01 .*\.ac3$", d2v.audio)
@@ -240,20 +216,20 @@ Public Class AddJobTests
         Dim audio As String = "", player As String = ""
         Dim u As New User
         ' Edit AVS with normalizing on: the AC3 track is extracted, the gain measured, then the script opened.
-        u.When(Of Preview)(Function(x) F(x, "btnOk").Enabled, Sub(x)
+        u.When(Of Preview)(Function(x) M(x, "btnOk").Enabled, Sub(x)
             Pick(x, "cbxNormalize", 1)
-            F(x, "chbxNormPreview").Checked = False
+            M(x, "chbxNormPreview").Checked = False
             Click(x, "btnEditAVS")
         End Sub)
-        u.When(Of Preview)(Function(x) F(x, "btnOk").Enabled AndAlso File.Exists(log), Sub(x)
-            audio = F(x, "tbxAudioPath").Text
+        u.When(Of Preview)(Function(x) M(x, "btnOk").Enabled AndAlso File.Exists(log), Sub(x)
+            audio = M(x, "tbxAudioPath").Text
             Click(x, "btnPreview")
         End Sub)
         u.When(Of PreviewPlayer)(Function(x) True, Sub(x)
-            player = F(x, "FilePath") & " " & F(x, "VideoPlayer1").status
+            player = M(x, "FilePath") & " " & M(x, "VideoPlayer1").status
             x.Close()
         End Sub)
-        u.When(Of Preview)(Function(x) F(x, "btnOk").Enabled, Sub(x) Click(x, "btnCancel"))
+        u.When(Of Preview)(Function(x) M(x, "btnOk").Enabled, Sub(x) Click(x, "btnCancel"))
         u.Run(Sub() p.ShowDialog())
 
         Assert.False(p.Accept)
@@ -273,9 +249,9 @@ Public Class AddJobTests
         Dim mpg As String = Make("m.mpg", "ffmpeg -v error -f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2 -target pal-dvd m.mpg")
         p = NewPreview(mpg, "AC3")
         u = New User
-        u.When(Of Preview)(Function(x) F(x, "btnOk").Enabled, Sub(x) Click(x, "btnEditAVS"))
-        u.When(Of Preview)(Function(x) F(x, "btnOk").Enabled AndAlso File.ReadAllLines(log).Length = 2, Sub(x)
-            audio = F(x, "tbxAudioPath").Text
+        u.When(Of Preview)(Function(x) M(x, "btnOk").Enabled, Sub(x) Click(x, "btnEditAVS"))
+        u.When(Of Preview)(Function(x) M(x, "btnOk").Enabled AndAlso File.ReadAllLines(log).Length = 2, Sub(x)
+            audio = M(x, "tbxAudioPath").Text
             Click(x, "btnCancel")
         End Sub)
         u.Run(Sub() p.ShowDialog())
@@ -297,7 +273,7 @@ Public Class AddJobTests
         Dim u As New User
         For i As Integer = 1 To 2
             ' Frame 38 (1.52 s) from the start.
-            u.When(Of THMCreator)(Function(x) F(x, "VideoPlayer1").m_objMediaPosition IsNot Nothing, Sub(x)
+            u.When(Of THMCreator)(Function(x) M(x, "VideoPlayer1").m_objMediaPosition IsNot Nothing, Sub(x)
                 Click(x, "btnStop")
                 Click(x, "btnRight", 38)
                 Click(x, "btnOk")
@@ -305,17 +281,17 @@ Public Class AddJobTests
         Next
         Dim main As MainForm = StartWith()
         main.Show()
-        u.Run(Sub() GetType(MainForm).GetMethod("CreateTHMaction", Any).Invoke(main, {New String() {mp4, pmp}}))
+        u.Run(Sub() Invoke(main, "CreateTHMaction", CObj(New String() {mp4, pmp})))
 
         ' The output folder's Play opens the picked file in a PreviewPlayer, playing.
-        Dim output As ExplorerControls.Browser = F(main, "brOutput")
+        Dim output As ExplorerControls.Browser = M(main, "brOutput")
         Dim kept As String = Settings.GetString("SavePath")
         output.SelectFolder(Path.GetDirectoryName(mp4))
         Settings.SetString("SavePath", kept)
         output.Controls.OfType(Of ListView).First().Items.Cast(Of ListViewItem).First(Function(i) i.Text = "MAQ12345.mp4").Selected = True
-        GetType(MainForm).GetMethod("PlayFromExplorerOut", Any).Invoke(main, Nothing)
+        Invoke(main, "PlayFromExplorerOut")
         Dim player As PreviewPlayer = User.Shown(Of PreviewPlayer)()
-        Assert.Equal(mp4 & " Running", F(player, "FilePath") & " " & F(player, "VideoPlayer1").status)
+        Assert.Equal(mp4 & " Running", M(player, "FilePath") & " " & M(player, "VideoPlayer1").status)
         player.Close()
         main.Dispose()
 

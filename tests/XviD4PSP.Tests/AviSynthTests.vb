@@ -4,16 +4,9 @@ Imports XviD4PSP.BeHappy
 
 ''' <summary>The AviSynth stand-ins on scripts that open media made by ffmpeg.</summary>
 Public Class AviSynthTests
-    Private Shared ReadOnly Dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "x4p_" & Guid.NewGuid().ToString("N"))).FullName
+    Private Shared ReadOnly Dir As String = NewFolder()
     ' 320x240, 25 fps, 50 frames whose luma is 4 times their number; 2 s of mono 16-bit sound at 44100 Hz.
-    Private Shared ReadOnly Clip As String = Run("ffmpeg", "-v error -f lavfi -i color=s=320x240:r=25:d=2,geq=lum=N*4:cb=128:cr=128 -f lavfi -i sine=d=2 -c:v ffv1 -c:a flac", "clip.mkv")
-
-    Private Shared Function Run(ByVal exe As String, ByVal args As String, ByVal out As String) As String
-        Dim p As Process = Process.Start(New ProcessStartInfo(exe, args & " " & Path.Combine(Dir, out)) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim text As String = p.StandardOutput.ReadToEnd()
-        p.WaitForExit()
-        Return If(exe = "ffmpeg", Path.Combine(Dir, out), text.Trim())
-    End Function
+    Private Shared ReadOnly Clip As String = Make("clip.mkv", "ffmpeg -v error -f lavfi -i color=s=320x240:r=25:d=2,geq=lum=N*4:cb=128:cr=128 -f lavfi -i sine=d=2 -c:v ffv1 -c:a flac clip.mkv")
 
     Private Shared Function Script(ByVal text As String) As String
         Dim avs As String = Path.Combine(Dir, Guid.NewGuid().ToString("N") & ".avs")
@@ -50,8 +43,8 @@ Public Class AviSynthTests
             While avs.IsBusy
                 Threading.Thread.Sleep(100)
             End While
-            Dim info As String() = Run("ffprobe", "-v error -show_entries stream=codec_name:format=duration -of default=nw=1:nk=1", _
-                                        avs.outFilePath.Trim(""""c).Replace("\", "/")).Split(vbLf)
+            Dim info As String() = Sh("ffprobe", "-v error -show_entries stream=codec_name:format=duration -of default=nw=1:nk=1 " & _
+                                      avs.outFilePath.Replace("\", "/")).Trim().Split(vbLf)
             Assert.Equal(If(enc Is Nothing, "pcm_s16le", "mp3"), info(0).Trim())
             Assert.InRange(Val(info(1)), 1.9, 2.1)
         Next
@@ -70,7 +63,7 @@ Public Class AviSynthTests
 
     <Fact>
     Public Sub AutocropLogGivesTheBlackBorders()
-        Dim boxed As String = Run("ffmpeg", "-v error -f lavfi -i color=c=white:s=320x240:r=25:d=1,pad=400:300:40:32 -c:v ffv1", "boxed.mkv")
+        Dim boxed As String = Make("boxed.mkv", "ffmpeg -v error -f lavfi -i color=c=white:s=320x240:r=25:d=1,pad=400:300:40:32 -c:v ffv1 boxed.mkv")
         Dim temp As String = Settings.GetString("TempPath")
         Directory.CreateDirectory(temp)
         Call New Encode().GenAutocropAVS(boxed, "")

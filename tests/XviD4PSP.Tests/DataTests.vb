@@ -1,11 +1,5 @@
 ''' <summary>Settings, Calculate and DVD, as the program's own classes use them.</summary>
 Public Class DataTests
-    Private Shared Function NewFolder() As String
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "x4p_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
-        Return dir
-    End Function
-
     <Fact>
     Public Sub DvdFindsVobSetAndIndexNames()
         Dim dir As String = NewFolder()

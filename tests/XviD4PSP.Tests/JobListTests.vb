@@ -9,38 +9,38 @@ Imports System.Windows.Forms
 Public Class JobListTests
     Private Shared Function Restarted() As MainForm
         Dim f As New MainForm
-        MainFormTests.Run(f, "LoadData")
+        Invoke(f, "LoadData")
         Return f
     End Function
 
     Private Shared Function Find(ByVal f As MainForm, ByVal key As String) As JobListDataSet.JobListRow
-        Return CType(CType(MainFormTests.C(f, "JobListDataSet"), JobListDataSet).JobList.Rows.Find(key), JobListDataSet.JobListRow)
+        Return CType(CType(M(f, "JobListDataSet"), JobListDataSet).JobList.Rows.Find(key), JobListDataSet.JobListRow)
     End Function
 
     <Fact>
     Public Sub JobIsKeptAcrossRestartEditAndDelete()
         Dim f As New MainForm
-        Dim bs As BindingSource = MainFormTests.C(f, "JobListBindingSource")
+        Dim bs As BindingSource = M(f, "JobListBindingSource")
         Dim row As DataRow = CType(bs.AddNew(), DataRowView).Row
         Dim key As String = Guid.NewGuid().ToString()
         For Each c As DataColumn In row.Table.Columns
             row(c) = If(c.ColumnName = "Код", key, c.ColumnName & " value")
         Next
         bs.EndEdit()
-        Assert.Equal(1, MainFormTests.Run(f, "SaveData"))
+        Assert.Equal(1, Invoke(f, "SaveData"))
 
         f = Restarted()
         Dim back As JobListDataSet.JobListRow = Find(f, key)
         Assert.Equal(row.ItemArray, back.ItemArray)
         back.Status = "Encoding"
-        Assert.Equal(1, MainFormTests.Run(f, "SaveData"))
+        Assert.Equal(1, Invoke(f, "SaveData"))
 
         f = Restarted()
         Assert.Equal("Encoding", Find(f, key).Status)
-        bs = MainFormTests.C(f, "JobListBindingSource")
+        bs = M(f, "JobListBindingSource")
         bs.Position = bs.Find("Код", key)
-        MainFormTests.Run(f, "DeleteCurrent")
-        Assert.Equal(1, MainFormTests.Run(f, "SaveData"))
+        Invoke(f, "DeleteCurrent")
+        Assert.Equal(1, Invoke(f, "SaveData"))
         Assert.Null(Find(Restarted(), key))
     End Sub
 End Class

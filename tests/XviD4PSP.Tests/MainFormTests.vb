@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
@@ -7,20 +6,6 @@ Imports System.Windows.Forms
 ''' an X display. The window's members are Friend or Private, so the tests reach them by name.
 ''' </summary>
 Public Class MainFormTests
-    Friend Shared Function C(ByVal f As MainForm, ByVal name As String) As Object
-        Return GetType(MainForm).GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f, Nothing)
-    End Function
-
-    Friend Shared Function Run(ByVal f As MainForm, ByVal name As String, ByVal ParamArray args() As Object) As Object
-        Return GetType(MainForm).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, args)
-    End Function
-
-    Private Shared Function NewFolder() As String
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "x4p_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
-        Return dir
-    End Function
-
     ''' <summary>Runs the action while every other window the main one opens is closed; returns the
     ''' files the player got. (In InApp's child the command line holds the test's class and name,
     ''' which Load takes as files to add.)</summary>
@@ -41,7 +26,7 @@ Public Class MainFormTests
     ''' <summary>A window through its Load, as at a start.</summary>
     Private Shared Function Started() As MainForm
         Dim f As New MainForm
-        DialogsClosed(Sub() Run(f, "MainForm_Load", f, EventArgs.Empty))
+        DialogsClosed(Sub() Invoke(f, "MainForm_Load", f, EventArgs.Empty))
         Return f
     End Function
 
@@ -55,13 +40,13 @@ Public Class MainFormTests
         Assert.False(New Check().CheckAll())
         Settings.ResetAllSettings()
         Dim f As MainForm = Started()
-        C(f, "mnEnablePopup").PerformClick()
-        C(f, "AutoDetectInterlaceToolStripMenuItem").PerformClick()
-        C(f, "cbxLanguage").Text = "German"
+        M(f, "mnEnablePopup").PerformClick()
+        M(f, "AutoDetectInterlaceToolStripMenuItem").PerformClick()
+        M(f, "cbxLanguage").Text = "German"
         f = Started()
-        Assert.Equal("False|True|German", C(f, "mnEnablePopup").Checked & "|" & C(f, "AutoDetectInterlaceToolStripMenuItem").Checked & "|" & C(f, "cbxLanguage").Text)
-        Assert.Equal("Datei|Öffnen|Protokoll", C(f, "mnFile").Text & "|" & C(f, "btnAddFile").Text & "|" & C(f, "TabPage1").Text)
-        C(f, "mnResetAllSettings").PerformClick()
+        Assert.Equal("False|True|German", M(f, "mnEnablePopup").Checked & "|" & M(f, "AutoDetectInterlaceToolStripMenuItem").Checked & "|" & M(f, "cbxLanguage").Text)
+        Assert.Equal("Datei|Öffnen|Protokoll", M(f, "mnFile").Text & "|" & M(f, "btnAddFile").Text & "|" & M(f, "TabPage1").Text)
+        M(f, "mnResetAllSettings").PerformClick()
         Assert.Equal("True|English", Settings.GetString("EnablePopup") & "|" & Settings.GetString("Language"))
     End Sub
 
@@ -72,20 +57,17 @@ Public Class MainFormTests
 
     Public Shared Sub LogAndHelp()
         Dim f As New MainForm
-        C(f, "rtbxLog").Text = "line one"
+        M(f, "rtbxLog").Text = "line one"
         ' No job has run, so the log is saved under the default name.
         Dim saved As String = Path.Combine(Application.StartupPath, "logs", "Default.txt")
         If File.Exists(saved) Then File.Delete(saved)
-        C(f, "mnSave").PerformClick()
+        M(f, "mnSave").PerformClick()
         Assert.Equal("line one", File.ReadAllText(saved, Text.Encoding.Unicode).Trim())
         Dim data As String = NewFolder()
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", data)
-        C(f, "mnChangesEN").PerformClick()
+        M(f, "mnChangesEN").PerformClick()
         Dim log As String = Path.Combine(data, "XviD4PSP", "opener.log")
-        For i As Integer = 1 To 50
-            If File.Exists(log) Then Exit For
-            Threading.Thread.Sleep(100)
-        Next
+        WaitFor(Function() File.Exists(log), 5)
         ' The document's path arrives whole (Windows-style, as the program writes it).
         Dim doc As String = File.ReadAllText(log).Trim().Split(New Char() {" "c}, 3)(2)
         Assert.True(File.Exists(doc), doc)
@@ -102,14 +84,14 @@ Public Class MainFormTests
         Dim stick As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PSP_" & Guid.NewGuid().ToString("N"))
         FileIO.FileSystem.CopyDirectory(Path.Combine(stubs, "stubs", "PSP"), stick)
         Dim drive As String = NewFolder()
-        Assert.Equal(0, Sh("mount", "--bind """ & stick & """ """ & drive & """"))
+        Sh("mount", "--bind """ & stick & """ """ & drive & """")
         Try
             Dim out As String = NewFolder()
             For Each n As String In {"clip.mp4", "clip.srt", "MAQ12345.MP4", "film.pmp"}
                 File.WriteAllText(Path.Combine(out, n), n)
             Next
             Dim f As New MainForm
-            C(f, "brOutput").SelectFolder(out)
+            M(f, "brOutput").SelectFolder(out)
             Send(f, "CopyToPSP_Click", "clip.mp4", "MAQ12345.MP4")
             Send(f, "cmnMoveToPSP_Click", "film.pmp")
             For Each n As String In {"VIDEO/clip.mp4", "VIDEO/clip.srt", "MP_ROOT/100ANV01/MAQ12345.MP4", "PSP/VIDEO/film.pmp"}
@@ -125,24 +107,15 @@ Public Class MainFormTests
 
     ''' <summary>Selects the files in the output browser and runs the menu handler to its end.</summary>
     Private Shared Sub Send(ByVal f As MainForm, ByVal handler As String, ByVal ParamArray names() As String)
-        Dim lv As ListView = CType(C(f, "brOutput"), Control).Controls.OfType(Of ListView)().First()
+        Dim lv As ListView = CType(M(f, "brOutput"), Control).Controls.OfType(Of ListView)().First()
         ' The list keeps a selection only once it has its window.
         Dim created As IntPtr = lv.Handle
         For Each item As ListViewItem In lv.Items
             item.Selected = names.Contains(item.Text)
         Next
-        Run(f, handler, f, EventArgs.Empty)
-        Do While C(f, "wrkCopyMove").IsBusy
-            Application.DoEvents()
-        Loop
+        Invoke(f, handler, f, EventArgs.Empty)
+        WaitFor(Function() Not M(f, "wrkCopyMove").IsBusy, 120)
     End Sub
-
-    Private Shared Function Sh(ByVal exe As String, ByVal args As String) As Integer
-        Using p As Process = Process.Start(exe, args)
-            p.WaitForExit()
-            Return p.ExitCode
-        End Using
-    End Function
 
     <Fact>
     Public Sub DroppedVideoFilesReachThePlayer()
@@ -151,7 +124,7 @@ Public Class MainFormTests
         Sh("ffmpeg", "-v error -f lavfi -i testsrc=d=1:s=320x240:r=25 """ & clip & """")
         Dim f As New MainForm
         Dim files As New DataObject(DataFormats.FileDrop, New String() {Path.Combine(dir, "notes.txt"), clip})
-        Dim opened As List(Of String) = DialogsClosed(Sub() Run(f, "DataGridView1_DragDrop", f, New DragEventArgs(files, 0, 0, 0, DragDropEffects.All, DragDropEffects.All)))
+        Dim opened As List(Of String) = DialogsClosed(Sub() Invoke(f, "DataGridView1_DragDrop", f, New DragEventArgs(files, 0, 0, 0, DragDropEffects.All, DragDropEffects.All)))
         Assert.Equal(clip, opened.Distinct().Single())
     End Sub
 End Class

@@ -2,12 +2,6 @@ Imports System.Windows.Forms
 
 ''' <summary>The output/temp folder browser and the end-of-queue power action.</summary>
 Public Class MainPartsTests
-    Private Shared Function NewFolder() As String
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "x4p_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
-        Return dir
-    End Function
-
     <Fact>
     Public Sub BrowserListsFilteredFilesAndChangesFolder()
         Dim dir As String = NewFolder()
@@ -49,10 +43,7 @@ Public Class MainPartsTests
         Dim shutdown As New Shutdown
         shutdown.DoShutdown("Exit")
         shutdown.DoShutdown("Hibernate")
-        For i As Integer = 1 To 50
-            If File.Exists(log) AndAlso File.ReadAllText(log).Contains("Hibernate") Then Exit For
-            Threading.Thread.Sleep(100)
-        Next
+        WaitFor(Function() File.Exists(log) AndAlso File.ReadAllText(log).Contains("Hibernate"), 5)
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", old)
         Assert.EndsWith(" Hibernate", File.ReadAllLines(log).Single())
     End Sub

@@ -1,26 +1,11 @@
-Imports System.Diagnostics
-
 ''' <summary>MediaInfo, VStrip and the track extraction of Encode, on media made by ffmpeg and dvdauthor.</summary>
 Public Class MediaInfoTests
-    Private Shared Sub Run(ByVal Exe As String, ByVal Args As String, Optional ByVal Dir As String = "")
-        Dim p As Process = Process.Start(New ProcessStartInfo(Exe, Args) With {.UseShellExecute = False, .RedirectStandardError = True, .WorkingDirectory = Dir})
-        Dim err As String = p.StandardError.ReadToEnd()
-        p.WaitForExit()
-        Assert.True(p.ExitCode = 0, err)
-    End Sub
-
-    Private Shared Function NewFolder() As String
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "x4p_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
-        Return dir
-    End Function
-
     ''' <summary>An MKV with stereo AC3 English, mono Vorbis Russian and a French subtitle.</summary>
     Private Shared Function MakeMkv() As String
         Dim dir As String = NewFolder()
         File.WriteAllText(Path.Combine(dir, "s.srt"), "1" & vbLf & "00:00:00,000 --> 00:00:01,000" & vbLf & "hi" & vbLf)
         Dim mkv As String = Path.Combine(dir, "two.mkv")
-        Run("ffmpeg", "-v error -f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2 -i """ & dir & "/s.srt"" " & _
+        Sh("ffmpeg", "-v error -f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2 -i """ & dir & "/s.srt"" " & _
             "-map 0 -map 1 -map 1 -map 2 -c:v mpeg4 -c:a:0 ac3 -ac:a:0 2 -c:a:1 libvorbis -ac:a:1 1 " & _
             "-metadata:s:a:0 language=eng -metadata:s:a:1 language=rus -metadata:s:s:0 language=fre """ & mkv & """")
         Return mkv
@@ -56,10 +41,10 @@ Public Class MediaInfoTests
     <Fact>
     Public Sub VStripReadsTheTitleOfAnAuthoredDvd()
         Dim dir As String = NewFolder()
-        Run("ffmpeg", "-v error -f lavfi -i testsrc=d=3:s=320x240:r=25 -f lavfi -i sine=d=3 -map 0 -map 1 -map 1 " & _
+        Sh("ffmpeg", "-v error -f lavfi -i testsrc=d=3:s=320x240:r=25 -f lavfi -i sine=d=3 -map 0 -map 1 -map 1 " & _
             "-target pal-dvd -aspect 16:9 -ac:a:0 6 -c:a:1 mp2 -b:a:1 192k -ac:a:1 2 t.mpg", dir)
-        Run("dvdauthor", "-o dvd -t -a ac3+en,mp2+ru t.mpg", dir)
-        Run("env", "VIDEO_FORMAT=PAL dvdauthor -o dvd -T", dir)
+        Sh("dvdauthor", "-o dvd -t -a ac3+en,mp2+ru t.mpg", dir)
+        Sh("env", "VIDEO_FORMAT=PAL dvdauthor -o dvd -T", dir)
         Dim ifo As New VStrip()
         ifo.Open(Path.Combine(dir, "dvd", "VIDEO_TS", "VTS_01_0.IFO"))
         Assert.InRange(ifo.GetSeconds, 2.5, 3.5)

@@ -4,20 +4,7 @@ Imports System.Windows.Forms
 ''' <summary>The DSVideoPlayer stand-in as the player windows use it; needs an X display.</summary>
 Public Class PlayerTests
     Private Shared Function NewClip() As String
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "x4p_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
-        Dim clip As String = Path.Combine(dir, "clip.mp4")
-        Process.Start("ffmpeg", "-v error -f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2 -shortest """ & clip & """").WaitForExit()
-        Return clip
-    End Function
-
-    Private Shared Function WaitFor(ByVal done As Func(Of Boolean)) As Boolean
-        Dim until As Date = Now.AddSeconds(5)
-        Do Until done() OrElse Now > until
-            Application.DoEvents()
-            Threading.Thread.Sleep(50)
-        Loop
-        Return done()
+        Return Make("clip.mp4", "ffmpeg -v error -f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2 -shortest clip.mp4")
     End Function
 
     Private Shared Function ShowsPicture(ByVal p As Control) As Boolean
@@ -43,7 +30,7 @@ Public Class PlayerTests
             Assert.Equal("Stopped", p.status)
             p.setposition(1.0)
             Assert.Equal(1.0, p.m_objMediaPosition.CurrentPosition)
-            Assert.True(WaitFor(Function() ShowsPicture(p)))
+            Assert.True(WaitFor(Function() ShowsPicture(p), 5))
             p.play()
             Assert.Equal("Running", p.status)
             Threading.Thread.Sleep(500)
@@ -55,7 +42,7 @@ Public Class PlayerTests
             Assert.Equal("Paused", p.status)
             ' Playing on stops at the end, where the windows' timers look for Duration.
             p.play()
-            Assert.True(WaitFor(Function() p.status = "Paused"))
+            Assert.True(WaitFor(Function() p.status = "Paused", 5))
             Assert.Equal(p.m_objMediaPosition.Duration, p.m_objMediaPosition.CurrentPosition)
             p.stop()
             Assert.Equal("Stopped", p.status)

@@ -1,13 +1,7 @@
-Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>The Preview window as MainForm opens it for a new job; needs an X display.</summary>
 Public Class PreviewTests
-    ' The window's controls are Friend, so the tests reach them by name.
-    Private Shared Function C(ByVal p As Preview, ByVal name As String) As Object
-        Return GetType(Preview).GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(p, Nothing)
-    End Function
-
     ' A 320x240 4:3 clip with stereo AAC at 48 kHz, passed as MainForm passes the player's values.
     ' The format is the one kept from the last job; the other kept choices are cleared.
     Private Shared Function NewJob(ByVal format As String, ByVal seconds As Integer) As Preview
@@ -23,12 +17,6 @@ Public Class PreviewTests
         Return p
     End Function
 
-    ' A user's pick: the handlers react only to a focused box.
-    Private Shared Sub Pick(ByVal box As Object, ByVal value As Object)
-        box.Focus()
-        If TypeOf box Is NumericUpDown Then box.Value = value Else box.Text = value
-    End Sub
-
     Private Shared Function Items(ByVal box As Object) As String
         Return String.Join(",", CType(box.Items, ComboBox.ObjectCollection).Cast(Of Object).Select(Function(i) CStr(i)))
     End Function
@@ -36,18 +24,18 @@ Public Class PreviewTests
     <Fact>
     Public Sub NewJobGetsDefaultsOnFirstRunAndOkAcceptsIt()
         Dim p As Preview = NewJob("", 600)
-        Assert.Contains("MP4 PSP 3.03 OE", Items(C(p, "cbxFormat")))
-        Assert.Equal("PMP AVC", CStr(C(p, "cbxFormat").Text))
-        Assert.Equal("x264", CStr(C(p, "cbxCodec").Text))
-        Assert.Equal("2-pass Ultra", CStr(C(p, "cbxCodecPreset2").Text))
-        Assert.Equal("768", CStr(C(p, "cbxVBitrate").Text))
-        Assert.Equal("AAC LC|128|44100", C(p, "cbxACodec").Text & "|" & C(p, "cbxABitrate").Text & "|" & C(p, "cbxSampleRate").Text)
-        Assert.Equal("320x240", CStr(C(p, "cbxResolution").Text))
-        Assert.Equal("DirectShowSource|DirectShowSource", C(p, "cbxVDecode").Text & "|" & C(p, "cbxADecode").Text)
-        Assert.StartsWith("--pass 2 --stats .stats --bitrate 768 --sar 1:1", CStr(C(p, "tbxVideoCLI2").Text))
-        Assert.EndsWith("\clip.pmp", CStr(C(p, "tbxSavePath").Text))
-        C(p, "cbxCodecPreset2").Text = "1-pass Simple"
-        C(p, "btnOk").PerformClick()
+        Assert.Contains("MP4 PSP 3.03 OE", Items(M(p, "cbxFormat")))
+        Assert.Equal("PMP AVC", CStr(M(p, "cbxFormat").Text))
+        Assert.Equal("x264", CStr(M(p, "cbxCodec").Text))
+        Assert.Equal("2-pass Ultra", CStr(M(p, "cbxCodecPreset2").Text))
+        Assert.Equal("768", CStr(M(p, "cbxVBitrate").Text))
+        Assert.Equal("AAC LC|128|44100", M(p, "cbxACodec").Text & "|" & M(p, "cbxABitrate").Text & "|" & M(p, "cbxSampleRate").Text)
+        Assert.Equal("320x240", CStr(M(p, "cbxResolution").Text))
+        Assert.Equal("DirectShowSource|DirectShowSource", M(p, "cbxVDecode").Text & "|" & M(p, "cbxADecode").Text)
+        Assert.StartsWith("--pass 2 --stats .stats --bitrate 768 --sar 1:1", CStr(M(p, "tbxVideoCLI2").Text))
+        Assert.EndsWith("\clip.pmp", CStr(M(p, "tbxSavePath").Text))
+        M(p, "cbxCodecPreset2").Text = "1-pass Simple"
+        M(p, "btnOk").PerformClick()
         Assert.True(p.Accept)
         Assert.True(p.IsDisposed)
         ' The next job starts from this one's choices.
@@ -57,19 +45,19 @@ Public Class PreviewTests
     <Fact>
     Public Sub FormatAndCodecChoicesRebuildTheirLists()
         Dim p As Preview = NewJob("MP4 iPod", 600)
-        Assert.Equal("x264", Items(C(p, "cbxCodec")))
-        Assert.Equal("32,800", C(p, "cbxVBitrate").Items(0) & "," & C(p, "cbxVBitrate").Items(48))
-        Pick(C(p, "cbxFormat"), "AVI")
-        Assert.Equal("XviD,DivX,H263,x264,FFVHuff,FFV1", Items(C(p, "cbxCodec")))
-        Assert.Equal("XviD|1504|MP3 CBR|128", C(p, "cbxCodec").Text & "|" & C(p, "cbxVBitrate").Text & "|" & C(p, "cbxACodec").Text & "|" & C(p, "cbxABitrate").Text)
-        Assert.EndsWith("\clip.avi", CStr(C(p, "tbxSavePath").Text))
+        Assert.Equal("x264", Items(M(p, "cbxCodec")))
+        Assert.Equal("32,800", M(p, "cbxVBitrate").Items(0) & "," & M(p, "cbxVBitrate").Items(48))
+        Pick(M(p, "cbxFormat"), "AVI")
+        Assert.Equal("XviD,DivX,H263,x264,FFVHuff,FFV1", Items(M(p, "cbxCodec")))
+        Assert.Equal("XviD|1504|MP3 CBR|128", M(p, "cbxCodec").Text & "|" & M(p, "cbxVBitrate").Text & "|" & M(p, "cbxACodec").Text & "|" & M(p, "cbxABitrate").Text)
+        Assert.EndsWith("\clip.avi", CStr(M(p, "tbxSavePath").Text))
         ' A quantizer preset turns the list into quantizers; a new codec's preset turns it back.
-        Pick(C(p, "cbxCodecPreset2"), "Quantizer Simple")
-        Assert.Equal("2,3,4,5,6,7,8", Items(C(p, "cbxVBitrate")))
-        Pick(C(p, "cbxCodec"), "FFV1")
-        Assert.Equal("1-pass Simple|24140|PCM|1536", C(p, "cbxCodecPreset2").Text & "|" & Items(C(p, "cbxVBitrate")) & "|" & C(p, "cbxACodec").Text & "|" & Items(C(p, "cbxABitrate")))
-        Pick(C(p, "cbxFormat"), "AVI DV PAL")
-        Assert.Equal("SonyDV|28800|PCM|48000|720x576", Items(C(p, "cbxCodec")) & "|" & Items(C(p, "cbxVBitrate")) & "|" & C(p, "cbxACodec").Text & "|" & C(p, "cbxSampleRate").Text & "|" & C(p, "cbxResolution").Text)
+        Pick(M(p, "cbxCodecPreset2"), "Quantizer Simple")
+        Assert.Equal("2,3,4,5,6,7,8", Items(M(p, "cbxVBitrate")))
+        Pick(M(p, "cbxCodec"), "FFV1")
+        Assert.Equal("1-pass Simple|24140|PCM|1536", M(p, "cbxCodecPreset2").Text & "|" & Items(M(p, "cbxVBitrate")) & "|" & M(p, "cbxACodec").Text & "|" & Items(M(p, "cbxABitrate")))
+        Pick(M(p, "cbxFormat"), "AVI DV PAL")
+        Assert.Equal("SonyDV|28800|PCM|48000|720x576", Items(M(p, "cbxCodec")) & "|" & Items(M(p, "cbxVBitrate")) & "|" & M(p, "cbxACodec").Text & "|" & M(p, "cbxSampleRate").Text & "|" & M(p, "cbxResolution").Text)
         p.Close()
     End Sub
 
@@ -77,13 +65,13 @@ Public Class PreviewTests
     Public Sub SizeAndBitrateFollowEachOther()
         Dim p As Preview = NewJob("AVI", 600)
         ' 1504 kbps video and 128 kbps audio for 600 s come to 117 MB.
-        Assert.Equal(117D, CDec(C(p, "numSize").Value))
-        Pick(C(p, "cbxABitrate"), "320")
-        Assert.Equal(131D, CDec(C(p, "numSize").Value))
+        Assert.Equal(117D, CDec(M(p, "numSize").Value))
+        Pick(M(p, "cbxABitrate"), "320")
+        Assert.Equal(131D, CDec(M(p, "numSize").Value))
         ' 700 MB leaves 9472 kbps for the video, a listed bitrate.
-        Pick(C(p, "numSize"), 700D)
-        Assert.Equal("9472", CStr(C(p, "cbxVBitrate").Text))
-        Assert.Equal(700D, CDec(C(p, "numSize").Value))
+        Pick(M(p, "numSize"), 700D)
+        Assert.Equal("9472", CStr(M(p, "cbxVBitrate").Text))
+        Assert.Equal(700D, CDec(M(p, "numSize").Value))
         p.Close()
     End Sub
 End Class

@@ -1,6 +1,4 @@
-Imports System.Reflection
 Imports System.Windows.Forms
-Imports System.Collections.ObjectModel
 
 ''' <summary>
 ''' The job queue from Start to a finished file for the AVI, DV, MPEG and FLV formats: a clip is added
@@ -8,31 +6,20 @@ Imports System.Collections.ObjectModel
 ''' job, and ffprobe tells the output's streams. Needs an X display.
 ''' </summary>
 Public Class QueueFormatTests
-    Private Shared Function M(ByVal o As Object, ByVal name As String) As Object
-        Dim f As FieldInfo = o.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-        If f IsNot Nothing Then Return f.GetValue(o)
-        Return o.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(o, Nothing)
-    End Function
-
     ''' <summary>
     ''' Runs a 2 s 320x240 clip with stereo MP3 through the queue with the Preview picks (box, value,
     ''' ...); returns the output's extension and its streams as "codec,height", or the log when there
     ''' is no output.
     ''' </summary>
     Private Shared Function RunJob(ByVal ParamArray picks() As String) As String
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "x4p_qf_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(Path.Combine(dir, "in"))
-        Dim clip As String = Path.Combine(dir, "in", "clip.avi")
-        Process.Start(New ProcessStartInfo("ffmpeg", "-v error -f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2 -ac 2 -c:v mpeg4 -c:a libmp3lame """ & clip & """") With {.UseShellExecute = False}).WaitForExit()
+        Dim clip As String = Make("in/clip.avi", "mkdir in && ffmpeg -v error -f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2 -ac 2 -c:v mpeg4 -c:a libmp3lame in/clip.avi")
+        Dim dir As String = Path.GetDirectoryName(Path.GetDirectoryName(clip))
         ' Its own job list and temp folder (under the user's data folder), and no popup.
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", dir)
         Dim old() As String = {Settings.GetString("TempPath"), Settings.GetString("SavePath")}
         Settings.SetString("TempPath", Path.Combine(dir, "temp"))
         Settings.SetString("SavePath", dir)
         Settings.SetString("EnablePopup", "False")
-        ' The runner's own arguments are not files to add.
-        Dim app As Object = Type.GetType("XviD4PSP.My.MyProject, XviD4PSP").GetProperty("Application", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing, Nothing)
-        GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(app, New ReadOnlyCollection(Of String)(New String() {}), Nothing)
         ' The dialogs are modal: a timer accepts the player, then makes the picks and accepts the Preview.
         Dim t As New Timer With {.Interval = 300}
         AddHandler t.Tick, Sub()
@@ -41,8 +28,7 @@ Public Class QueueFormatTests
                                    If TypeOf f Is VideoPlayer AndAlso M(f, "btnOk").Enabled Then M(f, "btnOk").PerformClick()
                                    If TypeOf f Is Preview AndAlso f.Visible Then
                                        For i As Integer = 0 To picks.Length - 1 Step 2
-                                           M(f, picks(i)).Focus()
-                                           M(f, picks(i)).Text = picks(i + 1)
+                                           Pick(M(f, picks(i)), picks(i + 1))
                                        Next
                                        M(f, "btnOk").PerformClick()
                                    End If
@@ -50,22 +36,18 @@ Public Class QueueFormatTests
                                t.Start()
                            End Sub
         t.Start()
-        Dim main As New MainForm
+        ' The runner's own arguments are not files to add.
+        Dim main As MainForm = StartWith()
         main.Show()
         ' The log's window is made on this thread before a worker writes to it.
         M(main, "tabWindow").SelectTab(0)
         Application.DoEvents()
-        GetType(MainForm).GetField("FilesGroup", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(main, New ArrayList({clip}))
-        GetType(MainForm).GetMethod("AddActionLevel1", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, Nothing)
-        Dim sw As Stopwatch = Stopwatch.StartNew()
-        While Not M(main, "btnStart").Enabled And sw.Elapsed.TotalSeconds < 60
-            Application.DoEvents()
-        End While
+        SetM(main, "FilesGroup", New ArrayList({clip}))
+        Invoke(main, "AddActionLevel1")
+        WaitFor(Function() M(main, "btnStart").Enabled, 60)
         t.Dispose()
         main.StartJobs("first")
-        While M(main, "wrkJobs").IsBusy And sw.Elapsed.TotalSeconds < 240
-            Application.DoEvents()
-        End While
+        WaitFor(Function() Not M(main, "wrkJobs").IsBusy, 240)
         Application.DoEvents()
         Dim log As String = M(main, "rtbxLog").Text
         main.Close()
@@ -74,8 +56,7 @@ Public Class QueueFormatTests
         Settings.SetString("SavePath", old(1))
         Dim out As String = Directory.GetFiles(dir, "clip.*").FirstOrDefault()
         If out Is Nothing Then Return log
-        Dim p As Process = Process.Start(New ProcessStartInfo("ffprobe", "-v error -show_entries stream=codec_name,height -of csv=p=0 """ & out & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Return Path.GetExtension(out) & " " & String.Join(" ", p.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries))
+        Return Path.GetExtension(out) & " " & String.Join(" ", Sh("ffprobe", "-v error -show_entries stream=codec_name,height -of csv=p=0 """ & out & """").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries))
     End Function
 
     Private Shared Sub Expect(ByVal Streams As String, ByVal ParamArray picks() As String)

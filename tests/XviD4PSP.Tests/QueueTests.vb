@@ -1,5 +1,3 @@
-Imports System.Collections.ObjectModel
-Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
@@ -7,27 +5,16 @@ Imports System.Windows.Forms
 ''' The tools start from Application.StartupPath, so the bodies run through InApp.
 ''' </summary>
 Public Class QueueTests
-    Private Shared Function M(ByVal o As Object, ByVal name As String) As Object
-        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
-        Dim p As PropertyInfo = o.GetType().GetProperty(name, flags)
-        Return If(p IsNot Nothing, p.GetValue(o, Nothing), o.GetType().GetField(name, flags).GetValue(o))
-    End Function
-
     ' A clip with sound (1 s unless said) in a new folder, which is also where the jobs save.
     Private Shared Function NewClip(ByVal name As String, Optional ByVal seconds As Integer = 1) As String
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "x4p_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
-        Dim clip As String = Path.Combine(dir, name & ".avi")
-        Process.Start("ffmpeg", "-v error -f lavfi -i testsrc=d=" & seconds & ":s=320x240:r=25 -f lavfi -i sine=d=" & seconds & " -c:v mpeg4 -c:a mp3 """ & clip & """").WaitForExit()
-        Settings.SetString("SavePath", dir)
+        Dim clip As String = Make(name & ".avi", "ffmpeg -v error -f lavfi -i testsrc=d=" & seconds & ":s=320x240:r=25 -f lavfi -i sine=d=" & seconds & " -c:v mpeg4 -c:a mp3 " & name & ".avi")
+        Settings.SetString("SavePath", Path.GetDirectoryName(clip))
         Return clip
     End Function
 
     ' The main window as the program opens it (no files on its command line), its list emptied.
     Private Shared Function NewMainForm() As MainForm
-        Dim app As Object = Type.GetType("XviD4PSP.My.MyProject, XviD4PSP").GetProperty("Application", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing, Nothing)
-        app.GetType().GetProperty("InternalCommandLine", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(app, New ReadOnlyCollection(Of String)(New String() {}), Nothing)
-        Dim f As New MainForm
+        Dim f As MainForm = StartWith()
         f.Show()
         CType(M(f, "JobListDataSet"), JobListDataSet).JobList.Clear()
         Return f
@@ -44,9 +31,9 @@ Public Class QueueTests
         Dim p As New Preview
         p.ProcessOneFile(clip, New ArrayList From {clip}, "0x0x0x0", "320x240", 1, "00:00:01", "MPEG4", "", "MP3", "", "44100", _
                          "25.000", 25, 4D / 3D, 1, "44100", 1, 0, "", "", "", 1, False, "4:3", "", "", "")
-        f.GetType().GetField("JobP", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, New JobP)
-        f.GetType().GetField("FilesGroup", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, New ArrayList)
-        f.GetType().GetProperty("p", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, p, Nothing)
+        SetM(f, "JobP", New JobP)
+        SetM(f, "FilesGroup", New ArrayList)
+        SetM(f, "p", p)
         p.Show()
         M(p, "btnOk").PerformClick()
     End Sub
@@ -54,23 +41,11 @@ Public Class QueueTests
     ' Start, as the Start button does, then wait until the queue has ended (Stop is disabled again).
     Private Shared Sub RunQueue(ByVal f As MainForm)
         f.StartJobs("first")
-        WaitWhile(Function() M(f, "btnStop").Enabled)
-    End Sub
-
-    Private Shared Sub WaitWhile(ByVal busy As Func(Of Boolean))
-        Dim until As Date = Now.AddMinutes(2)
-        Do While busy() AndAlso Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(50)
-        Loop
+        WaitFor(Function() Not M(f, "btnStop").Enabled, 120)
     End Sub
 
     Private Shared Function Probe(ByVal file As String) As String
-        Dim p As Process = Process.Start(New ProcessStartInfo("ffprobe", "-v error -show_entries stream=codec_name -of csv=p=0 """ & file & """") _
-            With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim out As String = p.StandardOutput.ReadToEnd().Trim().Replace(vbLf, ",")
-        p.WaitForExit()
-        Return out
+        Return Sh("ffprobe", "-v error -show_entries stream=codec_name -of csv=p=0 """ & file & """").Trim().Replace(vbLf, ",")
     End Function
 
     Private Shared Function Grid(ByVal f As MainForm) As DataGridView
@@ -124,7 +99,7 @@ Public Class QueueTests
         Assert.Equal(1, Grid(f).RowCount)
         Assert.Equal("Errors", CStr(Grid(f).Rows(0).Cells("Status").Value))
         Assert.Equal("h264,aac", Probe(Path.GetDirectoryName(clip) & "/clip.mp4"))
-        WaitWhile(Function() Not File.Exists(power))
+        WaitFor(Function() File.Exists(power), 120)
         Assert.EndsWith(" Standby", File.ReadAllText(power).Trim())
         f.Dispose()
     End Sub
@@ -139,12 +114,12 @@ Public Class QueueTests
         Dim f As MainForm = NewMainForm()
         AddJob(f, clip, "PMP AVC", "1-pass Simple")
         f.StartJobs("first")
-        WaitWhile(Function() Not M(f, "x264").IsBusy)
+        WaitFor(Function() M(f, "x264").IsBusy, 120)
         ' Start again, while the queue runs, pauses the running encoder.
         f.StartJobs("first")
         Assert.True(f.Paused)
         M(f, "btnStop").PerformClick()
-        WaitWhile(Function() M(f, "btnStop").Enabled)
+        WaitFor(Function() Not M(f, "btnStop").Enabled, 120)
         Assert.False(f.Paused Or M(f, "x264").IsBusy)
         Assert.Equal("Waiting", CStr(Grid(f).Rows(0).Cells("Status").Value))
         Assert.False(File.Exists(Path.ChangeExtension(clip, ".pmp")), Log(f))

@@ -4,25 +4,14 @@ Imports System.Threading
 Public Class ToolTests
     Private Shared ReadOnly Dir As String = MakeClips()
 
-    Private Shared Sub Ffmpeg(ByVal Folder As String, ByVal Args As String)
-        Process.Start(New ProcessStartInfo("ffmpeg", "-v error -y " & Args) With {.UseShellExecute = False, .WorkingDirectory = Folder}).WaitForExit()
-    End Sub
-
     Private Shared Function MakeClips() As String
-        Dim d As String = Path.Combine(Path.GetTempPath(), "x4p_" & Guid.NewGuid().ToString("N"))
+        Dim d As String = NewFolder()
         Directory.CreateDirectory(Path.Combine(d, "VIDEO_TS"))
-        Ffmpeg(d, "-f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2 -ac 2 -c:v mpeg2video -c:a ac3 -f vob VIDEO_TS/VTS_01_1.VOB " &
-               "-c:v libx264 video.264 -vn -c:a aac audio.m4a Gain.wav")
+        Sh("ffmpeg", "-v error -y -f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2 -ac 2 -c:v mpeg2video -c:a ac3 -f vob VIDEO_TS/VTS_01_1.VOB " &
+               "-c:v libx264 video.264 -vn -c:a aac audio.m4a Gain.wav", d)
         File.WriteAllText(Path.Combine(d, "clip.avs"), "DirectShowSource(""" & d & "\VIDEO_TS\VTS_01_1.VOB"")")
         Return d
     End Function
-
-    Private Shared Sub WaitFor(ByVal Condition As Func(Of Boolean))
-        Dim sw As Stopwatch = Stopwatch.StartNew()
-        While Not Condition() And sw.Elapsed.TotalSeconds < 120
-            Thread.Sleep(50)
-        End While
-    End Sub
 
     ''' <summary>Starts the tool and polls IsBusy, as its callers do; returns the Done/Canceled events and ignored lines.</summary>
     Private Shared Function RunTool(ByVal Tool As ToolProcess, ByVal Start As Action) As List(Of String)
@@ -31,13 +20,12 @@ Public Class ToolTests
         AddHandler Tool.Canceled, Sub() events.Add("Canceled")
         AddHandler Tool.IgnoredLine, Sub(Line) events.Add(Line)
         Start()
-        WaitFor(Function() Not Tool.IsBusy)
+        WaitFor(Function() Not Tool.IsBusy, 120)
         Return events
     End Function
 
     Private Shared Function Streams(ByVal File As String) As String
-        Dim p As Process = Process.Start(New ProcessStartInfo("ffprobe", "-v error -show_entries stream=codec_name -of csv=p=0 """ & File.Replace("\", "/") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Return p.StandardOutput.ReadToEnd().Replace(vbLf, " ").Trim()
+        Return Sh("ffprobe", "-v error -show_entries stream=codec_name -of csv=p=0 """ & File.Replace("\", "/") & """").Replace(vbLf, " ").Trim()
     End Function
 
     <Fact>
@@ -93,8 +81,8 @@ Public Class ToolTests
 
         ' As MakeAAC and MakeAVIFrom264 run MP4Box and avc2avi before AVI-Mux GUI.
         Dim apps As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "apps")
-        Process.Start(apps & "/MP4Box/MP4Box.exe", "-raw 1 """ & Dir & "\audio.m4a"" -out """ & Dir & "\audio.aac""").WaitForExit()
-        Process.Start(apps & "/avc2avi/avc2avi.exe", "-f 25.000 -i """ & Dir & "\video.264"" -o """ & Dir & "\video.avi""").WaitForExit()
+        Sh(apps & "/MP4Box/MP4Box.exe", "-raw 1 """ & Dir & "\audio.m4a"" -out """ & Dir & "\audio.aac""")
+        Sh(apps & "/avc2avi/avc2avi.exe", "-f 25.000 -i """ & Dir & "\video.264"" -o """ & Dir & "\video.avi""")
         Dim a As New avimux, muxed As Integer
         AddHandler a.ProgressChanged, Sub(ByRef p As Integer) muxed = p
         a.InFileA = Dir & "\audio.aac"
@@ -139,21 +127,21 @@ Public Class ToolTests
         Dim x As New x264, seen As Integer
         x.Cancel()
         AddHandler x.Progress, Sub(ByRef p As x264Progress) seen += 1
-        Ffmpeg(Dir, "-f lavfi -i testsrc=d=60:s=640x480:r=25 -c:v mpeg2video long.mpg")
+        Sh("ffmpeg", "-v error -y -f lavfi -i testsrc=d=60:s=640x480:r=25 -c:v mpeg2video long.mpg", Dir)
         x.InFile = Dir & "\long.mpg"
         x.OutFile = Dir & "\long.264"
         x.Options = "--preset veryslow --crf 20"
         x.Format = "PMP AVC"
         Dim events As List(Of String) = RunTool(x, Sub()
                                                      x.Start()
-                                                     WaitFor(Function() seen > 0)
+                                                     WaitFor(Function() seen > 0, 120)
                                                      x.Pause()
                                                      Thread.Sleep(300)
                                                      Dim paused As Integer = seen
                                                      Thread.Sleep(1500)
                                                      Assert.Equal(paused, seen)
                                                      x.Resume_()
-                                                     WaitFor(Function() seen > paused)
+                                                     WaitFor(Function() seen > paused, 120)
                                                      x.Cancel()
                                                  End Sub)
         Assert.False(x.IsBusy)
