@@ -14,9 +14,9 @@ Public Class QueueFormatTests
     Private Shared Function RunJob(ByVal ParamArray picks() As String) As String
         Dim clip As String = Make("in/clip.avi", "mkdir in && ffmpeg -v error -f lavfi -i testsrc=d=2:s=320x240:r=25 -f lavfi -i sine=d=2 -ac 2 -c:v mpeg4 -c:a libmp3lame in/clip.avi")
         Dim dir As String = Path.GetDirectoryName(Path.GetDirectoryName(clip))
+        Dim old() As String = {Settings.GetString("TempPath"), Settings.GetString("SavePath")}
         ' Its own job list and temp folder (under the user's data folder), and no popup.
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", dir)
-        Dim old() As String = {Settings.GetString("TempPath"), Settings.GetString("SavePath")}
         Settings.SetString("TempPath", Path.Combine(dir, "temp"))
         Settings.SetString("SavePath", dir)
         Settings.SetString("EnablePopup", "False")
