@@ -23,6 +23,7 @@ End Class
 Public Class EncodeScriptTests
     <Fact>
     Public Sub PlainAviScriptHasSourceResizeAndAudioLines()
+        Directory.CreateDirectory(Settings.GetString("TempPath"))
         Dim clip As String = Path.Combine(Settings.GetString("TempPath"), "plain.avi")
         Dim outFile As String = Path.Combine(Path.GetTempPath(), "plain_out.mp4")
         Dim enc As New Encode
