@@ -42,16 +42,10 @@ Namespace Global.DSVideoPlayer
         Public Sub open(ByVal file As String)
             Dim args() As String = {"-i", file.Replace("\", "/")}
             If file.ToLower().EndsWith(".avs") Then
-                ' Video input args, or the audio ones for a script that opens only sound. apps\ is
-                ' in the program's folder: Application.StartupPath in the app, not under a test host.
-                Dim apps As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "apps")
-                Dim json As String = System.Text.Encoding.UTF8.GetString(Run("python3", IO.Path.Combine(apps, "avs_source.py"), file))
-                Dim m As Match = Regex.Match(json, """(?:video|audio)"": \[((?:""(?:[^""\\]|\\.)*""|[^\]""])*)\]")
-                Dim list As New List(Of String)
-                For Each s As Match In Regex.Matches(m.Groups(1).Value, """((?:[^""\\]|\\.)*)""")
-                    list.Add(Regex.Unescape(s.Groups(1).Value))
-                Next
-                args = list.ToArray()
+                ' Video input args, or the audio ones for a script that opens only sound, resolved
+                ' where the AviSynth stand-ins resolve theirs.
+                Dim r As Dictionary(Of String, String()) = XviD4PSP.BeHappy.AvsMedia.Resolve(file)
+                args = If(r.ContainsKey("video"), r("video"), r("audio"))
             End If
             Dim info As String = System.Text.Encoding.UTF8.GetString(Run("ffprobe", New String() {"-v", "error", "-show_entries", _
                 "format=duration:stream=codec_type,r_frame_rate,avg_frame_rate", "-of", "default=nw=1"}.Concat(args).ToArray()))
