@@ -167,6 +167,9 @@ Partial Public Class MainForm
             CType(JobListBindingSource.Current, System.Data.DataRowView)
             row = CType(rowview.Row, JobListDataSet.JobListRow)
             Me.JobListBindingSource.RemoveCurrent()
+            ' Under Mono the grid moves its current row before the removal reaches it, and so sets the
+            ' position one row too far: the binding source is put back on the row the grid shows.
+            If DataGridView1.CurrentRow IsNot Nothing Then JobListBindingSource.Position = DataGridView1.CurrentRow.Index
             ' After a removal the grid can end up with no selection, so the last row is selected
             ' again.
             If DataGridView1.SelectedRows.Count = 0 And DataGridView1.Rows.Count > 0 Then DataGridView1.Rows(DataGridView1.Rows.Count - 1).Selected = True 'Костыль для анселекта

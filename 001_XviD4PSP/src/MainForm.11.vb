@@ -222,10 +222,6 @@ Partial Public Class MainForm
         brTemp.RefreshBrowser()
     End Sub
 
-    Private Sub p_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles p.FormClosed
-        EndFileSettingsAction()
-    End Sub
-
     Private Sub DataGridView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView1.DoubleClick
         Dim rowv As DataRowView = CType(JobListBindingSource.Current, DataRowView)
         ' A double-click with no current row or no selected row opens the add-file action instead.

@@ -427,6 +427,7 @@ Partial Public Class MainForm
                 ' nothing.
                 If Not (Job.Key = pRow.Код) Then
                     JobListBindingSource.RemoveCurrent()
+                    If DataGridView1.CurrentRow IsNot Nothing Then JobListBindingSource.Position = DataGridView1.CurrentRow.Index
                     ' After a removal, the last row is selected so the grid always has a
                     ' selection.
                     If (DataGridView1.SelectedRows.Count = 0) And (DataGridView1.Rows.Count > 0) Then

@@ -317,6 +317,8 @@ Partial Public Class MainForm
                              JobP.ForceFilm, JobP.InputAspectString, JobP.Trim, JobP.index, JobP.SubTitles)
 
             p.ShowDialog()
+            ' After ShowDialog has returned: the next file's dialogs must not open inside the closed Preview's own loop.
+            EndFileSettingsAction()
         Catch ex As Exception
             AddIgnoredItem(ex.Message)
         End Try

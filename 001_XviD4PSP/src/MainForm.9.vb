@@ -706,9 +706,10 @@ Partial Public Class MainForm
 #End Region
 
     Private Sub cbxProcessPriority_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbxProcessPriority.SelectedIndexChanged
-        ' Only a change made while the box has focus is saved and applied. Setting the box from
-        ' code while it is unfocused changes nothing.
-        If cbxProcessPriority.Focused Then
+        ' Only a change to another priority is saved and applied. Setting the box to the stored
+        ' value (as Load does) changes nothing. (A box in a tool strip under Mono never has the
+        ' focus, so Focused can't tell the user's choice.)
+        If cbxProcessPriority.Text <> Settings.GetString("ProcessPriority") Then
             Settings.SetString("ProcessPriority", cbxProcessPriority.Text)
             SetPriority()
         End If

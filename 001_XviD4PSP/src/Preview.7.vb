@@ -220,8 +220,8 @@ Partial Public Class Preview
             Case "MP4 iPod"
                 Dim w1 As Integer = r.Width
                 Dim h1 As Integer = Calc.GetValid16(w1 / aspect)
-                ' The iPod limits apply to width only, and height simply follows the aspect.
-                Do While w1 > 320
+                ' As for the PSP: width steps down by 16 until both width and height fit the iPod box.
+                Do Until w1 <= 320 And h1 <= 240
                     w1 -= 16
                     h1 = w1 / aspect
                     h1 = Calc.GetValid16(h1)
@@ -231,7 +231,7 @@ Partial Public Class Preview
             Case "MP4 iPod 640"
                 Dim w1 As Integer = r.Width
                 Dim h1 As Integer = Calc.GetValid16(w1 / aspect)
-                Do While w1 > 640
+                Do Until w1 <= 640 And h1 <= 480
                     w1 -= 16
                     h1 = w1 / aspect
                     h1 = Calc.GetValid16(h1)

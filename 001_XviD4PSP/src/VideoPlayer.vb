@@ -1107,9 +1107,11 @@ Public Class VideoPlayer
     End Sub
     ''' <summary>
     ''' LostFocus runs UpdateCrop without a Focused check, so a typed value is applied when focus
-    ''' leaves the box.
+    ''' leaves the box. Under Mono a box takes a typed text into Value only once its text changes
+    ''' again, so each LostFocus adds a blank (which the box's own parse drops) before UpdateCrop.
     ''' </summary>
     Private Sub numCropW_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles numCropL.LostFocus
+        numCropL.Text &= " "
         UpdateCrop()
     End Sub
     Private Sub numCropW_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numCropL.ValueChanged
@@ -1118,18 +1120,21 @@ Public Class VideoPlayer
         If numCropL.Focused Then UpdateCrop()
     End Sub
     Private Sub numCropH_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numCropR.LostFocus
+        numCropR.Text &= " "
         UpdateCrop()
     End Sub
     Private Sub numCropH_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numCropR.ValueChanged
         If numCropR.Focused Then UpdateCrop()
     End Sub
     Private Sub numCropT_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles numCropT.LostFocus
+        numCropT.Text &= " "
         UpdateCrop()
     End Sub
     Private Sub numCropT_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numCropT.ValueChanged
         If numCropT.Focused Then UpdateCrop()
     End Sub
     Private Sub numCropB_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numCropB.LostFocus
+        numCropB.Text &= " "
         UpdateCrop()
     End Sub
     Private Sub numCropB_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numCropB.ValueChanged

@@ -144,6 +144,61 @@ Public Class AddJobTests
     End Sub
 
     <Fact>
+    Public Sub SeveralFilesOnTheCommandLineEachGetTheirOwnPlayerAndPreview()
+        InApp.Run(GetType(AddJobTests), "AddSeveralFiles")
+    End Sub
+
+    Public Shared Sub AddSeveralFiles()
+        Dim a1 As String = Make("a1.avi", "for n in 1 2 3; do ffmpeg -v error -f lavfi -i testsrc=d=1:s=320x240:r=25 -f lavfi -i sine=d=1 -c:v mpeg4 a$n.avi; done")
+        Dim files As String() = {a1, a1.Replace("a1.avi", "a2.avi"), a1.Replace("a1.avi", "a3.avi")}
+        Dim main As MainForm = StartWith(files(2), files(0), files(1))
+        Dim probed As New List(Of String)
+        Dim u As New User
+        For Each button As String In {"btnOk", "btnCancel", "btnOk"}
+            Dim b As String = button
+            ' The Preview closed before opens no dialog of its own and is gone from the screen.
+            u.When(Of VideoPlayer)(Function(v) M(v, "btnOk").Enabled AndAlso User.Shown(Of Preview)() Is Nothing, Sub(v)
+                probed.Add(v.FilePath)
+                Click(v, "btnOk")
+            End Sub)
+            u.When(Of Preview)(Function(p) M(p, "btnOk").Enabled, Sub(p) Click(p, b))
+        Next
+        u.Run(AddressOf main.Show)
+
+        Assert.Equal(files, probed.ToArray())
+        Dim rows As IEnumerable(Of String) = CType(M(main, "JobListDataSet"), JobListDataSet).JobList.Rows.Cast(Of JobListDataSet.JobListRow).Select(Function(r) r.FilePath)
+        Assert.Equal({files(0), files(2)}, rows.Where(Function(r) files.Contains(r)).ToArray())
+        main.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub TypedCropValuesCountWhenTheBoxesAreLeft()
+        InApp.Run(GetType(AddJobTests), "TypedCrop")
+    End Sub
+
+    Public Shared Sub TypedCrop()
+        Dim avi As String = Make("a.avi", "ffmpeg -v error -f lavfi -i testsrc=d=1:s=320x240:r=25 -c:v mpeg4 a.avi")
+        Dim v As New VideoPlayer With {.FilePath = avi, .FilesList = New ArrayList From {avi}}
+        Dim crop As String = "", aspect As Decimal
+        Dim u As New User
+        u.When(Of VideoPlayer)(Function(x) M(x, "btnOk").Enabled, Sub(x)
+            aspect = x.InputAspect
+            ' Typed into each box, which is then left (by Tab or a click); the handlers are named W, H, T, B.
+            Dim typed As String() = {"8", "8", "16", "0"}
+            For i As Integer = 0 To 3
+                M(x, "numCrop" & "LRTB"(i)).Text = typed(i)
+                Invoke(x, "numCrop" & "WHTB"(i) & "_LostFocus", x, EventArgs.Empty)
+            Next
+            crop = x.Crop & " " & M(x, "CLeft").Visible & M(x, "CRight").Visible & M(x, "CTop").Visible & M(x, "CBottom").Visible
+            Click(x, "btnOk")
+        End Sub)
+        u.Run(Sub() v.ShowDialog())
+
+        Assert.Equal("8x8x16x0 TrueTrueTrueFalse", crop)
+        Assert.NotEqual(aspect, v.InputAspect)
+    End Sub
+
+    <Fact>
     Public Sub DvdTitleIsIndexedThenListsItsTracksAndTheJobTakesTheChosenOne()
         InApp.Run(GetType(AddJobTests), "AddDvdTitle")
     End Sub

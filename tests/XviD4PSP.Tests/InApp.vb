@@ -26,9 +26,11 @@ Public Module InApp
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         Using p As Process = Process.Start(psi)
             Dim err As Threading.Tasks.Task(Of String) = p.StandardError.ReadToEndAsync()
-            Dim out As String = p.StandardOutput.ReadToEnd()
+            Dim out As Threading.Tasks.Task(Of String) = p.StandardOutput.ReadToEndAsync()
+            ' A program that hangs fails the test instead of holding the run.
+            If Not p.WaitForExit(900000) Then p.Kill()
             p.WaitForExit()
-            Assert.True(p.ExitCode = 0, out & err.Result)
+            Assert.True(p.ExitCode = 0, out.Result & err.Result)
         End Using
     End Sub
 

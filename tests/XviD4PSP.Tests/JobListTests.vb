@@ -43,4 +43,34 @@ Public Class JobListTests
         Assert.Equal(1, Invoke(f, "SaveData"))
         Assert.Null(Find(Restarted(), key))
     End Sub
+
+    <Fact>
+    Public Sub EachDeleteRemovesTheRowShownSelected()
+        InApp.Run(GetType(JobListTests), "DeleteRows")
+    End Sub
+
+    Public Shared Sub DeleteRows()
+        Dim f As MainForm = StartWith()
+        f.Show()
+        Dim bs As BindingSource = M(f, "JobListBindingSource")
+        Dim grid As DataGridView = M(f, "DataGridView1")
+        Dim names As String() = Enumerable.Range(1, 4).Select(Function(i) Guid.NewGuid().ToString()).ToArray()
+        For Each n As String In names
+            SetM(f, "PtoJ", New PtoJ With {.FileName = n, .FilesList = New ArrayList})
+            CType(bs.AddNew(), DataRowView).EndEdit()
+        Next
+        bs.ResetBindings(False)
+        Dim mine As Func(Of String()) = Function() grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("FileName").Value)).Where(Function(n) names.Contains(n)).ToArray()
+        ' The second new row is clicked, then deleted twice: the row that moved into its place goes next.
+        grid.CurrentCell = grid.Rows(grid.RowCount - 3).Cells("FileName")
+        For Each left As String() In {New String() {names(0), names(2), names(3)}, New String() {names(0), names(3)}}
+            f.DeleteSelectedJob()
+            Assert.Equal(left, mine())
+        Next
+        For Each n As String In mine()
+            bs.Position = bs.Find("FileName", n)
+            f.DeleteSelectedJob()
+        Next
+        f.Dispose()
+    End Sub
 End Class

@@ -43,8 +43,10 @@ Public Class MainFormTests
         M(f, "mnEnablePopup").PerformClick()
         M(f, "AutoDetectInterlaceToolStripMenuItem").PerformClick()
         M(f, "cbxLanguage").Text = "German"
+        ' Picked with the mouse: the box in the tool strip has no focus under Mono.
+        M(f, "cbxProcessPriority").SelectedItem = "Idle"
         f = Started()
-        Assert.Equal("False|True|German", M(f, "mnEnablePopup").Checked & "|" & M(f, "AutoDetectInterlaceToolStripMenuItem").Checked & "|" & M(f, "cbxLanguage").Text)
+        Assert.Equal("False|True|German|Idle", M(f, "mnEnablePopup").Checked & "|" & M(f, "AutoDetectInterlaceToolStripMenuItem").Checked & "|" & M(f, "cbxLanguage").Text & "|" & M(f, "cbxProcessPriority").Text)
         Assert.Equal("Datei|Öffnen|Protokoll", M(f, "mnFile").Text & "|" & M(f, "btnAddFile").Text & "|" & M(f, "TabPage1").Text)
         M(f, "mnResetAllSettings").PerformClick()
         Assert.Equal("True|English", Settings.GetString("EnablePopup") & "|" & Settings.GetString("Language"))

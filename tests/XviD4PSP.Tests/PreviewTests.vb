@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Public Class PreviewTests
     ' A 320x240 4:3 clip with stereo AAC at 48 kHz, passed as MainForm passes the player's values.
     ' The format is the one kept from the last job; the other kept choices are cleared.
-    Private Shared Function NewJob(ByVal format As String, ByVal seconds As Integer) As Preview
+    Private Shared Function NewJob(ByVal format As String, ByVal seconds As Integer, Optional ByVal aspect As Decimal = 4D / 3D) As Preview
         For Each key As String In {"Codec", "ACodec", "CodecPreset", "VBitrate", "Quantizer", "ABitrate"}
             Settings.SetString(key, "")
         Next
@@ -12,7 +12,7 @@ Public Class PreviewTests
         Dim clip As String = Path.Combine(Path.GetTempPath(), "x4p_" & Guid.NewGuid().ToString("N")) & "\clip.mp4"
         Dim p As New Preview
         p.ProcessOneFile(clip, New ArrayList From {clip}, "0x0x0x0", "320x240", seconds, "00:10:00", "AVC", "500 Kbps", "AAC", "128 Kbps", "48000", _
-                         "25.000", seconds * 25, 4D / 3D, 2, "48000", 1, 0, "PPF", "", "", 1, False, "4:3", "", "", "")
+                         "25.000", seconds * 25, aspect, 2, "48000", 1, 0, "PPF", "", "", 1, False, "4:3", "", "", "")
         p.Show()
         Return p
     End Function
@@ -72,6 +72,19 @@ Public Class PreviewTests
         Pick(M(p, "numSize"), 700D)
         Assert.Equal("9472", CStr(M(p, "cbxVBitrate").Text))
         Assert.Equal(700D, CDec(M(p, "numSize").Value))
+        p.Close()
+    End Sub
+
+    <Fact>
+    Public Sub IpodSizesFitTheirBoxForAPictureNarrowerThan4To3()
+        ' The sides cropped in the player: 1.285 wants 320x256, over the iPod's 240 lines.
+        Dim p As Preview = NewJob("PMP AVC", 600, 1.285D)
+        For Each f As String() In {New String() {"MP4 iPod", "304x240", "--level 1.3"}, New String() {"MP4 iPod 640", "320x256", "--level 3.0"}}
+            Pick(M(p, "cbxFormat"), f(0))
+            Assert.Equal(f(1), CStr(M(p, "cbxResolution").Text))
+            Assert.Contains(f(1), Items(M(p, "cbxResolution")).Split(","c))
+            Assert.Contains(f(2), CStr(M(p, "tbxVideoCLI").Text))
+        Next
         p.Close()
     End Sub
 End Class
