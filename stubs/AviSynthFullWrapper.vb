@@ -1,5 +1,6 @@
 ' Stand-in for AviSynthFullWrapper (AviSynth is a Windows frame server and is not rebuilt here): a script's
-' sound and frames come from the media it opens, decoded by ffmpeg (see BeHappy.AvsMedia).
+' sound and frames come from the media it opens, decoded by ffmpeg (see BeHappy.AvsMedia); the sound gets the
+' script's sample rate and gain.
 Imports System.IO
 Imports System.Threading
 Imports XviD4PSP.BeHappy
@@ -23,7 +24,7 @@ Namespace Global.AviSynthFullWrapper
             Dim input As Dictionary(Of String, String()) = Resolve(inFilePath)
             If Not input.ContainsKey("audio") Then Throw New Exception("The script has no audio: " & inFilePath)
             Dim seconds As Double = Num(Probe(input("audio"), "a:0"), "duration")
-            decoder = StartAudio(input("audio"), If(encoderPath Is Nothing, outFilePath, "-"))
+            decoder = StartAudio(input("audio"), input("af"), If(encoderPath Is Nothing, outFilePath, "-"))
             encoder = Nothing
             If encoderPath IsNot Nothing Then
                 ' The encoders read standard input: lame as "- out", neroAacEnc as "-if - -of out".

@@ -1,6 +1,7 @@
 ' Stand-in for AviSynth's decoding (AviSynth is a Windows frame server and is not rebuilt here), shared by
 ' the BeHappy and AviSynthFullWrapper stand-ins: a script is resolved by apps/avs_source.py to the media it
-' opens, which ffprobe measures and ffmpeg decodes. The script's filters are not applied.
+' opens, which ffprobe measures and ffmpeg decodes. Of the script's filters only its sample rate and gain are
+' applied, to the sound it renders.
 Imports System.Globalization
 Imports System.IO
 Imports System.Text.RegularExpressions
@@ -11,7 +12,7 @@ Namespace BeHappy
         ' test host's folder in the SDK, while the app domain's base folder is the program's folder in both cases.
         Private ReadOnly Apps As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "apps")
 
-        ''' <summary>ffmpeg input args of the script's "video" and "audio" (absent where it has none).</summary>
+        ''' <summary>ffmpeg input args of the script's "video" and "audio" (absent where it has none), and "af": its sample rate and gain as ffmpeg's -af (empty where it has none).</summary>
         Function Resolve(ByVal script As String) As Dictionary(Of String, String())
             Dim p As Process = Start("python3", {Path.Combine(Apps, "avs_source.py"), script}, True)
             Dim json As String = p.StandardOutput.ReadToEnd()
@@ -22,6 +23,8 @@ Namespace BeHappy
             For Each m As Match In Regex.Matches(json, """(video|audio)"": \[((?:""(?:[^""\\]|\\.)*""(?:, )?)*)\]")
                 r(m.Groups(1).Value) = (From a As Match In Regex.Matches(m.Groups(2).Value, """((?:[^""\\]|\\.)*)""") Select Regex.Unescape(a.Groups(1).Value)).ToArray()
             Next
+            Dim af As Match = Regex.Match(json, """af"": ""([^""]*)""")
+            r("af") = If(af.Success, {"-af", af.Groups(1).Value}, {})
             Return r
         End Function
 
@@ -85,9 +88,9 @@ Namespace BeHappy
             Return New Bitmap(ms)
         End Function
 
-        ''' <summary>ffmpeg decoding the audio to 16-bit WAV in outFile ("-" for its standard output), its progress on standard error.</summary>
-        Function StartAudio(ByVal input As String(), ByVal outFile As String) As Process
-            Return Start("ffmpeg", {"-v", "error", "-nostats", "-progress", "pipe:2", "-y"}.Concat(input).Concat( _
+        ''' <summary>ffmpeg decoding the audio to 16-bit WAV in outFile ("-" for its standard output) through the filter args af, its progress on standard error.</summary>
+        Function StartAudio(ByVal input As String(), ByVal af As String(), ByVal outFile As String) As Process
+            Return Start("ffmpeg", {"-v", "error", "-nostats", "-progress", "pipe:2", "-y"}.Concat(input).Concat(af).Concat( _
                 {"-vn", "-acodec", "pcm_s16le", "-f", "wav", outFile.Trim(""""c).Replace("\", "/")}), True)
         End Function
 

@@ -2,9 +2,10 @@
 """Stand-in for AviSynth's script loading (AviSynth is a Windows frame server and is not rebuilt).
 
 It resolves an .avs script to the media that its source calls open and gives them as ffmpeg input
-arguments; the script's filters are not applied. Every stand-in that is handed an .avs uses this file:
+arguments, with the few calls that decide the output's size, rate and gain as ffmpeg filters ("vf", "af");
+its other filters are not applied. Every stand-in that is handed an .avs uses this file:
 the programs under apps/ import it, the .NET stand-ins run it as
-    python3 avs_source.py SCRIPT.avs      -> prints {"video": [...], "audio": [...], "files": [...], "vf": "..."} as JSON
+    python3 avs_source.py SCRIPT.avs      -> prints {"video": [...], "audio": [...], "files": [...], "vf": "...", "af": "..."} as JSON
 A script that opens nothing readable raises an error, as AviSynth would.
 """
 import json, os, re, sys, tempfile
@@ -80,10 +81,13 @@ def resolve(script, depth=0):
         vargs = input_args(video) if video else None
     aargs = input_args(audio) if audio else (vargs if video else None)
     # The frame size of the script's last resize (Weave doubles the fields' height) and its last ChangeFPS, as an
-    # ffmpeg filter, for formats that take only their own sizes and rates (DV).
+    # ffmpeg filter, applied by the stand-ins that render the script.
     vf = ["scale=%s:%d" % (w, int(h) * (2 if re.search(r"\bWeave\s*\(", text) else 1)) for w, h in RESIZE.findall(text)][-1:]
     vf += ["fps=" + f for f in re.findall(r"ChangeFPS\s*\(\s*([\d.]+)", text)][-1:]
-    return {"video": vargs, "audio": aargs, "files": video + audio, "vf": ",".join(vf) or None}
+    # The sample rate of its last SSRC and the gain of its last AmplifydB, as an ffmpeg audio filter.
+    af = ["aresample=" + r for r in re.findall(r"SSRC\s*\(\s*(\d+)", text)][-1:]
+    af += ["volume=%sdB" % g for g in re.findall(r"AmplifydB\s*\(\s*\w+\s*,\s*(-?[\d.]+)", text)][-1:]
+    return {"video": vargs, "audio": aargs, "files": video + audio, "vf": ",".join(vf) or None, "af": ",".join(af) or None}
 
 
 def media_input(path):

@@ -34,7 +34,7 @@ Public Class AviSynthTests
 
     <Fact>
     Public Sub SoundIsEncodedByLameOrWrittenAsWav()
-        Dim avs As New AviSynthFullWrapper.AviSynth With {.inFilePath = Script("DirectShowSource(""" & Clip & """)")}
+        Dim avs As New AviSynthFullWrapper.AviSynth With {.inFilePath = Script("DirectShowSource(""" & Clip & """).SSRC(48000)")}
         For Each enc As String In {AppDomain.CurrentDomain.BaseDirectory & "\apps\lame\lame.exe", Nothing}
             avs.encoderPath = enc
             avs.arguments = "--abr 96 -q2"
@@ -43,10 +43,11 @@ Public Class AviSynthTests
             While avs.IsBusy
                 Threading.Thread.Sleep(100)
             End While
-            Dim info As String() = Sh("ffprobe", "-v error -show_entries stream=codec_name:format=duration -of default=nw=1:nk=1 " & _
+            Dim info As String() = Sh("ffprobe", "-v error -show_entries stream=codec_name,sample_rate:format=duration -of default=nw=1:nk=1 " & _
                                       avs.outFilePath.Replace("\", "/")).Trim().Split(vbLf)
             Assert.Equal(If(enc Is Nothing, "pcm_s16le", "mp3"), info(0).Trim())
-            Assert.InRange(Val(info(1)), 1.9, 2.1)
+            Assert.Equal("48000", info(1).Trim())
+            Assert.InRange(Val(info(2)), 1.9, 2.1)
         Next
     End Sub
 

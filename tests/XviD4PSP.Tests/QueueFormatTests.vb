@@ -8,7 +8,7 @@ Imports System.Windows.Forms
 Public Class QueueFormatTests
     ''' <summary>
     ''' Runs a 2 s 320x240 clip with stereo MP3 through the queue with the Preview picks (box, value,
-    ''' ...); returns the output's extension and its streams as "codec,height", or the log when there
+    ''' ...); returns the output's extension and its streams as "codec,height" / "codec,rate", or the log when there
     ''' is no output.
     ''' </summary>
     Private Shared Function RunJob(ByVal ParamArray picks() As String) As String
@@ -56,7 +56,7 @@ Public Class QueueFormatTests
         Settings.SetString("SavePath", old(1))
         Dim out As String = Directory.GetFiles(dir, "clip.*").FirstOrDefault()
         If out Is Nothing Then Return log
-        Return Path.GetExtension(out) & " " & String.Join(" ", Sh("ffprobe", "-v error -show_entries stream=codec_name,height -of csv=p=0 """ & out & """").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries))
+        Return Path.GetExtension(out) & " " & String.Join(" ", Sh("ffprobe", "-v error -show_entries stream=codec_name,height,sample_rate -of csv=p=0 """ & out & """").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries))
     End Function
 
     Private Shared Sub Expect(ByVal Streams As String, ByVal ParamArray picks() As String)
@@ -66,22 +66,22 @@ Public Class QueueFormatTests
 
     ' XviD video from mencoder, MP3 from lame through the script, muxed by AVI-Mux into the AVI.
     Public Shared Sub AviXvidMp3Job()
-        Expect(".avi mpeg4,240 mp3", "cbxFormat", "AVI", "cbxCodec", "XviD", "cbxCodecPreset2", "2-pass Simple", "cbxACodec", "MP3 CBR")
+        Expect(".avi mpeg4,240 mp3,44100", "cbxFormat", "AVI", "cbxCodec", "XviD", "cbxCodecPreset2", "2-pass Simple", "cbxACodec", "MP3 CBR")
     End Sub
 
     ' x264 in AVI writes video.264 whatever the audio, wrapped by avc2avi; AC3 and MP2 beside it and
     ' beside XviD are encoded apart and muxed, PCM comes from the script as a WAV.
     Public Shared Sub AviAudioBesideTheVideo()
-        Expect(".avi h264,240 ac3", "cbxFormat", "AVI", "cbxCodec", "x264", "cbxCodecPreset2", "1-pass Simple", "cbxACodec", "AC3")
-        Expect(".avi h264,240 pcm_s16le", "cbxFormat", "AVI", "cbxCodec", "x264", "cbxCodecPreset2", "Quantizer Simple", "cbxACodec", "PCM")
-        Expect(".avi mpeg4,240 mp2", "cbxFormat", "AVI", "cbxCodec", "XviD", "cbxCodecPreset2", "3-pass Ultra", "cbxACodec", "MP2")
+        Expect(".avi h264,240 ac3,44100", "cbxFormat", "AVI", "cbxCodec", "x264", "cbxCodecPreset2", "1-pass Simple", "cbxACodec", "AC3")
+        Expect(".avi h264,240 pcm_s16le,44100", "cbxFormat", "AVI", "cbxCodec", "x264", "cbxCodecPreset2", "Quantizer Simple", "cbxACodec", "PCM")
+        Expect(".avi mpeg4,240 mp2,44100", "cbxFormat", "AVI", "cbxCodec", "XviD", "cbxCodecPreset2", "3-pass Ultra", "cbxACodec", "MP2")
     End Sub
 
     ' MPEG-2 for DVD with its AC3 in one mencoder run; DV at its own frame size with PCM; FLV copies MP3.
     Public Shared Sub MpegDvAndFlvJobs()
-        Expect(".mpg dvd_nav_packet mpeg2video,576, ac3", "cbxFormat", "MPEG-2 PAL", "cbxCodecPreset2", "2-pass Ultra", "cbxACodec", "AC3")
-        Expect(".avi dvvideo,480 pcm_s16le", "cbxFormat", "AVI DV NTSC", "cbxACodec", "PCM")
-        Expect(".flv flv1,240 mp3", "cbxFormat", "FLV", "cbxCodecPreset2", "1-pass Extreme", "cbxACodec", "COPY")
+        Expect(".mpg dvd_nav_packet mpeg2video,576, ac3,48000", "cbxFormat", "MPEG-2 PAL", "cbxCodecPreset2", "2-pass Ultra", "cbxACodec", "AC3")
+        Expect(".avi dvvideo,480 pcm_s16le,48000", "cbxFormat", "AVI DV NTSC", "cbxACodec", "PCM")
+        Expect(".flv flv1,240 mp3,44100", "cbxFormat", "FLV", "cbxCodecPreset2", "1-pass Extreme", "cbxACodec", "COPY")
     End Sub
 
     <Fact>

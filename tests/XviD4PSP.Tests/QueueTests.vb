@@ -1,3 +1,4 @@
+Imports System.Text.RegularExpressions
 Imports System.Windows.Forms
 
 ''' <summary>
@@ -5,9 +6,9 @@ Imports System.Windows.Forms
 ''' The tools start from Application.StartupPath, so the bodies run through InApp.
 ''' </summary>
 Public Class QueueTests
-    ' A clip with sound (1 s unless said) in a new folder, which is also where the jobs save.
+    ' A 640x480 clip with sound (1 s unless said) in a new folder, which is also where the jobs save.
     Private Shared Function NewClip(ByVal name As String, Optional ByVal seconds As Integer = 1) As String
-        Dim clip As String = Make(name & ".avi", "ffmpeg -v error -f lavfi -i testsrc=d=" & seconds & ":s=320x240:r=25 -f lavfi -i sine=d=" & seconds & " -c:v mpeg4 -c:a mp3 " & name & ".avi")
+        Dim clip As String = Make(name & ".avi", "ffmpeg -v error -f lavfi -i testsrc=d=" & seconds & ":s=640x480:r=25 -f lavfi -i sine=d=" & seconds & " -c:v mpeg4 -c:a mp3 " & name & ".avi")
         Settings.SetString("SavePath", Path.GetDirectoryName(clip))
         Return clip
     End Function
@@ -29,7 +30,7 @@ Public Class QueueTests
         Settings.SetString("Format", format)
         Settings.SetString("CodecPreset", preset)
         Dim p As New Preview
-        p.ProcessOneFile(clip, New ArrayList From {clip}, "0x0x0x0", "320x240", 1, "00:00:01", "MPEG4", "", "MP3", "", "44100", _
+        p.ProcessOneFile(clip, New ArrayList From {clip}, "0x0x0x0", "640x480", 1, "00:00:01", "MPEG4", "", "MP3", "", "44100", _
                          "25.000", 25, 4D / 3D, 1, "44100", 1, 0, "", "", "", 1, False, "4:3", "", "", "")
         SetM(f, "JobP", New JobP)
         SetM(f, "FilesGroup", New ArrayList)
@@ -45,7 +46,12 @@ Public Class QueueTests
     End Sub
 
     Private Shared Function Probe(ByVal file As String) As String
-        Return Sh("ffprobe", "-v error -show_entries stream=codec_name -of csv=p=0 """ & file & """").Trim().Replace(vbLf, ",")
+        Return Sh("ffprobe", "-v error -show_entries stream=codec_name,width,height -of csv=p=0 """ & file & """").Trim().Replace(vbLf, ",")
+    End Function
+
+    ' The loudest sample in dB, as ffmpeg's volumedetect finds it.
+    Private Shared Function MaxVolume(ByVal file As String) As Double
+        Return Val(Regex.Match(Sh("sh", "-c ""ffmpeg -nostdin -i '" & file & "' -af volumedetect -f null - 2>&1"""), "max_volume: (\S+)").Groups(1).Value)
     End Function
 
     Private Shared Function Grid(ByVal f As MainForm) As DataGridView
@@ -64,14 +70,18 @@ Public Class QueueTests
     Public Shared Sub PspAndPmp()
         Dim clip As String = NewClip("clip")
         Dim f As MainForm = NewMainForm()
+        Settings.SetString("Normalize", "95%")
         AddJob(f, clip, "MP4 PSP 3.30", "1-pass Simple")
         AddJob(f, clip, "PMP AVC", "2-pass Simple")
         Assert.Equal(2, Grid(f).RowCount)
         RunQueue(f)
         Dim dir As String = Path.GetDirectoryName(clip)
         Assert.True(File.Exists(dir & "/clip.pmp"), Log(f))
-        Assert.Equal("h264,aac", Probe(dir & "/clip.mp4"))
-        Assert.Equal("h264,aac", Probe(dir & "/clip.pmp"))
+        ' Both at the largest 4:3 size that the PSP shows, their sound normalized to 95% (the -18 dB sine about 17.6 dB louder).
+        Assert.Equal("h264,368,272,aac", Probe(dir & "/clip.mp4"))
+        Assert.Equal("h264,368,272,aac", Probe(dir & "/clip.pmp"))
+        Assert.InRange(MaxVolume(dir & "/clip.mp4") - MaxVolume(clip), 16.5, 18.5)
+        Assert.InRange(MaxVolume(dir & "/clip.pmp") - MaxVolume(clip), 16.5, 18.5)
         ' The PSP's thumbnail beside the file, and the PMP's picture.
         Assert.True(File.Exists(dir & "/clip.JPG") And File.Exists(dir & "/clip.png"), Log(f))
         Assert.Equal(0, Grid(f).RowCount)
@@ -98,7 +108,7 @@ Public Class QueueTests
         RunQueue(f)
         Assert.Equal(1, Grid(f).RowCount)
         Assert.Equal("Errors", CStr(Grid(f).Rows(0).Cells("Status").Value))
-        Assert.Equal("h264,aac", Probe(Path.GetDirectoryName(clip) & "/clip.mp4"))
+        Assert.Equal("h264,640,480,aac", Probe(Path.GetDirectoryName(clip) & "/clip.mp4"))
         WaitFor(Function() File.Exists(power), 120)
         Assert.EndsWith(" Standby", File.ReadAllText(power).Trim())
         f.Dispose()
