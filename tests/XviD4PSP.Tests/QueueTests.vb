@@ -22,7 +22,8 @@ Public Class QueueTests
     End Function
 
     ' A job as the user adds one: the Preview opened on the clip with the format and preset kept
-    ' from the last job, accepted with Ok, which closes it into MainForm's EndFileSettingsAction.
+    ' from the last job, accepted with Ok; EndFileSettingsAction then queues it, as after the Preview's
+    ' ShowDialog in AddActionLevel2Complete.
     Private Shared Sub AddJob(ByVal f As MainForm, ByVal clip As String, ByVal format As String, ByVal preset As String)
         For Each key As String In {"Codec", "ACodec", "VBitrate", "Quantizer", "ABitrate"}
             Settings.SetString(key, "")
@@ -35,8 +36,9 @@ Public Class QueueTests
         SetM(f, "JobP", New JobP)
         SetM(f, "FilesGroup", New ArrayList)
         SetM(f, "p", p)
-        p.Show()
-        M(p, "btnOk").PerformClick()
+        AddHandler p.Shown, Sub() M(p, "btnOk").PerformClick()
+        p.ShowDialog()
+        Invoke(f, "EndFileSettingsAction")
     End Sub
 
     ' Start, as the Start button does, then wait until the queue has ended (Stop is disabled again).
