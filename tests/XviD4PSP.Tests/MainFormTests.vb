@@ -125,6 +125,8 @@ Public Class MainFormTests
         Dim clip As String = Path.Combine(dir, "clip.mp4")
         Sh("ffmpeg", "-v error -f lavfi -i testsrc=d=1:s=320x240:r=25 """ & clip & """")
         Dim f As New MainForm
+        ' The temp folder, where the player writes its script, is made by the start (Load), which this skips.
+        Directory.CreateDirectory(Settings.GetString("TempPath"))
         Dim files As New DataObject(DataFormats.FileDrop, New String() {Path.Combine(dir, "notes.txt"), clip})
         Dim opened As List(Of String) = DialogsClosed(Sub() Invoke(f, "DataGridView1_DragDrop", f, New DragEventArgs(files, 0, 0, 0, DragDropEffects.All, DragDropEffects.All)))
         Assert.Equal(clip, opened.Distinct().Single())
