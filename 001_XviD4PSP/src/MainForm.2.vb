@@ -426,13 +426,7 @@ Partial Public Class MainForm
                 ' The row of the job being processed is never removed, and a click on it does
                 ' nothing.
                 If Not (Job.Key = pRow.Код) Then
-                    JobListBindingSource.RemoveCurrent()
-                    If DataGridView1.CurrentRow IsNot Nothing Then JobListBindingSource.Position = DataGridView1.CurrentRow.Index
-                    ' After a removal, the last row is selected so the grid always has a
-                    ' selection.
-                    If (DataGridView1.SelectedRows.Count = 0) And (DataGridView1.Rows.Count > 0) Then
-                        DataGridView1.Rows(DataGridView1.Rows.Count - 1).Selected = True
-                    End If
+                    DeleteCurrent()
                 End If
             End If
         Else 'если wrkJobs не работает то обычное удаление
