@@ -925,11 +925,10 @@ Public Class VideoPlayer
                 CLeft.Visible = False
             End If
             If numCropR.Value > 0 Then
-                ' The right bar keeps its right edge fixed: its X moves by the change in width, so
-                ' a width going from 22 to 10 moves it 12 pixels right.
-                Dim add As Integer = CRight.Width - (numCropR.Value * WDif)
+                ' The right bar's right edge is put on the player's right edge: under Mono a hidden
+                ' anchored bar is not moved when the window narrows.
                 CRight.Width = numCropR.Value * WDif
-                CRight.Location = New Point(CRight.Location.X + add, 0)
+                CRight.Location = New Point(VideoPlayer1.Right - CRight.Width, 0)
                 CRight.Visible = True
             Else
                 CRight.Visible = False
@@ -943,11 +942,10 @@ Public Class VideoPlayer
             End If
 
             If numCropB.Value > 0 Then
-                ' Same as the right bar: Y moves by the change in height so that the bottom edge
-                ' stays fixed.
-                Dim add As Integer = CBottom.Height - (numCropB.Value * HDif)
+                ' Same as the right bar: the bottom bar lies on the player's bottom edge and takes
+                ' the player's width.
                 CBottom.Height = numCropB.Value * HDif
-                CBottom.Location = New Point(0, CBottom.Location.Y + add)
+                CBottom.Bounds = New Rectangle(0, VideoPlayer1.Bottom - CBottom.Height, VideoPlayer1.Width, CBottom.Height)
                 CBottom.Visible = True
             Else
                 CBottom.Visible = False

@@ -177,6 +177,7 @@ Public Class AddJobTests
     End Sub
 
     Public Shared Sub TypedCrop()
+        Directory.CreateDirectory(Settings.GetString("TempPath"))
         Dim avi As String = Make("a.avi", "ffmpeg -v error -f lavfi -i testsrc=d=1:s=320x240:r=25 -c:v mpeg4 a.avi")
         Dim v As New VideoPlayer With {.FilePath = avi, .FilesList = New ArrayList From {avi}}
         Dim crop As String = "", aspect As Decimal
@@ -184,17 +185,21 @@ Public Class AddJobTests
         u.When(Of VideoPlayer)(Function(x) M(x, "btnOk").Enabled, Sub(x)
             aspect = x.InputAspect
             ' Typed into each box, which is then left (by Tab or a click); the handlers are named W, H, T, B.
-            Dim typed As String() = {"8", "8", "16", "0"}
-            For i As Integer = 0 To 3
-                M(x, "numCrop" & "LRTB"(i)).Text = typed(i)
-                Invoke(x, "numCrop" & "WHTB"(i) & "_LostFocus", x, EventArgs.Empty)
+            Dim typed As String() = {"8", "8", "16", "0", "16"}
+            For i As Integer = 0 To 4
+                M(x, "numCrop" & "LRTBB"(i)).Text = typed(i)
+                Invoke(x, "numCrop" & "WHTBB"(i) & "_LostFocus", x, EventArgs.Empty)
+                If i = 3 Then crop = x.Crop & " " & M(x, "CLeft").Visible & M(x, "CRight").Visible & M(x, "CTop").Visible & M(x, "CBottom").Visible
             Next
-            crop = x.Crop & " " & M(x, "CLeft").Visible & M(x, "CRight").Visible & M(x, "CTop").Visible & M(x, "CBottom").Visible
+            ' The window narrowed after the form loaded, while the bars were hidden; the right and
+            ' bottom bars still end at the picture's edges.
+            Dim picture As Rectangle = M(x, "VideoPlayer1").Bounds, right As Rectangle = M(x, "CRight").Bounds, bottom As Rectangle = M(x, "CBottom").Bounds
+            crop &= " " & (right.Right = picture.Right) & (bottom.Bottom = picture.Bottom) & (bottom.Width = picture.Width)
             Click(x, "btnOk")
         End Sub)
         u.Run(Sub() v.ShowDialog())
 
-        Assert.Equal("8x8x16x0 TrueTrueTrueFalse", crop)
+        Assert.Equal("8x8x16x0 TrueTrueTrueFalse TrueTrueTrue", crop)
         Assert.NotEqual(aspect, v.InputAspect)
     End Sub
 
