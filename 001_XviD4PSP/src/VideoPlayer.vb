@@ -499,10 +499,6 @@ Public Class VideoPlayer
         CRight.Width = 0
         CBottom.Height = 0
         CTop.Height = 0
-        'Сдвигаем полоску внизу на 21 пиксел (на высоту тулбара)
-        CBottom.Location = New Point(0, CBottom.Location.Y + 21)
-        'Раздвигаем полоску справа на 22 пиксела (на ширину тулбара)
-        CRight.Location = New Point(CRight.Location.X + 22, 0)
 
         DisableButtons()
         btnExit.Text = Lang.Cancel
