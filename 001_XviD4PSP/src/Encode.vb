@@ -191,7 +191,7 @@ Public Class Encode
             ' These decoders return video with the audio, so the video is dropped before the
             ' channel work.
             If ADecoder = "QTInput" Or ADecoder = "AVIFileSource" Or ADecoder = "AVISource" Or ADecoder = "OpenDMLSource" Then
-                StreamToAVS.WriteLine("KillVideo(audio)")
+                StreamToAVS.WriteLine("audio = KillVideo(audio)")
             End If
             StreamToAVS.WriteLine()
             StreamToAVS.WriteLine(Lang.DetectAudioChannels)
@@ -692,6 +692,8 @@ Public Class Encode
             If AudioExt = "DTS" Then StreamToAVS.WriteLine("audio = NicDTSSource(""" & audio & """)")
             If AudioExt = "MPA" Then StreamToAVS.WriteLine("audio = NicMPASource(""" & audio & """)")
             If AudioExt = "WAV" Then StreamToAVS.WriteLine("audio = WAVSource(""" & audio & """)")
+            ' Without an audio file of these kinds the script gives the video alone.
+            If AudioExt <> "AC3" And AudioExt <> "DTS" And AudioExt <> "MPA" And AudioExt <> "WAV" Then StreamToAVS.WriteLine("Return video")
             StreamToAVS.WriteLine("AudioDub(video, audio)")
         Else
             If index = "" Then
@@ -713,6 +715,8 @@ Public Class Encode
                 If AudioExt = "DTS" Then StreamToAVS.WriteLine("audio = NicDTSSource(""" & audio & """)")
                 If AudioExt = "MPA" Then StreamToAVS.WriteLine("audio = NicMPASource(""" & audio & """)")
                 If AudioExt = "WAV" Then StreamToAVS.WriteLine("audio = WAVSource(""" & audio & """)")
+                ' Without an audio file of these kinds the script gives the video alone.
+                If AudioExt <> "AC3" And AudioExt <> "DTS" And AudioExt <> "MPA" And AudioExt <> "WAV" Then StreamToAVS.WriteLine("Return video")
                 StreamToAVS.WriteLine("AudioDub(video, audio)")
             End If
         End If
@@ -736,6 +740,8 @@ Public Class Encode
             If AudioExt = "DTS" Then StreamToAVS.WriteLine("audio = NicDTSSource(""" & audio & """)")
             If AudioExt = "MPA" Then StreamToAVS.WriteLine("audio = NicMPASource(""" & audio & """)")
             If AudioExt = "WAV" Then StreamToAVS.WriteLine("audio = WAVSource(""" & audio & """)")
+            ' Without an audio file of these kinds the script gives the video alone.
+            If AudioExt <> "AC3" And AudioExt <> "DTS" And AudioExt <> "MPA" And AudioExt <> "WAV" Then StreamToAVS.WriteLine("Return video")
 
             StreamToAVS.WriteLine()
             StreamToAVS.WriteLine(Lang.DetectAudioChannels)
@@ -813,6 +819,8 @@ Public Class Encode
                 If AudioExt = "DTS" Then StreamToAVS.WriteLine("audio = NicDTSSource(""" & audio & """)")
                 If AudioExt = "MPA" Then StreamToAVS.WriteLine("audio = NicMPASource(""" & audio & """)")
                 If AudioExt = "WAV" Then StreamToAVS.WriteLine("audio = WAVSource(""" & audio & """)")
+                ' Without an audio file of these kinds the script gives the video alone.
+                If AudioExt <> "AC3" And AudioExt <> "DTS" And AudioExt <> "MPA" And AudioExt <> "WAV" Then StreamToAVS.WriteLine("Return video")
 
                 StreamToAVS.WriteLine()
                 StreamToAVS.WriteLine(Lang.DetectAudioChannels)

@@ -115,7 +115,7 @@ Partial Public Class Language
         Dim selectsubtitlefile_str As String = ""
 
         If lang = "English" Then selectsubtitlefile_str = "Select subtitle file:"
-        If lang = "Spanish" Then selectsubtitlefile_str = "Seleccione archivo de subtítulos"
+        If lang = "Spanish" Then selectsubtitlefile_str = "Seleccione archivo de subtítulos:"
         If lang = "Russian" Then selectsubtitlefile_str = "Выберите файл субтитров:"
         If lang = "French" Then selectsubtitlefile_str = "Selectionnez le fichier de sous-titres:"
         If lang = "Portuguese" Then selectsubtitlefile_str = "Selecione arquivo de legenda:"

@@ -487,22 +487,20 @@ Partial Public Class MainForm
 
     Private Sub CopyToPSP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopyToPSP.Click 'Copy/Move to PSP
         ' Folders in the selection are skipped. If only folders are selected, the worker still
-        ' starts, with an empty FilesGroup.
-        If brOutput.SelectedListItems.Count > 0 Then
+        ' starts, with an empty FilesGroup. A click while a copy or move still runs is ignored.
+        If brOutput.SelectedListItems.Count > 0 And Not wrkCopyMove.IsBusy Then
             FilesGroup = New ArrayList
             For Each LI As ExplorerControls.ExpListItem In brOutput.SelectedListItems
                 If Not LI.CShItem.IsFolder Then FilesGroup.Add(LI.CShItem.Path)
             Next
             ' Tells the shared worker which action to run on FilesGroup.
             CopyMoveString = "CopyToPSP"
-            ' RunWorkerAsync throws InvalidOperationException if the previous copy or move is
-            ' still running.
             wrkCopyMove.RunWorkerAsync()
 
         End If
     End Sub
     Private Sub cmnMoveToPSP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnMoveToPSP.Click 'Copy/Move to PSP
-        If brOutput.SelectedListItems.Count > 0 Then
+        If brOutput.SelectedListItems.Count > 0 And Not wrkCopyMove.IsBusy Then
             FilesGroup = New ArrayList
             For Each LI As ExplorerControls.ExpListItem In brOutput.SelectedListItems
                 If Not LI.CShItem.IsFolder Then FilesGroup.Add(LI.CShItem.Path)

@@ -93,11 +93,14 @@ Partial Public Class MainForm
             End If
         Catch ex As Exception
             AddIgnoredItem(ex.Message)
+            ' A failed or cancelled transfer is only logged; the completion handler reports no success.
+            CopyMoveString = "failed"
         End Try
     End Sub
 
     Private Sub wrkCopyMove_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles wrkCopyMove.RunWorkerCompleted
         brOutput.RefreshBrowser()
+        If CopyMoveString = "failed" Then Exit Sub
         If CopyMoveString = "noPSP" Then
             PopupNotifier1.ContentText = Lang.ConnectPSP
             ' With popups disabled, the message goes to the log instead.
@@ -140,6 +143,7 @@ Partial Public Class MainForm
 
     Private Sub CreateTHMaction(ByVal FileList() As String)
         For Each FilePath As String In FileList
+            Dim f As New THMCreator
             Try
                 ' THM.avs is recreated for every selected file, and Append=False replaces the
                 ' previous script. Encoding.Default is the system ANSI code page, so path
@@ -150,7 +154,6 @@ Partial Public Class MainForm
                 sw.WriteLine("DirectShowSource(""" & FilePath & """, convertfps=true)")
                 sw.Close()
 
-                Dim f As New THMCreator
                 f.FilePath = FilePath
                 f.ShowDialog()
 
@@ -180,6 +183,7 @@ Partial Public Class MainForm
                 f.Dispose()
             Catch ex As Exception
                 AddIgnoredItem(ex.Message)
+                f.Dispose()
             End Try
         Next
 
@@ -193,7 +197,8 @@ Partial Public Class MainForm
         End Try
     End Sub
     Private Sub cmnDeleteAllFiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnClearTempFolder.Click
-        wrkCleaner.RunWorkerAsync()
+        ' A click while the folder is still being cleared is ignored.
+        If Not wrkCleaner.IsBusy Then wrkCleaner.RunWorkerAsync()
     End Sub
 
     Private Sub wrkCleaner_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles wrkCleaner.DoWork

@@ -120,7 +120,9 @@ Partial Public Class MainForm
                 AddIgnoredItem(ex.Message)
             End Try
         Else
-            res = True
+            ' A disc was found: an error while listing its VOBs is logged, and nothing is added.
+            If e.Error IsNot Nothing Then AddIgnoredItem(e.Error.Message)
+            res = e.Error Is Nothing
         End If
         If res Then
             AddActionLevel1()
@@ -404,11 +406,14 @@ Partial Public Class MainForm
         'и убиваем висящие процессы VD
         Try
             ' Every process named VirtualDub is killed, including ones this form did not start.
-            ' WaitForExit blocks until each one has ended.
+            ' WaitForExit blocks until each one has ended. One that cannot be killed is passed over.
             Dim myProcesses() As Process = Process.GetProcessesByName("VirtualDub")
             For Each myProcess As Process In myProcesses
-                myProcess.Kill()
-                myProcess.WaitForExit()
+                Try
+                    myProcess.Kill()
+                    myProcess.WaitForExit()
+                Catch ex As Exception
+                End Try
             Next
         Catch ex As Exception
         End Try

@@ -51,8 +51,11 @@ Partial Public Class MainForm
             Settings.SetString("DecimalSeparator", CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
 
             ' Kills every running DGindex process, including ones this program did not start.
+            ' One that cannot be killed is logged, and the start goes on.
             For Each proc As Process In Process.GetProcessesByName("DGindex")
-                proc.Kill()
+                Try : proc.Kill()
+                Catch ex As Exception : AddIgnoredItem(ex.Message)
+                End Try
             Next
 
             Dim checkform As New Check()

@@ -124,6 +124,7 @@ Partial Public Class MainForm
                 Else
                     EnableButtons()
                     If Calc.ValidateVOBName(JobP.FilePath) Then FilesGroup.Clear()
+                    play.Dispose()
                     Exit Sub
                 End If
                 play.Dispose()
@@ -175,6 +176,7 @@ Partial Public Class MainForm
                     If Not Me.wrkJobs.IsBusy Then
                         btnClear.Enabled = True
                     End If
+                    play.Dispose()
                     Exit Sub
                 End If
 
@@ -211,6 +213,7 @@ Partial Public Class MainForm
                     JobP.SubTitles = play.subtitles
                 Else
                     EnableButtons()
+                    play.Dispose()
                     Exit Sub
                 End If
 
@@ -420,11 +423,12 @@ Partial Public Class MainForm
                 ' Committed at once and the grid rebuilt: Mono drops a pending new row and lists a committed one twice.
                 CType(JobListBindingSource.AddNew(), DataRowView).EndEdit()
                 JobListBindingSource.ResetBindings(False)
-                p.Dispose()
             End If
         Catch ex As Exception
             AddIgnoredItem(ex.Message)
         End Try
+        ' Accepted or not, the closed dialog is done with.
+        p.Dispose()
         ' This also runs after the Catch, so an error in one file still moves on to the next file
         ' in FilesGroup.
         If FilesGroup.Count > 0 Then

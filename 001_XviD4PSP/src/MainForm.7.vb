@@ -11,9 +11,10 @@ Partial Public Class MainForm
     ''' are kept. Any exception is shown in a message box, and fields filled before it stay set.
     ''' </summary>
     Private Sub GetInfoFromAVS(ByVal AVSFile As String, ByVal ext As String)
+        Dim AVI As BeHappy.AviSynthClip = Nothing
         Try
             Dim AVS As New BeHappy.AviSynthScriptEnvironment
-            Dim AVI As BeHappy.AviSynthClip = AVS.OpenScriptFile(AVSFile, BeHappy.AviSynthColorspace.RGB24)
+            AVI = AVS.OpenScriptFile(AVSFile, BeHappy.AviSynthColorspace.RGB24)
 
             ' A lone "x" is what the width & "x" & height pattern leaves when both sides are
             ' empty.
@@ -69,13 +70,15 @@ Partial Public Class MainForm
                     JobP.InputACodec = "AviSynth"
                 End If
             End If
-            If JobP.ABitrate = "" Then JobP.ABitrate = Format(AVI.AvgBytesPerSec / 1000, "#### Kbps")
+            ' Bytes per second times 8 are bits: 88200 B/s (44.1 kHz, 16-bit mono) give 706 Kbps.
+            If JobP.ABitrate = "" Then JobP.ABitrate = Format(AVI.AvgBytesPerSec * 8 / 1000, "#### Kbps")
 
             AVI.Dispose()
             AVS = Nothing
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            If AVI IsNot Nothing Then AVI.Dispose()
         End Try
     End Sub
 

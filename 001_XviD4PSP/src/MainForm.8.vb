@@ -381,11 +381,12 @@ Partial Public Class MainForm
             If Job.OutputFormat = "AVI" And Job.OutputACodec.Contains("AAC") Then
                 ' AVI output with AAC needs a further step that produces audio.aac before muxing.
                 MakeAAC()
+                ' A stop is looked at first, so it is not reported as an error.
+                If Stopped Then Exit Sub
                 If Not File.Exists(Settings.GetString("TempPath") + "\audio.aac") Then
                     SetJobStatus("Errors")
                     Exit Sub
                 End If
-                If Stopped Then Exit Sub
             End If
 
             'Упаковываем результат

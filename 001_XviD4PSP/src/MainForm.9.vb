@@ -470,9 +470,10 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub _atomShell_Progress(ByRef Progress As atomProgress) Handles atom.Progress
-        If ProgressBar1.Maximum <> 100 Then
+        ' The bar counts frames, up to the last one.
+        If ProgressBar1.Maximum <> Progress.FrameMax Then
             SetProgressBarValue(0)
-            SetProgressBarMaximum(100)
+            SetProgressBarMaximum(Progress.FrameMax)
         Else
             If Progress.FrameCurrent <= Progress.FrameMax Then
                 SetProgressBarValue(Progress.FrameCurrent)

@@ -118,7 +118,8 @@ Partial Public Class Preview
         If cbxCodec.Text <> "COPY" Then
             gbCLI.Enabled = True
             cbxVBitrate.Enabled = True
-            numSize.Enabled = True
+            ' A quantizer sets no size, so the size box stays off for it.
+            numSize.Enabled = Not cbxCodecPreset2.Text.Contains("Quantizer")
             gbFilters.Enabled = True
             grBlack.Enabled = True
             gbPresets.Enabled = True

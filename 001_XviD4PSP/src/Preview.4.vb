@@ -91,7 +91,7 @@ Partial Public Class Preview
         If sPreset = "3-pass" Then
             tbxVideoCLI.Text = "--pass 1 --stats .stats " & sFake1stPass & sThreads
             tbxVideoCLI2.Text = "--pass 3 --stats .stats " & sCLI & sThreads
-            tbxVideoCLI3.Text = "--pass 3 --stats .stats " & sCLI & sThreads
+            tbxVideoCLI3.Text = "--pass 2 --stats .stats " & sCLI & sThreads
         End If
     End Sub
 #End Region

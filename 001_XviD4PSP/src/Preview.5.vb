@@ -208,8 +208,9 @@ Partial Public Class Preview
 
             If passmode = "3-pass" Then
                 codec_mp1 = "-of avi" + std_res + " -ovc xvid -xvidencopts max_bframes=" + mp4opts.ToString + vparams + ":turbo" + xvid_turbo + ":pass=1" + threads + " -nosound"
-                codec_mp2 = "-of avi" + std_res + " -ovc xvid -xvidencopts max_bframes=" + mp4opts.ToString + vparams + ":turbo" + xvid_turbo + ":pass=3" + threads + " -nosound"
-                codec_mp4 = "-of avi" + std_res + " -ovc xvid  -xvidencopts bitrate=" + cbxVBitrate.Text + ":max_bframes=" + mp4opts.ToString + vparams + xvid_turbo + ":pass=3" + threads + audio_opts
+                ' XviD knows passes 1 and 2 only: the middle and final passes both read pass 1's log.
+                codec_mp2 = "-of avi" + std_res + " -ovc xvid -xvidencopts max_bframes=" + mp4opts.ToString + vparams + ":turbo" + xvid_turbo + ":pass=2" + threads + " -nosound"
+                codec_mp4 = "-of avi" + std_res + " -ovc xvid  -xvidencopts bitrate=" + cbxVBitrate.Text + ":max_bframes=" + mp4opts.ToString + vparams + xvid_turbo + ":pass=2" + threads + audio_opts
             End If
 
             If passmode = "Quanti" Then

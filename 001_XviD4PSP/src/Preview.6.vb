@@ -85,7 +85,7 @@ Partial Public Class Preview
                     CodecStrS2 = "-vcodec flv -b " & cbxVBitrate.Text & "k" & CodecStrFlv & " -bf 0 -pass 3" & ThreadCount & " -an"
                     CodecStrS3 = "-vcodec flv -b " & cbxVBitrate.Text & "k" & CodecStrFlv & " -bf 0 -pass 3" & ThreadCount & NoAudio
                 Case "Quanti"
-                    CodecStrS1 = "-vcodec flv -qscale " & cbxVBitrate.Text & "k" & CodecStrFlv & " -bf 0" & ThreadCount & NoAudio
+                    CodecStrS1 = "-vcodec flv -qscale " & cbxVBitrate.Text & CodecStrFlv & " -bf 0" & ThreadCount & NoAudio
             End Select
         End If
         '------------------------------------------------------------------------------------------------------------
@@ -143,7 +143,7 @@ Partial Public Class Preview
                     CodecStrS2 = "-f avi -vcodec mpeg4" & VTAG & " -b " & cbxVBitrate.Text & "k" & CodecStrBf & " -bf " & Bframes & " -pass 3" & ThreadCount & " -an"
                     CodecStrS3 = "-f avi -vcodec mpeg4" & VTAG & " -b " & cbxVBitrate.Text & "k" & CodecStrBf & " -bf " & Bframes & " -pass 3" & ThreadCount & NoAudio
                 Case "Quanti"
-                    CodecStrS1 = "-f avi -vcodec mpeg4" & VTAG & " -qscale " & cbxVBitrate.Text & "k" & CodecStrBf & " -bf " & Bframes & ThreadCount & NoAudio
+                    CodecStrS1 = "-f avi -vcodec mpeg4" & VTAG & " -qscale " & cbxVBitrate.Text & CodecStrBf & " -bf " & Bframes & ThreadCount & NoAudio
             End Select
         End If
         '-----------------------------------------------------------------------------
@@ -172,7 +172,7 @@ Partial Public Class Preview
                     CodecStrS2 = "-f avi -vcodec xvid" & VTAG & " -b " & cbxVBitrate.Text & "k" & CodecStrBf & " -bf " & Bframes & " -pass 3" & ThreadCount & " -an"
                     CodecStrS3 = "-f avi -vcodec xvid" & VTAG & " -b " & cbxVBitrate.Text & "k" & CodecStrBf & " -bf " & Bframes & " -pass 3" & ThreadCount & NoAudio
                 Case "Quanti"
-                    CodecStrS1 = "-f avi -vcodec xvid" & VTAG & " -qscale " & cbxVBitrate.Text & "k" & CodecStrBf & " -bf " & Bframes & ThreadCount & NoAudio
+                    CodecStrS1 = "-f avi -vcodec xvid" & VTAG & " -qscale " & cbxVBitrate.Text & CodecStrBf & " -bf " & Bframes & ThreadCount & NoAudio
             End Select
         End If
         '---------------------------------------------------------------------------------------------------
@@ -243,8 +243,8 @@ Partial Public Class Preview
         ' the chosen container needs.
         tbxSavePath.Text = Calc.GetPath(tbxSavePath.Text) & "\" & Calc.GetName(tbxSavePath.Text) & "." & GetOutExtension()
         ' This keeps the source from being overwritten: a match becomes name.recode.ext with the
-        ' extension lowercased. The comparison is exact and case-sensitive.
-        If tbxSavePath.Text = inFile Then tbxSavePath.Text = Calc.RemoveExtention(tbxSavePath.Text) & ".recode." & Calc.GetExtension(tbxSavePath.Text).ToString.ToLower
+        ' extension lowercased. The comparison ignores case, as the file system does.
+        If tbxSavePath.Text.ToUpper = inFile.ToUpper Then tbxSavePath.Text = Calc.RemoveExtention(tbxSavePath.Text) & ".recode." & Calc.GetExtension(tbxSavePath.Text).ToString.ToLower
         ' Each list is refilled before its selection is applied. SetCLI runs last so the command
         ' lines see the final choices.
         SetVCodecList() : SetVCodecs()

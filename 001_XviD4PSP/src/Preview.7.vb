@@ -84,7 +84,7 @@ Partial Public Class Preview
 
             'Задание входной герометрии для MPEG-2
             If cbxFormat.Text = "MPEG-2 PAL" Or cbxFormat.Text = "MPEG-2 NTSC" Then
-                If cbxAspect.Text = "1.765" Then
+                If cbxAspect.Text = "1.765 (16:9)" Then
                     output_a = 1.765
                     ' Assigning to an Integer rounds, e.g. 720 / 1.765 = 407.9 gives 408.
                     input_r.Height = input_r.Width / output_a
@@ -366,6 +366,7 @@ Partial Public Class Preview
                     'обновляем путь к звуку, если функция не обновила при загрузке
                     tbxAudioPath.Text = dvd.GetIndexAudio(pv.index, pv.AudioTrack)
                     If tbxAudioPath.Text = "" Then tbxAudioPath.Text = dvd.GetRealTrack(pv.index)
+                    pv.Audio = tbxAudioPath.Text
                 End If
             End If
 

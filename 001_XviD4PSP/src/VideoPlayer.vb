@@ -360,8 +360,8 @@ Public Class VideoPlayer
         Dim tmpAr As String = InputAspectString.Replace("/", ":")
         Select Case InputResolution
             Case "720x480"
-                ' For 720x480 the frame ratio is 1.5, so 16:9 gives 1.5 × 1.085 = 1.6275.
-                If tmpAr = "16:9" Then InputAspect *= 1.085
+                ' For 720x480 the frame ratio is 1.5, so 16:9 gives 1.5 × 1.185 = 1.7775.
+                If tmpAr = "16:9" Then InputAspect *= 1.185
                 If tmpAr = "4:3" Then InputAspect *= 0.889
             Case "720x576"
                 ' For 720x576 the frame ratio is 1.25, so 16:9 gives 1.25 × 1.422 = 1.7775.
@@ -563,7 +563,7 @@ Public Class VideoPlayer
                         InputFrameRate = ifo.GetFrameRateString
                         InputSize = Calc.GetSizeFromTitleString(cbxTitles.Text)
                         'Составляем список озвучки для выделения инфы о выбранной дорожке
-                        For a As Integer = 0 To ifo.GetNumAudio
+                        For a As Integer = 0 To ifo.GetNumAudio - 1
                             trackid = ifo.GetAudioDesc(a)
                             If Not trackid = Nothing Then
                                 track = Format(ifo.GetTrackNumber(a), "00") + ". " & DVD.ConvertAudioName(trackid)
@@ -1013,9 +1013,10 @@ Public Class VideoPlayer
     Private Sub GetInfoFromAVS(ByVal AVSFile As String, ByVal ext As String)
         ' Fills only fields that are still empty or zero, so values already taken from the IFO or
         ' MediaInfo are kept.
+        Dim Clip As XviD4PSP.BeHappy.AviSynthClip = Nothing
         Try
             Dim Env As New XviD4PSP.BeHappy.AviSynthScriptEnvironment()
-            Dim Clip As XviD4PSP.BeHappy.AviSynthClip = Env.OpenScriptFile(AVSFile, XviD4PSP.BeHappy.AviSynthColorspace.RGB24)
+            Clip = Env.OpenScriptFile(AVSFile, XviD4PSP.BeHappy.AviSynthColorspace.RGB24)
             If InputResolution = "" Or InputResolution = "x" Then
                 InputResolution = CStr(Clip.VideoWidth) + "x" + CStr(Clip.VideoHeight)
                 InputAspect = CDec(Clip.VideoWidth / Clip.VideoHeight)
@@ -1058,10 +1059,12 @@ Public Class VideoPlayer
             End If
 
             'аудио битрейта нет в avs поэтому посчитаем его инахе
-            If ABitrate = "" And Not CDbl(InputSampleRate) = 0 Then ABitrate = Format(Clip.AvgBytesPerSec / 1000, "#### Kbps")
+            If ABitrate = "" And Not CDbl(InputSampleRate) = 0 Then ABitrate = Format(Clip.AvgBytesPerSec * 8 / 1000, "#### Kbps")
             Clip.Dispose()
             Env = Nothing
-        Catch ex As Exception : MessageBox.Show(ex.Message) : End Try
+        Catch ex As Exception : MessageBox.Show(ex.Message)
+            If Clip IsNot Nothing Then Clip.Dispose()
+        End Try
     End Sub
     'Получаем информацию с помощью библиотеки мяу-инфо
     Private Sub GetFileInfo(ByVal FileName As String, ByVal Redetect As Boolean)

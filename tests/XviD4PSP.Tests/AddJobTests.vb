@@ -201,6 +201,39 @@ Public Class AddJobTests
 
         Assert.Equal("8x8x16x0 TrueTrueTrueFalse TrueTrueTrue", crop)
         Assert.NotEqual(aspect, v.InputAspect)
+
+        ' A 720x480 picture flagged 16:9 is shown at 16:9.
+        avi = Make("n.avi", "ffmpeg -v error -f lavfi -i testsrc=d=1:s=720x480:r=30000/1001 -aspect 16:9 -c:v mpeg4 n.avi")
+        v = New VideoPlayer With {.FilePath = avi, .FilesList = New ArrayList From {avi}}
+        u = New User
+        u.When(Of VideoPlayer)(Function(x) M(x, "btnOk").Enabled, Sub(x)
+            crop = M(x, "cbxAspect").Text
+            Click(x, "btnOk")
+        End Sub)
+        u.Run(Sub() v.ShowDialog())
+        Assert.Equal("1.778", crop)
+    End Sub
+
+    <Fact>
+    Public Sub ScriptGoesStraightToThePreviewWithItsClipsValues()
+        InApp.Run(GetType(AddJobTests), "AddScript")
+    End Sub
+
+    Public Shared Sub AddScript()
+        Dim avi As String = Make("s.avi", "ffmpeg -v error -f lavfi -i testsrc=d=1:s=320x240:r=25 -f lavfi -i sine=d=1 -c:v mpeg4 -c:a pcm_s16le s.avi")
+        Dim avs As String = Path.ChangeExtension(avi, "avs")
+        File.WriteAllText(avs, "DirectShowSource(""" & avi & """)")
+        Dim main As MainForm = StartWith(avs)
+        Dim values As String = ""
+        Dim u As New User
+        u.When(Of Preview)(Function(p) M(p, "btnOk").Enabled, Sub(p)
+            values = String.Join(" ", p.inFile, p.pv.InputResolution, p.pv.InputFrameRate, p.pv.InputABitrate)
+            Click(p, "btnCancel")
+        End Sub)
+        u.Run(AddressOf main.Show)
+        main.Dispose()
+        ' 44.1 kHz 16-bit mono sound: 705.6 kbit/s.
+        Assert.Equal(avs & " 320x240 25.000 706 Kbps", values)
     End Sub
 
     <Fact>

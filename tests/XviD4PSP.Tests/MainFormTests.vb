@@ -94,8 +94,11 @@ Public Class MainFormTests
             Next
             Dim f As New MainForm
             M(f, "brOutput").SelectFolder(out)
-            Send(f, "CopyToPSP_Click", "clip.mp4", "MAQ12345.MP4")
-            Send(f, "cmnMoveToPSP_Click", "film.pmp")
+            Send(f, "CopyToPSP_Click", False, "clip.mp4", "MAQ12345.MP4")
+            ' A move asked for while the copy runs is not taken.
+            Send(f, "cmnMoveToPSP_Click", True, "film.pmp")
+            Assert.True(File.Exists(Path.Combine(out, "film.pmp")))
+            Send(f, "cmnMoveToPSP_Click", True, "film.pmp")
             For Each n As String In {"VIDEO/clip.mp4", "VIDEO/clip.srt", "MP_ROOT/100ANV01/MAQ12345.MP4", "PSP/VIDEO/film.pmp"}
                 Assert.True(File.Exists(Path.Combine(stick, n)), n)
             Next
@@ -107,8 +110,8 @@ Public Class MainFormTests
         End Try
     End Sub
 
-    ''' <summary>Selects the files in the output browser and runs the menu handler to its end.</summary>
-    Private Shared Sub Send(ByVal f As MainForm, ByVal handler As String, ByVal ParamArray names() As String)
+    ''' <summary>Selects the files in the output browser and runs the menu handler, to its end when wait.</summary>
+    Private Shared Sub Send(ByVal f As MainForm, ByVal handler As String, ByVal wait As Boolean, ByVal ParamArray names() As String)
         Dim lv As ListView = CType(M(f, "brOutput"), Control).Controls.OfType(Of ListView)().First()
         ' The list keeps a selection only once it has its window.
         Dim created As IntPtr = lv.Handle
@@ -116,7 +119,29 @@ Public Class MainFormTests
             item.Selected = names.Contains(item.Text)
         Next
         Invoke(f, handler, f, EventArgs.Empty)
-        WaitFor(Function() Not M(f, "wrkCopyMove").IsBusy, 120)
+        If wait Then WaitFor(Function() Not M(f, "wrkCopyMove").IsBusy, 120)
+    End Sub
+
+    <Fact>
+    Public Sub ClearingTheTempFolderDeletesItsFilesAndKeepsItsFolders()
+        Dim f As New MainForm
+        ' The worker logs each file through the window's handle.
+        Dim created As IntPtr = f.Handle
+        Dim kept As String = Settings.GetString("TempPath")
+        Dim temp As String = NewFolder()
+        Directory.CreateDirectory(Path.Combine(temp, "sub"))
+        File.WriteAllText(Path.Combine(temp, "sub", "a.avs"), "")
+        Settings.SetString("TempPath", temp)
+        Try
+            ' A second click while the first clearing runs is no error.
+            M(f, "cmnClearTempFolder").PerformClick()
+            M(f, "cmnClearTempFolder").PerformClick()
+            Assert.True(WaitFor(Function() Not M(f, "wrkCleaner").IsBusy, 30))
+        Finally
+            Settings.SetString("TempPath", kept)
+        End Try
+        Assert.Equal({Path.Combine(temp, "sub")}, Directory.GetFileSystemEntries(temp, "*", SearchOption.AllDirectories))
+        f.Dispose()
     End Sub
 
     <Fact>

@@ -4,12 +4,12 @@ Imports System.Windows.Forms
 Public Class PreviewTests
     ' A 320x240 4:3 clip with stereo AAC at 48 kHz, passed as MainForm passes the player's values.
     ' The format is the one kept from the last job; the other kept choices are cleared.
-    Private Shared Function NewJob(ByVal format As String, ByVal seconds As Integer, Optional ByVal aspect As Decimal = 4D / 3D) As Preview
+    Private Shared Function NewJob(ByVal format As String, ByVal seconds As Integer, Optional ByVal aspect As Decimal = 4D / 3D, Optional ByVal clip As String = Nothing) As Preview
         For Each key As String In {"Codec", "ACodec", "CodecPreset", "VBitrate", "Quantizer", "ABitrate"}
             Settings.SetString(key, "")
         Next
         Settings.SetString("Format", format)
-        Dim clip As String = Path.Combine(Path.GetTempPath(), "x4p_" & Guid.NewGuid().ToString("N")) & "\clip.mp4"
+        If clip Is Nothing Then clip = Path.Combine(Path.GetTempPath(), "x4p_" & Guid.NewGuid().ToString("N")) & "\clip.mp4"
         Dim p As New Preview
         p.ProcessOneFile(clip, New ArrayList From {clip}, "0x0x0x0", "320x240", seconds, "00:10:00", "AVC", "500 Kbps", "AAC", "128 Kbps", "48000", _
                          "25.000", seconds * 25, aspect, 2, "48000", 1, 0, "PPF", "", "", 1, False, "4:3", "", "", "")
@@ -85,6 +85,17 @@ Public Class PreviewTests
             Assert.Contains(f(1), Items(M(p, "cbxResolution")).Split(","c))
             Assert.Contains(f(2), CStr(M(p, "tbxVideoCLI").Text))
         Next
+        p.Close()
+    End Sub
+
+    <Fact>
+    Public Sub FormatGivesTheOutputANewNameBesideTheSourceAndMpeg2AWideAspect()
+        ' A source in the output folder whose name differs from the output's in case only.
+        Dim source As String = Settings.GetString("SavePath") & "\CLIP.MP4"
+        Dim p As Preview = NewJob("MP4 iPod", 600, 16D / 9D, source)
+        Assert.NotEqual(source.ToUpper, CStr(M(p, "tbxSavePath").Text).ToUpper)
+        Pick(M(p, "cbxFormat"), "MPEG-2 PAL")
+        Assert.Equal("1.765 (16:9)|16:9", M(p, "cbxAspect").Text & "|" & p.pv.InputAspectString)
         p.Close()
     End Sub
 End Class
