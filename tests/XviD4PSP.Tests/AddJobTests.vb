@@ -205,13 +205,14 @@ Public Class AddJobTests
         ' A 720x480 picture flagged 16:9 is shown at 16:9.
         avi = Make("n.avi", "ffmpeg -v error -f lavfi -i testsrc=d=1:s=720x480:r=30000/1001 -aspect 16:9 -c:v mpeg4 n.avi")
         v = New VideoPlayer With {.FilePath = avi, .FilesList = New ArrayList From {avi}}
+        Dim shown As String = ""
         u = New User
         u.When(Of VideoPlayer)(Function(x) M(x, "btnOk").Enabled, Sub(x)
-            crop = M(x, "cbxAspect").Text
+            shown = M(x, "cbxAspect").Text
             Click(x, "btnOk")
         End Sub)
         u.Run(Sub() v.ShowDialog())
-        Assert.Equal("1.778", crop)
+        Assert.Equal("1.778", shown)
     End Sub
 
     <Fact>
