@@ -1,5 +1,3 @@
-Imports XviD4PSP
-Namespace Global.XviD4PSP
 Partial Public Class Language
     ''' <summary>
     ''' Created before lang because field initializers run in declaration order, and lang's
@@ -487,4 +485,4 @@ Partial Public Class Language
         Return text
     End Function
 
-End Class : End Namespace
+End Class
