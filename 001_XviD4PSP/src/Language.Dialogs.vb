@@ -266,17 +266,17 @@ Partial Public Class Language
         Return open_str
     End Function
 
-    Public Function ExtraсtSound() As String
-        Dim extraсtsound_str As String = ""
+    Public Function ExtractSound() As String
+        Dim extractsound_str As String = ""
 
-        If lang = "English" Then extraсtsound_str = "Extraсt sound"
-        If lang = "Spanish" Then extraсtsound_str = "Extraer sonido"
-        If lang = "Russian" Then extraсtsound_str = "Извлекаем звук"
-        If lang = "French" Then extraсtsound_str = "Extraire le son"
-        If lang = "Portuguese" Then extraсtsound_str = "Extrair som"
-        If lang = "German" Then extraсtsound_str = "Extrahiere sound"
+        If lang = "English" Then extractsound_str = "Extraсt sound"
+        If lang = "Spanish" Then extractsound_str = "Extraer sonido"
+        If lang = "Russian" Then extractsound_str = "Извлекаем звук"
+        If lang = "French" Then extractsound_str = "Extraire le son"
+        If lang = "Portuguese" Then extractsound_str = "Extrair som"
+        If lang = "German" Then extractsound_str = "Extrahiere sound"
 
-        Return extraсtsound_str
+        Return extractsound_str
     End Function
 
     Public Function Stopped() As String

@@ -7,7 +7,7 @@ Partial Public Class Language
     Private Settings As New Settings
     ''' <summary>
     ''' Read once, when this object is built. A language saved later is not picked up by this
-    ''' instance unless b is assigned.
+    ''' instance unless Name is assigned.
     ''' </summary>
     Private lang As String = Settings.GetString("Language")
 
@@ -15,7 +15,7 @@ Partial Public Class Language
     ''' Replaces the language for every later label from this instance. No check is made: a name
     ''' outside the six known ones makes every label return an empty string.
     ''' </summary>
-    Public Property b() As String
+    Public Property Name() As String
         Get
             Return lang
         End Get

@@ -486,8 +486,8 @@ Public Partial Class Language
         If lang = "German" Then Return "Popup-Meldungen aktivieren"
     End Function
 
-    Public Function ExtraсtSubtitles() As String
-        ExtraсtSubtitles = ""
+    Public Function ExtractSubtitles() As String
+        ExtractSubtitles = ""
         If lang = "English" Then Return "Extract subtitles"
         If lang = "Spanish" Then Return "Extraer subtítulos"
         If lang = "Russian" Then Return "Извлекаем субтитры"

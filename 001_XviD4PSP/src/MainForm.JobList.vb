@@ -12,9 +12,9 @@ Partial Public Class MainForm
         ' Only a change to another language is stored and applied to Lang. Setting the box to the
         ' current language (as Load does) only refreshes the texts. (A box in a menu under Mono
         ' never has the focus, so Focused can't tell the user's choice.)
-        If cbxLanguage.Text <> Lang.b Then
+        If cbxLanguage.Text <> Lang.Name Then
             Settings.SetString("Language", cbxLanguage.Text)
-            Lang.b = cbxLanguage.Text
+            Lang.Name = cbxLanguage.Text
             SetLang()
         End If
         SetLang()

@@ -31,7 +31,7 @@ Partial Public Class MainForm
 
             Me.cbxLanguage.Text = CStr(Me.Settings.GetString("Language"))
             ' Load reads the saved language before SetLang runs.
-            Lang.b = cbxLanguage.Text
+            Lang.Name = cbxLanguage.Text
             Me.cbxProcessPriority.Text = CStr(Me.Settings.GetString("ProcessPriority"))
 
             ' The setting strings are converted to Boolean implicitly. A value that cannot be
@@ -358,7 +358,7 @@ Partial Public Class MainForm
 #Region "ExtractSound"
     Private Sub ExtractSound()
         SetProcessText("")
-        SetTimeStampInfo(Lang.ExtraсtSound())
+        SetTimeStampInfo(Lang.ExtractSound())
         Dim OutFile As String = ""
 
         ' A codec not listed here leaves OutFile empty when it is passed to ExtractSound.

@@ -158,7 +158,7 @@ Partial Public Class MainForm
     'Извлечение звука из аудио AVS
     Private Sub ExtractSoundFromAVS(ByVal InputFile As String, ByVal OutputFile As String)
         SetProcessText("")
-        SetTimeStampInfo(Lang.ExtraсtSound)
+        SetTimeStampInfo(Lang.ExtractSound)
         ' Cleared so an encoder path left by an earlier MakeSound run is not reused.
         avs.encoderPath = Nothing
         avs.outFilePath = OutputFile

@@ -58,7 +58,7 @@ Partial Class Preview
         Me.lblSize = New System.Windows.Forms.Label
         Me.cbxVBitrate = New System.Windows.Forms.ComboBox
         Me.numSize = New System.Windows.Forms.NumericUpDown
-        Me.lblCodeс = New System.Windows.Forms.Label
+        Me.lblCodec = New System.Windows.Forms.Label
         Me.cbxCodecPreset2 = New System.Windows.Forms.ComboBox
         Me.lblx264mode = New System.Windows.Forms.Label
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip
@@ -620,7 +620,7 @@ Partial Class Preview
         Me.gbVideo.Controls.Add(Me.lblSize)
         Me.gbVideo.Controls.Add(Me.cbxVBitrate)
         Me.gbVideo.Controls.Add(Me.numSize)
-        Me.gbVideo.Controls.Add(Me.lblCodeс)
+        Me.gbVideo.Controls.Add(Me.lblCodec)
         Me.gbVideo.Font = New System.Drawing.Font("Tahoma", 8.25!)
         Me.gbVideo.Location = New System.Drawing.Point(325, 6)
         Me.gbVideo.Name = "gbVideo"
@@ -681,15 +681,15 @@ Partial Class Preview
         Me.numSize.TabIndex = 80
         Me.numSize.Value = New Decimal(New Integer() {700, 0, 0, 0})
         '
-        'lblCodeс
+        'lblCodec
         '
-        Me.lblCodeс.AutoSize = True
-        Me.lblCodeс.Font = New System.Drawing.Font("Tahoma", 8.25!)
-        Me.lblCodeс.Location = New System.Drawing.Point(9, 18)
-        Me.lblCodeс.Name = "lblCodeс"
-        Me.lblCodeс.Size = New System.Drawing.Size(41, 13)
-        Me.lblCodeс.TabIndex = 71
-        Me.lblCodeс.Text = "Codeс:"
+        Me.lblCodec.AutoSize = True
+        Me.lblCodec.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        Me.lblCodec.Location = New System.Drawing.Point(9, 18)
+        Me.lblCodec.Name = "lblCodec"
+        Me.lblCodec.Size = New System.Drawing.Size(41, 13)
+        Me.lblCodec.TabIndex = 71
+        Me.lblCodec.Text = "Codeс:"
         '
         'cbxCodecPreset2
         '

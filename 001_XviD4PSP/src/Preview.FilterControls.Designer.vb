@@ -8,7 +8,7 @@ Partial Class Preview
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
     Friend WithEvents btnOk As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnCancel As System.Windows.Forms.ToolStripButton
-    Friend WithEvents lblCodeс As System.Windows.Forms.Label
+    Friend WithEvents lblCodec As System.Windows.Forms.Label
     Friend WithEvents cbxDeNoiseString As System.Windows.Forms.ComboBox
     Friend WithEvents gbVideo As System.Windows.Forms.GroupBox
     Friend WithEvents numSize As System.Windows.Forms.NumericUpDown

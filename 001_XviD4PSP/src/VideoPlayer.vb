@@ -674,11 +674,11 @@ Public Class VideoPlayer
                             'Выгружаем дорожку из исходника, если ее нет
                             If Not System.IO.File.Exists(audio) Then
                                 StopAction()
-                                Text = Lang.ExtraсtSound
+                                Text = Lang.ExtractSound
                                 DisableButtons()
                                 Accept = True
                                 btnExit.Text = Lang.StopMenu
-                                enc.GenTextAVS(Lang.ExtraсtSound)
+                                enc.GenTextAVS(Lang.ExtractSound)
                                 ReloadVideo(Settings.GetString("TempPath") & "\fake.avs")
                                 wrkExtractSound.RunWorkerAsync()
                                 Exit Sub
@@ -712,11 +712,11 @@ Public Class VideoPlayer
                         'Выгружаем дорожку, если ее нет
                         If Not System.IO.File.Exists(subtitles) Then
                             StopAction()
-                            Text = Lang.ExtraсtSubtitles
+                            Text = Lang.ExtractSubtitles
                             DisableButtons()
                             Accept = True
                             btnExit.Text = Lang.StopMenu
-                            enc.GenTextAVS(Lang.ExtraсtSubtitles)
+                            enc.GenTextAVS(Lang.ExtractSubtitles)
                             ReloadVideo(Settings.GetString("TempPath") & "\fake.avs")
                             wrkExtractSubs.RunWorkerAsync()
                             Exit Sub
