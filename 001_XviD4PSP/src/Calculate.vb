@@ -107,7 +107,7 @@ Public Class Calculate
 
     ''' <summary>The leading number of the text, with "." or "," as the decimal mark: "1.765 (16:9)" gives 1.765.</summary>
     Public Shared Function ConvertToDecimal(ByVal Text As String) As Decimal
-        Dim m As Match = Regex.Match(CStr(Text), "-?\d+([.,]\d+)?")
+        Dim m As Match = Regex.Match(Text, "-?\d+([.,]\d+)?")
         If Not m.Success Then Return 0
         Return Decimal.Parse(m.Value.Replace(",", "."), CultureInfo.InvariantCulture)
     End Function
@@ -151,7 +151,7 @@ Public Class Calculate
 
     Public Shared Function ListToArray(ByVal Text As String, ByVal FilePath As String) As ArrayList
         Dim list As New ArrayList
-        For Each item As String In CStr(Text).Split("|"c)
+        For Each item As String In Text.Split("|"c)
             If item <> "" Then list.Add(item)
         Next
         If list.Count = 0 Then list.Add(FilePath)

@@ -39,7 +39,7 @@ Public Class Settings
 
     Public Shared Sub SetString(ByVal Key As String, ByVal Value As String)
         Using rk As RegistryKey = Registry.CurrentUser.CreateSubKey(KeyPath)
-            rk.SetValue(Key, CStr(Value))
+            rk.SetValue(Key, Value)
         End Using
     End Sub
 
