@@ -62,7 +62,7 @@ Public Class Encode
         ' Encoding.Default writes in the ANSI code page.
         Dim StreamToAVS As New System.IO.StreamWriter(Settings.GetString("TempPath") & "\" & Calc.GetName(FileOut) & ".avs", False, System.Text.Encoding.Default)
 
-        Dim WorkExt As String = Calc.GetExtension(FilePath).ToString.ToUpper
+        Dim WorkExt As String = Calc.GetExtension(FilePath).ToUpper
         Dim AudioExt As String = Calc.GetExtension(audio)
         Dim WriteAudio As Boolean = True
         ' With NO or COPY the script opens no audio source, ends with "Return video", and any Trim
@@ -538,7 +538,7 @@ Public Class Encode
                ByVal ADecoder As String, _
                ByVal index As String)
         Dim StreamToAVS As New System.IO.StreamWriter(Settings.GetString("TempPath") & "\Gain.avs", False, System.Text.Encoding.Default)
-        Dim WorkExt As String = Calc.GetExtension(FilePath).ToString.ToUpper
+        Dim WorkExt As String = Calc.GetExtension(FilePath).ToUpper
         Dim AudioExt As String = ""
         AudioExt = Calc.GetExtension(audio)
         StreamToAVS.WriteLine(Lang.LoadPlugins)
