@@ -83,7 +83,7 @@ Public Class Encode
         Dim PlusFiles As Integer
         Dim OutputRes As Size
         Dim WorkC As Integer
-        Dim FluxSmooth As Boolean = False
+        Dim FFT3DLoaded As Boolean = False
         ' Every loadplugin and Import must precede the lines that call those functions, so the
         ' whole header is written before any source line.
         StreamToAVS.WriteLine(Lang.LoadPlugins)
@@ -97,7 +97,7 @@ Public Class Encode
         If DeInterlaceChecked = True Then StreamToAVS.WriteLine("loadplugin(""" & Application.StartupPath & "\apps\AviSynthPlugins\" & DeInterlaceType & ".dll"")")
         ' The flag only records that the denoise header loaded an FFT3D plugin. The sharpen header
         ' loads FFT3DFilter or FFT3DGPU itself only when it is False.
-        FluxSmooth = False
+        FFT3DLoaded = False
         'set denoiser header
         If DeNoiseChecked = True Then
             If DeNoiseType = "TemporalCleaner" Then StreamToAVS.WriteLine("loadplugin(""" & Application.StartupPath & "\apps\AviSynthPlugins\TemporalCleaner.dll"")")
@@ -106,11 +106,11 @@ Public Class Encode
             'FFT3DFilter denoise
             If DeNoiseType = "FFT3DFilter" Then
                 StreamToAVS.WriteLine("loadplugin(""" & Application.StartupPath & "\apps\AviSynthPlugins\fft3dfilter.dll"")")
-                FluxSmooth = True
+                FFT3DLoaded = True
             End If
             If DeNoiseType = "FFT3DGPU" Then
                 StreamToAVS.WriteLine("loadplugin(""" & Application.StartupPath & "\apps\AviSynthPlugins\FFT3dGPU.dll"")")
-                FluxSmooth = True
+                FFT3DLoaded = True
             End If
         End If
         'set sharpener header
@@ -131,8 +131,8 @@ Public Class Encode
             If SharpenType = "MSharpen" Then StreamToAVS.WriteLine("loadplugin(""" & Application.StartupPath & "\apps\AviSynthPlugins\MSharpen.dll"")")
             If SharpenType = "WarpSharp" Then StreamToAVS.WriteLine("loadplugin(""" & Application.StartupPath & "\apps\AviSynthPlugins\WarpSharp.dll"")")
             'FFT3DFilter sharpen
-            If SharpenType = "FFT3DFilter" And FluxSmooth = False Then StreamToAVS.WriteLine("loadplugin(""" & Application.StartupPath & "\apps\AviSynthPlugins\fft3dfilter.dll"")")
-            If SharpenType = "FFT3DGPU" And FluxSmooth = False Then StreamToAVS.WriteLine("loadplugin(""" & Application.StartupPath & "\apps\AviSynthPlugins\FFT3dGPU.dll"")")
+            If SharpenType = "FFT3DFilter" And FFT3DLoaded = False Then StreamToAVS.WriteLine("loadplugin(""" & Application.StartupPath & "\apps\AviSynthPlugins\fft3dfilter.dll"")")
+            If SharpenType = "FFT3DGPU" And FFT3DLoaded = False Then StreamToAVS.WriteLine("loadplugin(""" & Application.StartupPath & "\apps\AviSynthPlugins\FFT3dGPU.dll"")")
         End If
         StreamToAVS.WriteLine()
         StreamToAVS.WriteLine(Lang.LoadVideoAndAudio)
