@@ -68,10 +68,10 @@ Public Class Encode
         ' With NO or COPY the script opens no audio source, ends with "Return video", and any Trim
         ' acts on video alone.
         If OutputACodec = "NO" Or OutputACodec = "COPY" Then WriteAudio = False
-        Dim cx As Integer
-        Dim cy As Integer
-        Dim cw As Integer
-        Dim ch As Integer
+        Dim CropL As Integer
+        Dim CropR As Integer
+        Dim CropT As Integer
+        Dim CropB As Integer
         Dim BlackSize As Size
         Dim InFile As String
         Dim InFiles As String
@@ -382,13 +382,13 @@ Public Class Encode
             StreamToAVS.WriteLine("video = video.Tweak(" & TweakString & ")")
         End If
         'crop + resize
-        cx = Calc.GetW(Crop, "x")
-        cy = Calc.GetH(Crop, "x")
-        cw = Calc.GetBW(Crop, "x")
-        ch = Calc.GetBH(Crop, "x")
+        CropL = Calc.GetW(Crop, "x")
+        CropR = Calc.GetH(Crop, "x")
+        CropT = Calc.GetBW(Crop, "x")
+        CropB = Calc.GetBH(Crop, "x")
         BlackSize.Width = Calc.GetW(Black, "x")
         BlackSize.Height = Calc.GetH(Black, "x")
-        If InputResolution <> OutputResolution Or cx <> 0 Or cy <> 0 Or cw <> 0 Or ch <> 0 Or BlackSize.Width <> 0 Or BlackSize.Height <> 0 Then
+        If InputResolution <> OutputResolution Or CropL <> 0 Or CropR <> 0 Or CropT <> 0 Or CropB <> 0 Or BlackSize.Width <> 0 Or BlackSize.Height <> 0 Then
             OutputRes.Width = Calc.GetW(OutputResolution, "x")
             OutputRes.Height = Calc.GetH(OutputResolution, "x")
             If Interlace = "TFF" Or Interlace = "BFF" Or Interlace = "Interlaced" Then
@@ -398,18 +398,17 @@ Public Class Encode
                     ' output with 8 cropped from the top becomes a 240-line resize with 4 cropped.
                     ' VB rounds the Double from "/" to the nearest even Integer, so 5 becomes 2.
                     OutputRes.Height = OutputRes.Height / 2
-                    If cw <> 0 Then cw = cw / 2
-                    If ch <> 0 Then ch = ch / 2
+                    If CropT <> 0 Then CropT = CropT / 2
+                    If CropB <> 0 Then CropB = CropB / 2
                     If BlackSize.Height <> 0 Then BlackSize.Height = BlackSize.Height / 2
                 End If
             End If
             StreamToAVS.WriteLine()
             StreamToAVS.WriteLine(Lang.ChangeMovieResolution)
-            If cx <> 0 Or cy <> 0 Or cw <> 0 Or ch <> 0 Then
-                ' AviSynth Crop takes left, top, then right and bottom as negative numbers. The
-                ' values are passed in the order cx, cw, cy, ch, so only cw and ch are vertical
-                ' and only they are halved for fields.
-                StreamToAVS.WriteLine("video = video.Crop(" & cx & ", " & cw & ", -" & cy & ", -" & ch & ")")
+            If CropL <> 0 Or CropR <> 0 Or CropT <> 0 Or CropB <> 0 Then
+                ' AviSynth Crop takes left, top, then right and bottom as negative numbers. Only CropT
+                ' and CropB are vertical, and only they are halved for fields.
+                StreamToAVS.WriteLine("video = video.Crop(" & CropL & ", " & CropT & ", -" & CropR & ", -" & CropB & ")")
             End If
             If FilterResize = "BicubicResize+" Then
                 ' The resize leaves room for borders on both sides. A 640x480 output with 0x40
