@@ -986,15 +986,15 @@ Public Class Encode
             ' append directly.
             InFile = InFile & """" & InFiles & """" & " "
         Next
-        Dim AudioExt As String
+        Dim WorkExt As String
         Dim ProcessMuxer As New System.Diagnostics.Process
-        AudioExt = Calc.GetExtension(FilePath)
-        If AudioExt = "OGM" Then
+        WorkExt = Calc.GetExtension(FilePath)
+        If WorkExt = "OGM" Then
             ProcessMuxer.StartInfo.WorkingDirectory = Application.StartupPath & "\apps\OGMDemuxer"
             ProcessMuxer.StartInfo.FileName = Application.StartupPath & "\apps\OGMDemuxer\OGMDemuxer.exe"
             ProcessMuxer.StartInfo.Arguments = "tracks " & InFile & "-p " & AudioTrack & ":" & """" & AudioPath & """"
         Else
-            If AudioExt = "MKV" Then
+            If WorkExt = "MKV" Then
                 ProcessMuxer.StartInfo.WorkingDirectory = Application.StartupPath & "\apps\MKVtoolnix"
                 ProcessMuxer.StartInfo.FileName = Application.StartupPath & "\apps\MKVtoolnix\mkvextract.exe"
                 ' + binds tighter than &, so the track number is AudioTrack plus one; 2 gives 3.
