@@ -244,7 +244,7 @@ Partial Public Class Preview
         tbxSavePath.Text = Calc.GetPath(tbxSavePath.Text) & "\" & Calc.GetName(tbxSavePath.Text) & "." & GetOutExtension()
         ' This keeps the source from being overwritten: a match becomes name.recode.ext with the
         ' extension lowercased. The comparison ignores case, as the file system does.
-        If tbxSavePath.Text.ToUpper = inFile.ToUpper Then tbxSavePath.Text = Calc.RemoveExtention(tbxSavePath.Text) & ".recode." & Calc.GetExtension(tbxSavePath.Text).ToString.ToLower
+        If tbxSavePath.Text.ToUpper = inFile.ToUpper Then tbxSavePath.Text = Calc.RemoveExtention(tbxSavePath.Text) & ".recode." & Calc.GetExtension(tbxSavePath.Text).ToLower
         ' Each list is refilled before its selection is applied. SetCLI runs last so the command
         ' lines see the final choices.
         SetVCodecList() : SetVCodecs()

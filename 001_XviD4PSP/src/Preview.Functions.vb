@@ -152,7 +152,7 @@ Partial Public Class Preview
 
     'Автоматическое определение файла субтитров:
     Private Sub SetSubtitles()
-        Dim subname As String = CStr(Calc.RemoveExtention(inFile))
+        Dim subname As String = Calc.RemoveExtention(inFile)
         ' Each later match overwrites the earlier one, so .smi wins over all others and .srt has
         ' the lowest priority. With no match the box keeps its current text.
         If File.Exists(subname + ".srt") Then tbxSubtitles.Text = subname + ".srt" 'SubRip
@@ -277,7 +277,7 @@ Partial Public Class Preview
         Dim force_i As Integer
         Dim in_f As String = ""
         If inFilesList.Count > 1 Then
-            in_f = dvd.ConvertAtoS_d2v(inFilesList, CStr(Calc.GetPath(inFile))) 'Making a string in format file1+file2 for DGIndex
+            in_f = dvd.ConvertAtoS_d2v(inFilesList, Calc.GetPath(inFile)) 'Making a string in format file1+file2 for DGIndex
         Else
             in_f = inFile
         End If
@@ -463,7 +463,7 @@ Partial Public Class Preview
                 .Title = Lang.SelectSubtitleFile
                 .Multiselect = False
                 If Not Settings.GetString("OpenPath") = "" Then
-                    Dim path As String = CStr(Calc.GetPath(CStr(Settings.GetString("OpenPath"))))
+                    Dim path As String = Calc.GetPath(Settings.GetString("OpenPath"))
                     ' Folder plus "\." as file name makes the dialog open in the last used folder.
                     If Len(path) > 2 Then .FileName = path + "\."
                 End If
@@ -487,7 +487,7 @@ Partial Public Class Preview
                 .Title = Lang.SelectAudioFile
                 .Multiselect = False
                 If Not Settings.GetString("OpenPath") = "" Then
-                    Dim path As String = CStr(Calc.GetPath(CStr(Settings.GetString("OpenPath"))))
+                    Dim path As String = Calc.GetPath(Settings.GetString("OpenPath"))
                     If Len(path) > 2 Then .FileName = path + "\."
                 End If
                 If .ShowDialog = DialogResult.OK Then

@@ -427,7 +427,7 @@ Partial Public Class Preview
         End Select
     End Sub
     Private Sub SetFrameRate()
-        Dim inputFps As Decimal = CDec(Calc.ConvertToDecimal(pv.InputFrameRate))
+        Dim inputFps As Decimal = Calc.ConvertToDecimal(pv.InputFrameRate)
         Select Case cbxFormat.Text
             Case "MPEG-2 PAL", "AVI DV PAL"
                 cbxFps.Text = "25.000"
