@@ -457,7 +457,6 @@ Partial Public Class Preview
         Dim openfile As New OpenFileDialog
         Try
             With openfile
-                Dim inputextension As String = cbxFormat.Text
                 .Filter = Lang.Subtitles + ": srt, sub, idx, ssa, ass, psb, smi" + _
                         "|*.srt;*.sub;*.idx;*.ssa;*.ass;*.psb;*.smi"
                 .Title = Lang.SelectSubtitleFile
