@@ -62,14 +62,14 @@ Partial Public Class Preview
         Dim si As New SysInfo
         Dim sThreads As String = " --threads " & si.Get_Processors_Number
         If cbxMatrix.Text <> "" And cbxMatrix.Text <> "Default" Then
-            Dim sqlite As String = ""
+            Dim sMatrix As String = ""
             ' Quoted so that a startup path with spaces stays one argument.
-            sqlite &= " --cqmfile """ & Application.StartupPath & "\apps\x264\cmatrix\" & cbxMatrix.Text & ".cfg"""
-            sqlite &= " --aq-strength 0.5 --aq-sensitivity 15.0"
-            If cbxMatrix.Text = "M4G HighDetail V3.1" Then sqlite &= " --deadzone-inter 6 --deadzone-intra 6"
-            sCLI &= sqlite
+            sMatrix &= " --cqmfile """ & Application.StartupPath & "\apps\x264\cmatrix\" & cbxMatrix.Text & ".cfg"""
+            sMatrix &= " --aq-strength 0.5 --aq-sensitivity 15.0"
+            If cbxMatrix.Text = "M4G HighDetail V3.1" Then sMatrix &= " --deadzone-inter 6 --deadzone-intra 6"
+            sCLI &= sMatrix
             ' Matrix options go into both lines so that every pass uses the same quantization.
-            sFake1stPass &= sqlite
+            sFake1stPass &= sMatrix
         End If
         ' Unused boxes are cleared so options from an earlier multi-pass choice don't remain.
         If sPreset = "Quanti" Then
