@@ -347,7 +347,7 @@ Partial Public Class Preview
 #Region "AVS_action"
     Private Sub AVS_action()
         Try
-            Dim temp As String = Calc.GetExtension(inFile)
+            Dim ext As String = Calc.GetExtension(inFile)
             ' Form values are copied into pv before any background job starts, so the job and the
             ' script builder see the current choices.
             pv.Volume = cbxNormalize.Text
@@ -357,7 +357,7 @@ Partial Public Class Preview
             pv.Audio = tbxAudioPath.Text
 
             'DVD индекс не создан - создаём
-            If cbxVDecode.Text = "MPEG2Source" And temp <> "D2V" Then
+            If cbxVDecode.Text = "MPEG2Source" And ext <> "D2V" Then
                 If Not dvd.IndexExists(inFile, pv.DVDName) Then
                     DisableButtons()
                     wrkGenD2V.RunWorkerAsync()
@@ -370,7 +370,7 @@ Partial Public Class Preview
                 End If
             End If
 
-            If temp = "AVI" And cbxADecode.Text = "NicAC3Source" And Not SoundExtracted And pv.Audio = "" Then
+            If ext = "AVI" And cbxADecode.Text = "NicAC3Source" And Not SoundExtracted And pv.Audio = "" Then
                 DisableButtons()
                 wrkExtractSound.RunWorkerAsync()
                 Exit Sub
