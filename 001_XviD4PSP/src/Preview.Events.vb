@@ -244,11 +244,11 @@ Partial Public Class Preview
                 ' Takes the first digits-character-digits run in the line, e.g. "3.52" from
                 ' "Performing amplification of 3.52 dB". The dot is unescaped, so any separator
                 ' character is accepted.
-                Dim Str As New Regex("(\d+.\d+)", RegexOptions.CultureInvariant Or _
-                                                  RegexOptions.IgnorePatternWhitespace Or _
-                                                  RegexOptions.IgnoreCase Or _
-                                                  RegexOptions.Compiled)
-                Dim Ms As Match = Str.Match(Line)
+                Dim rx As New Regex("(\d+.\d+)", RegexOptions.CultureInvariant Or _
+                                                 RegexOptions.IgnorePatternWhitespace Or _
+                                                 RegexOptions.IgnoreCase Or _
+                                                 RegexOptions.Compiled)
+                Dim Ms As Match = rx.Match(Line)
                 If Ms.Success Then Gain = Ms.Groups.Item(1).Value
             End If
         End If
