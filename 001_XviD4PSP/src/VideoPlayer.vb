@@ -735,32 +735,32 @@ Public Class VideoPlayer
         End If
     End Sub
     Private Sub wrkExtractSubs_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles wrkExtractSubs.DoWork
-        Dim a As String = ""
+        Dim infiles As String = ""
 
         For Each i As String In FilesList
-            a += """" + i + """" + " "
+            infiles += """" + i + """" + " "
         Next
 
         Dim prcs As New System.Diagnostics.Process()
         ' The subtitle id is counted after the audio tracks listed in cbxTracks. With two audio
         ' tracks, subtitle 01 gives 3, and mkvextract below gets one more, 4.
         Dim trackid As Integer = cbxTracks.Items.Count + subnum
-        Dim tracknum As String = Calc.GetExtension(FilePath)
+        Dim ext As String = Calc.GetExtension(FilePath)
 
-        If tracknum = "OGM" Then
+        If ext = "OGM" Then
             prcs.StartInfo.WorkingDirectory = Application.StartupPath + "\apps\OGMDemuxer"
             prcs.StartInfo.FileName = Application.StartupPath + "\apps\OGMDemuxer\OGMDemuxer.exe"
-            prcs.StartInfo.Arguments = "tracks " + a + "-p " + CStr(trackid) + ":" + _
+            prcs.StartInfo.Arguments = "tracks " + infiles + "-p " + CStr(trackid) + ":" + _
                 """" + subtitles + """"
-        ElseIf tracknum = "MKV" Then
+        ElseIf ext = "MKV" Then
             prcs.StartInfo.WorkingDirectory = Application.StartupPath + "\apps\MKVtoolnix"
             prcs.StartInfo.FileName = Application.StartupPath + "\apps\MKVtoolnix\mkvextract.exe"
-            prcs.StartInfo.Arguments = "tracks " + a + " " + CStr(trackid + 1) + ":" + _
+            prcs.StartInfo.Arguments = "tracks " + infiles + " " + CStr(trackid + 1) + ":" + _
             """" + subtitles + """"
         Else
             prcs.StartInfo.WorkingDirectory = Application.StartupPath + "\apps\mencoder"
             prcs.StartInfo.FileName = Application.StartupPath + "\apps\mencoder\mplayer.exe"
-            prcs.StartInfo.Arguments = a + "-aid " + CStr(AudioTrack) + " -dumpaudio -dumpfile " + _
+            prcs.StartInfo.Arguments = infiles + "-aid " + CStr(AudioTrack) + " -dumpaudio -dumpfile " + _
             """" + subtitles + """"
         End If
 
