@@ -6,7 +6,7 @@ Public Class PreviewPlayer
     Public aspect As Decimal
     Public res As String = ""
 
-    Private Sub THMCreator_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub PreviewPlayer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
 
@@ -29,7 +29,7 @@ Public Class PreviewPlayer
             MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
-    Private Sub THMCreator_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub PreviewPlayer_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         VideoPlayer1.CleanUp()                                                  '/ Terminate the Video object
         VideoPlayer1.close()
     End Sub

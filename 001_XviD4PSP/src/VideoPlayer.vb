@@ -804,9 +804,9 @@ Public Class VideoPlayer
         StopAction()
     End Sub
     ''' <summary>
-    ''' Handles btnPlay; the one button toggles between play and pause.
+    ''' The one button toggles between play and pause.
     ''' </summary>
-    Private Sub btnPause_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPlay.Click
+    Private Sub btnPlay_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPlay.Click
         If VideoPlayer1.status = "Running" Then
             PauseAction()
         Else
@@ -836,7 +836,7 @@ Public Class VideoPlayer
         InputFrames = Seconds * Convert.ToDouble(FrameRateD)
         SetTimeLine(VideoPlayer1.m_objMediaPosition.CurrentPosition)
     End Sub
-    Private Sub SetEnd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSetEnd.Click
+    Private Sub btnSetEnd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSetEnd.Click
         EndPos = VideoPlayer1.m_objMediaPosition.CurrentPosition 'запоминаем до какой секунды выделяем
         ' Same rule as btnSetStart_Click. EndPos starts at the full duration, so setting only a
         ' start trims to the end.
