@@ -84,23 +84,23 @@ Public Class PreviewPlayer
     Private Sub btnLeft_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLeft.Click
         PauseAction()
         ' One frame back, e.g. 1/25 = 0.04 s at 25 fps.
-        Dim T As Double = VideoPlayer1.m_objMediaPosition.CurrentPosition - (1 / VideoPlayer1.framerate)
+        Dim pos As Double = VideoPlayer1.m_objMediaPosition.CurrentPosition - (1 / VideoPlayer1.framerate)
         ' A step landing at or outside 0 and the duration is ignored.
-        If T > 0 And T < VideoPlayer1.m_objMediaPosition.Duration Then
-            VideoPlayer1.setposition(T)
+        If pos > 0 And pos < VideoPlayer1.m_objMediaPosition.Duration Then
+            VideoPlayer1.setposition(pos)
             ' The slider holds the step rounded to whole seconds.
-            Me.TrackBar1.Value = CInt(T)
-            SetTimeLine(T)
+            Me.TrackBar1.Value = CInt(pos)
+            SetTimeLine(pos)
         End If
     End Sub
 
     Private Sub btnRight_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRight.Click
         PauseAction()
-        Dim T As Double = VideoPlayer1.m_objMediaPosition.CurrentPosition + (1 / VideoPlayer1.framerate)
-        If T > 0 And T < VideoPlayer1.m_objMediaPosition.Duration Then
-            VideoPlayer1.setposition(T)
-            Me.TrackBar1.Value = CInt(T)
-            SetTimeLine(T)
+        Dim pos As Double = VideoPlayer1.m_objMediaPosition.CurrentPosition + (1 / VideoPlayer1.framerate)
+        If pos > 0 And pos < VideoPlayer1.m_objMediaPosition.Duration Then
+            VideoPlayer1.setposition(pos)
+            Me.TrackBar1.Value = CInt(pos)
+            SetTimeLine(pos)
         End If
     End Sub
 
