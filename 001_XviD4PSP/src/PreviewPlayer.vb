@@ -58,7 +58,7 @@ Public Class PreviewPlayer
         ' Stop the timer so a tick can't overwrite the slider value while seeking.
         Me.PlayTimer.Stop()
         VideoPlayer1.setposition(Me.TrackBar1.Value)
-        SetTimeLine(CDbl(Me.TrackBar1.Value))
+        SetTimeLine(Me.TrackBar1.Value)
         If Me.VideoPlayer1.status = "Running" Then
             Me.PlayTimer.Start()
         Else
