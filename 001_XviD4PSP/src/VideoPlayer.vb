@@ -394,7 +394,7 @@ Public Class VideoPlayer
         cbxAspect.Items.Clear()
         Dim tmpAr As String = Format(InputAspect, "0.000").Replace(",", ".")
         If tmpAr < "1.333" Then cbxAspect.Items.Add(tmpAr)
-        ' This condition and the ones at 952 and 954 are always true, so the three preset entries
+        ' This condition and the two like it below are always true, so the three preset entries
         ' are always present, with the measured value inserted among them in order. For example,
         ' 1.500 gives 1.333 (4:3), 1.500, 1.765 (16:9), 2.353.
         If Not (tmpAr = "1.333") Or (tmpAr = "1.333") Then cbxAspect.Items.Add("1.333 (4:3)")
