@@ -1042,7 +1042,7 @@ Public Class VideoPlayer
             If InputVCodec = "" Then
                 If ext = "D2V" Then InputVCodec = "DGIndex" Else : InputVCodec = "AviSynth"
             End If
-            If VBitrate = "" Then VBitrate = CStr(0)
+            If VBitrate = "" Then VBitrate = "0"
             If InputACodec = "" Then
                 If ext = "D2V" Then
                     'Т.к в Д2В нет информации о звуке по этому
