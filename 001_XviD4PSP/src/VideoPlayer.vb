@@ -83,7 +83,6 @@ Public Class VideoPlayer
 
     Private Sub LoadActionLevel1()
         Try
-            Dim name As String = FilePath
             Dim ext As String = Calc.GetExtension(FilePath)
             If ext = "D2V" Then 'Если d2v файл, то проверяем возможность распознавания дорожек (если вообще возможно)
                 audio = DVD.GetIndexAudio(FilePath, 1) 'Для двд достаем дорожку из индекса
@@ -92,7 +91,7 @@ Public Class VideoPlayer
                     Exit Sub 'Выходим чтобы не запускать LoadActionLevel2()
                 End If
             End If
-            DVDName = DVD.GetDVDName(name)
+            DVDName = DVD.GetDVDName(FilePath)
             'Проверяем возможность индексации в ходе Action 1
             If ext = "VOB" Or ext = "TS" Or ext = "MPG" Or ext = "MPE" Or ext = "MPEG" Or ext = "M2P" Or ext = "M2V" Or ext = "MOD" Then
                 If Not DVD.IndexExists(FilePath, DVDName) Then
