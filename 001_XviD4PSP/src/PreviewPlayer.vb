@@ -6,7 +6,7 @@ Public Class PreviewPlayer
     Public aspect As Decimal
     Public res As String = ""
 
-    Private Sub THMCreator_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub PreviewPlayer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
 
@@ -29,7 +29,7 @@ Public Class PreviewPlayer
             MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
-    Private Sub THMCreator_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub PreviewPlayer_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         VideoPlayer1.CleanUp()                                                  '/ Terminate the Video object
         VideoPlayer1.close()
     End Sub
@@ -58,7 +58,7 @@ Public Class PreviewPlayer
         ' Stop the timer so a tick can't overwrite the slider value while seeking.
         Me.PlayTimer.Stop()
         VideoPlayer1.setposition(Me.TrackBar1.Value)
-        SetTimeLine(CDbl(Me.TrackBar1.Value))
+        SetTimeLine(Me.TrackBar1.Value)
         If Me.VideoPlayer1.status = "Running" Then
             Me.PlayTimer.Start()
         Else
@@ -84,23 +84,23 @@ Public Class PreviewPlayer
     Private Sub btnLeft_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLeft.Click
         PauseAction()
         ' One frame back, e.g. 1/25 = 0.04 s at 25 fps.
-        Dim T As Double = VideoPlayer1.m_objMediaPosition.CurrentPosition - (1 / VideoPlayer1.framerate)
+        Dim pos As Double = VideoPlayer1.m_objMediaPosition.CurrentPosition - (1 / VideoPlayer1.framerate)
         ' A step landing at or outside 0 and the duration is ignored.
-        If T > 0 And T < VideoPlayer1.m_objMediaPosition.Duration Then
-            VideoPlayer1.setposition(T)
+        If pos > 0 And pos < VideoPlayer1.m_objMediaPosition.Duration Then
+            VideoPlayer1.setposition(pos)
             ' The slider holds the step rounded to whole seconds.
-            Me.TrackBar1.Value = CInt(T)
-            SetTimeLine(T)
+            Me.TrackBar1.Value = CInt(pos)
+            SetTimeLine(pos)
         End If
     End Sub
 
     Private Sub btnRight_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRight.Click
         PauseAction()
-        Dim T As Double = VideoPlayer1.m_objMediaPosition.CurrentPosition + (1 / VideoPlayer1.framerate)
-        If T > 0 And T < VideoPlayer1.m_objMediaPosition.Duration Then
-            VideoPlayer1.setposition(T)
-            Me.TrackBar1.Value = CInt(T)
-            SetTimeLine(T)
+        Dim pos As Double = VideoPlayer1.m_objMediaPosition.CurrentPosition + (1 / VideoPlayer1.framerate)
+        If pos > 0 And pos < VideoPlayer1.m_objMediaPosition.Duration Then
+            VideoPlayer1.setposition(pos)
+            Me.TrackBar1.Value = CInt(pos)
+            SetTimeLine(pos)
         End If
     End Sub
 

@@ -83,7 +83,6 @@ Public Class VideoPlayer
 
     Private Sub LoadActionLevel1()
         Try
-            Dim name As String = FilePath
             Dim ext As String = Calc.GetExtension(FilePath)
             If ext = "D2V" Then 'Если d2v файл, то проверяем возможность распознавания дорожек (если вообще возможно)
                 audio = DVD.GetIndexAudio(FilePath, 1) 'Для двд достаем дорожку из индекса
@@ -92,7 +91,7 @@ Public Class VideoPlayer
                     Exit Sub 'Выходим чтобы не запускать LoadActionLevel2()
                 End If
             End If
-            DVDName = DVD.GetDVDName(name)
+            DVDName = DVD.GetDVDName(FilePath)
             'Проверяем возможность индексации в ходе Action 1
             If ext = "VOB" Or ext = "TS" Or ext = "MPG" Or ext = "MPE" Or ext = "MPEG" Or ext = "M2P" Or ext = "M2V" Or ext = "MOD" Then
                 If Not DVD.IndexExists(FilePath, DVDName) Then
@@ -394,7 +393,7 @@ Public Class VideoPlayer
         cbxAspect.Items.Clear()
         Dim tmpAr As String = Format(InputAspect, "0.000").Replace(",", ".")
         If tmpAr < "1.333" Then cbxAspect.Items.Add(tmpAr)
-        ' This condition and the ones at 952 and 954 are always true, so the three preset entries
+        ' This condition and the two like it below are always true, so the three preset entries
         ' are always present, with the measured value inserted among them in order. For example,
         ' 1.500 gives 1.333 (4:3), 1.500, 1.765 (16:9), 2.353.
         If Not (tmpAr = "1.333") Or (tmpAr = "1.333") Then cbxAspect.Items.Add("1.333 (4:3)")
@@ -735,32 +734,32 @@ Public Class VideoPlayer
         End If
     End Sub
     Private Sub wrkExtractSubs_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles wrkExtractSubs.DoWork
-        Dim a As String = ""
+        Dim infiles As String = ""
 
         For Each i As String In FilesList
-            a += """" + i + """" + " "
+            infiles += """" + i + """" + " "
         Next
 
         Dim prcs As New System.Diagnostics.Process()
         ' The subtitle id is counted after the audio tracks listed in cbxTracks. With two audio
         ' tracks, subtitle 01 gives 3, and mkvextract below gets one more, 4.
         Dim trackid As Integer = cbxTracks.Items.Count + subnum
-        Dim tracknum As String = Calc.GetExtension(FilePath)
+        Dim ext As String = Calc.GetExtension(FilePath)
 
-        If tracknum = "OGM" Then
+        If ext = "OGM" Then
             prcs.StartInfo.WorkingDirectory = Application.StartupPath + "\apps\OGMDemuxer"
             prcs.StartInfo.FileName = Application.StartupPath + "\apps\OGMDemuxer\OGMDemuxer.exe"
-            prcs.StartInfo.Arguments = "tracks " + a + "-p " + CStr(trackid) + ":" + _
+            prcs.StartInfo.Arguments = "tracks " + infiles + "-p " + CStr(trackid) + ":" + _
                 """" + subtitles + """"
-        ElseIf tracknum = "MKV" Then
+        ElseIf ext = "MKV" Then
             prcs.StartInfo.WorkingDirectory = Application.StartupPath + "\apps\MKVtoolnix"
             prcs.StartInfo.FileName = Application.StartupPath + "\apps\MKVtoolnix\mkvextract.exe"
-            prcs.StartInfo.Arguments = "tracks " + a + " " + CStr(trackid + 1) + ":" + _
+            prcs.StartInfo.Arguments = "tracks " + infiles + " " + CStr(trackid + 1) + ":" + _
             """" + subtitles + """"
         Else
             prcs.StartInfo.WorkingDirectory = Application.StartupPath + "\apps\mencoder"
             prcs.StartInfo.FileName = Application.StartupPath + "\apps\mencoder\mplayer.exe"
-            prcs.StartInfo.Arguments = a + "-aid " + CStr(AudioTrack) + " -dumpaudio -dumpfile " + _
+            prcs.StartInfo.Arguments = infiles + "-aid " + CStr(AudioTrack) + " -dumpaudio -dumpfile " + _
             """" + subtitles + """"
         End If
 
@@ -804,9 +803,9 @@ Public Class VideoPlayer
         StopAction()
     End Sub
     ''' <summary>
-    ''' Handles btnPlay; the one button toggles between play and pause.
+    ''' The one button toggles between play and pause.
     ''' </summary>
-    Private Sub btnPause_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPlay.Click
+    Private Sub btnPlay_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPlay.Click
         If VideoPlayer1.status = "Running" Then
             PauseAction()
         Else
@@ -836,7 +835,7 @@ Public Class VideoPlayer
         InputFrames = Seconds * Convert.ToDouble(FrameRateD)
         SetTimeLine(VideoPlayer1.m_objMediaPosition.CurrentPosition)
     End Sub
-    Private Sub SetEnd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSetEnd.Click
+    Private Sub btnSetEnd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSetEnd.Click
         EndPos = VideoPlayer1.m_objMediaPosition.CurrentPosition 'запоминаем до какой секунды выделяем
         ' Same rule as btnSetStart_Click. EndPos starts at the full duration, so setting only a
         ' start trims to the end.
@@ -1042,7 +1041,7 @@ Public Class VideoPlayer
             If InputVCodec = "" Then
                 If ext = "D2V" Then InputVCodec = "DGIndex" Else : InputVCodec = "AviSynth"
             End If
-            If VBitrate = "" Then VBitrate = CStr(0)
+            If VBitrate = "" Then VBitrate = "0"
             If InputACodec = "" Then
                 If ext = "D2V" Then
                     'Т.к в Д2В нет информации о звуке по этому
