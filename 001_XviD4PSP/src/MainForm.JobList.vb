@@ -116,7 +116,7 @@ Partial Public Class MainForm
             row.Frames = CStr(PtoJ.Frames)
             ' The file list is joined into one string with "end". GetJob splits it back with
             ' ListToArray.
-            row.FilesList = CStr(Calc.ArrayToList(PtoJ.FilesList, "end"))
+            row.FilesList = Calc.ArrayToList(PtoJ.FilesList, "end")
             row.AudioTrack = CStr(PtoJ.AudioTrack)
             row.InputResolution = PtoJ.InputResolution
             row.OutFps = PtoJ.OutputFrameRate
@@ -413,7 +413,7 @@ Partial Public Class MainForm
     Private Sub DeleteSubFile(ByVal FilePath As String, ByVal ext As String)
             ' Only existing companions are deleted, e.g. "movie.mp4" with "THM" checks
             ' "movie.THM". Only error dialogs are shown here.
-            If File.Exists(CStr(Calc.RemoveExtention(FilePath) & "." & ext)) Then FileIO.FileSystem.DeleteFile(CStr(Calc.RemoveExtention(FilePath) & "." & ext), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+            If File.Exists(Calc.RemoveExtention(FilePath) & "." & ext) Then FileIO.FileSystem.DeleteFile(Calc.RemoveExtention(FilePath) & "." & ext, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
     End Sub
 
 #End Region

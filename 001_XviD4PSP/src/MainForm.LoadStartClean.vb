@@ -25,14 +25,14 @@ Partial Public Class MainForm
 
             LoadData()
 
-            If Not My.Computer.FileSystem.DirectoryExists(CStr(Settings.GetString("TempPath"))) Then
-                My.Computer.FileSystem.CreateDirectory(CStr(Settings.GetString("TempPath")))
+            If Not My.Computer.FileSystem.DirectoryExists(Settings.GetString("TempPath")) Then
+                My.Computer.FileSystem.CreateDirectory(Settings.GetString("TempPath"))
             End If
 
-            Me.cbxLanguage.Text = CStr(Me.Settings.GetString("Language"))
+            Me.cbxLanguage.Text = Me.Settings.GetString("Language")
             ' Load reads the saved language before SetLang runs.
             Lang.Name = cbxLanguage.Text
-            Me.cbxProcessPriority.Text = CStr(Me.Settings.GetString("ProcessPriority"))
+            Me.cbxProcessPriority.Text = Me.Settings.GetString("ProcessPriority")
 
             ' The setting strings are converted to Boolean implicitly. A value that cannot be
             ' converted throws, and the catch at the end skips the rest of the load.
@@ -90,11 +90,11 @@ Partial Public Class MainForm
             enc.SetDivxSetting()
             brOutput.Language = ExplorerControls.Language.English
             brTemp.Language = ExplorerControls.Language.English
-            If Directory.Exists(CStr(Me.Settings.GetString("TempPath"))) Then
+            If Directory.Exists(Me.Settings.GetString("TempPath")) Then
                 brTemp.SelectFolder(Me.Settings.GetString("TempPath"))
             End If
 
-            If Directory.Exists(CStr(Me.Settings.GetString("SavePath"))) Then
+            If Directory.Exists(Me.Settings.GetString("SavePath")) Then
                 brOutput.SelectFolder(Me.Settings.GetString("SavePath"))
             Else
                 ' A missing save folder is replaced by the folder the output browser currently
@@ -177,42 +177,42 @@ Partial Public Class MainForm
 
             ' Deletes every matching file in TempPath, whichever job created it. One failure
             ' inside the Try skips all later patterns, and the log message and popup still follow.
-            Dim files As String() = Directory.GetFiles(CStr(Me.Settings.GetString("TempPath")), "*.d2v")
+            Dim files As String() = Directory.GetFiles(Me.Settings.GetString("TempPath"), "*.d2v")
             For Each fileName As String In files
                 File.Delete(fileName)
             Next
 
-            files = Directory.GetFiles(CStr(Me.Settings.GetString("TempPath")), "*fix.txt")
+            files = Directory.GetFiles(Me.Settings.GetString("TempPath"), "*fix.txt")
             For Each fileName As String In files
                 File.Delete(fileName)
             Next
 
-            files = Directory.GetFiles(CStr(Me.Settings.GetString("TempPath")), "*.mpa")
+            files = Directory.GetFiles(Me.Settings.GetString("TempPath"), "*.mpa")
             For Each fileName As String In files
                 File.Delete(fileName)
             Next
 
-            files = Directory.GetFiles(CStr(Me.Settings.GetString("TempPath")), "*.wav")
+            files = Directory.GetFiles(Me.Settings.GetString("TempPath"), "*.wav")
             For Each fileName As String In files
                 File.Delete(fileName)
             Next
 
-            files = Directory.GetFiles(CStr(Me.Settings.GetString("TempPath")), "*.ac3")
+            files = Directory.GetFiles(Me.Settings.GetString("TempPath"), "*.ac3")
             For Each fileName As String In files
                 File.Delete(fileName)
             Next
 
-            files = Directory.GetFiles(CStr(Me.Settings.GetString("TempPath")), "*.bad")
+            files = Directory.GetFiles(Me.Settings.GetString("TempPath"), "*.bad")
             For Each fileName As String In files
                 File.Delete(fileName)
             Next
 
-            files = Directory.GetFiles(CStr(Me.Settings.GetString("TempPath")), "*.d2v")
+            files = Directory.GetFiles(Me.Settings.GetString("TempPath"), "*.d2v")
             For Each fileName As String In files
                 File.Delete(fileName)
             Next
 
-            files = Directory.GetFiles(CStr(Me.Settings.GetString("TempPath")), "*.avs")
+            files = Directory.GetFiles(Me.Settings.GetString("TempPath"), "*.avs")
             For Each fileName As String In files
                 File.Delete(fileName)
             Next
@@ -232,7 +232,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub DeleteTempFiles()
-        Dim Path As String = CStr(Me.Settings.GetString("TempPath"))
+        Dim Path As String = Me.Settings.GetString("TempPath")
         enc.DeleteFile(Path & "\Video.avs")           'Удаляем созданные временные файлы
         enc.DeleteFile(Path & "\Preview.avs")
         enc.DeleteFile(Path & "\autocrop.avs")
@@ -257,11 +257,11 @@ Partial Public Class MainForm
         enc.DeleteFile(Path & "\info.avs")
         enc.DeleteFile(Path & "\preview.avs")
         enc.DeleteFile(Path & "\fake.wav")
-        enc.DeleteFile(CStr(Path & "\" & Calc.GetFullName(Job.audio)))
+        enc.DeleteFile(Path & "\" & Calc.GetFullName(Job.audio))
     End Sub
 
     Private Sub ClearPassLogs()
-        Dim Path As String = CStr(Me.Settings.GetString("TempPath"))
+        Dim Path As String = Me.Settings.GetString("TempPath")
         enc.DeleteFile(Application.StartupPath + "\.stats")
         enc.DeleteFile(Application.StartupPath + "\pass.log")           'Удаляем созданные временные файлы
         enc.DeleteFile(Application.StartupPath + "\.stats.temp")
@@ -273,7 +273,7 @@ Partial Public Class MainForm
         enc.DeleteFile(Application.StartupPath + "\apps\mencoder\divx2pass.log")
         enc.DeleteFile(Path + "\pass.log")
         enc.DeleteFile(Path + "\pass.log.temp")
-        enc.DeleteFile(CStr(Calc.GetDrive(Path) & "\Temppass.log"))
+        enc.DeleteFile(Calc.GetDrive(Path) & "\Temppass.log")
         ' Deletes every .log file in the startup folder, not only the pass logs named above.
         For Each logfile As String In Directory.GetFiles(Application.StartupPath, "*.log")
             enc.DeleteFile(logfile)
@@ -281,7 +281,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub ClearTempFiles(ByVal FileInPath As String, ByVal FileOutPath As String)
-        Dim Path As String = CStr(Me.Settings.GetString("TempPath"))
+        Dim Path As String = Me.Settings.GetString("TempPath")
         Dim Extension As String = Calc.GetExtension(FileInPath)
         DeleteTempFiles()
         ClearPassLogs()
@@ -364,18 +364,18 @@ Partial Public Class MainForm
         ' A codec not listed here leaves OutFile empty when it is passed to ExtractSound.
         Select Case Job.InputACodec
             Case "AC3"
-                OutFile = CStr(Me.Settings.GetString("TempPath") & "\audio.ac3")
+                OutFile = Me.Settings.GetString("TempPath") & "\audio.ac3"
             Case "OGG"
-                OutFile = CStr(Me.Settings.GetString("TempPath") & "\audio.ogg")
+                OutFile = Me.Settings.GetString("TempPath") & "\audio.ogg"
             Case "PCM"
-                OutFile = CStr(Me.Settings.GetString("TempPath") & "\audio.wav")
+                OutFile = Me.Settings.GetString("TempPath") & "\audio.wav"
             Case "MP3"
-                OutFile = CStr(Me.Settings.GetString("TempPath") & "\audio.mp3")
+                OutFile = Me.Settings.GetString("TempPath") & "\audio.mp3"
             Case "DTS"
-                OutFile = CStr(Me.Settings.GetString("TempPath") & "\audio.dts")
+                OutFile = Me.Settings.GetString("TempPath") & "\audio.dts"
             Case "AAC"
                 ' AAC tracks are extracted to .m4a, not .aac.
-                OutFile = CStr(Me.Settings.GetString("TempPath") & "\audio.m4a")
+                OutFile = Me.Settings.GetString("TempPath") & "\audio.m4a"
         End Select
 
         enc.ExtractSound(Job.FilePath, Job.FilesList, OutFile, Job.AudioTrack)
@@ -398,7 +398,7 @@ Partial Public Class MainForm
         If InputfileExt = "AVS" Then
             Infile = Job.FilePath
         Else
-            Infile = CStr(Me.Settings.GetString("TempPath") & "\" & Calc.GetName(Job.FileOut) & ".avs")
+            Infile = Me.Settings.GetString("TempPath") & "\" & Calc.GetName(Job.FileOut) & ".avs"
         End If
 
         Dim OutFile As String = GetSaveName()
