@@ -262,12 +262,12 @@ Partial Public Class MainForm
                     ' NewFrames is GetH minus GetW of the Trim text split on ':', and is set only
                     ' when Trim is not empty; otherwise the new Job keeps its default.
                     If Job.Trim <> "" Then
-                        w = CInt(Calc.GetW(Job.Trim, ":"))
-                        h = CInt(Calc.GetH(Job.Trim, ":"))
+                        w = Calc.GetW(Job.Trim, ":")
+                        h = Calc.GetH(Job.Trim, ":")
                         NewFrames = h - w
                         Job.NewFrames = NewFrames
                     End If
-                    Job.FilesList = CType(Calc.ListToArray(row.FilesList, row.FilePath), ArrayList)
+                    Job.FilesList = Calc.ListToArray(row.FilesList, row.FilePath)
                     '*****************************************
                 ElseIf Mode = "add-edit" Then
                     JobP = New JobP
@@ -336,12 +336,12 @@ Partial Public Class MainForm
                     JobP.Interlace = row.Interlace
                     ' Same rule as for Job: OutputFrames is only set when Trim holds a range.
                     If JobP.Trim <> "" Then
-                        w = CInt(Calc.GetW(JobP.Trim, ":"))
-                        h = CInt(Calc.GetH(JobP.Trim, ":"))
+                        w = Calc.GetW(JobP.Trim, ":")
+                        h = Calc.GetH(JobP.Trim, ":")
                         NewFrames = h - w
                         JobP.OutputFrames = NewFrames
                     End If
-                    JobP.FilesList = CType(Calc.ListToArray(row.FilesList, row.FilePath), ArrayList)
+                    JobP.FilesList = Calc.ListToArray(row.FilesList, row.FilePath)
                 End If
             End If
         Catch ex As Exception
