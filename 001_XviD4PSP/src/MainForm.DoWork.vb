@@ -323,7 +323,7 @@ Partial Public Class MainForm
                 'проверяем видео на правильность создания:
                 Dim SaveSize As Long = My.Computer.FileSystem.GetFileInfo(SaveName).Length
                 ' An empty output counts as a failed encode, just like a missing one.
-                If SaveSize.ToString = 0 Then
+                If SaveSize = 0 Then
                     SetJobStatus("Errors")
                     Exit Sub
                 End If
