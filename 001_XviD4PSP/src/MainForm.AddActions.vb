@@ -30,7 +30,7 @@ Partial Public Class MainForm
                 JobP.FilePath = File
                 Exit For
             Next
-            Dim Extension As String = Calc.GetExtension(JobP.FilePath).ToString.ToUpper
+            Dim Extension As String = Calc.GetExtension(JobP.FilePath).ToUpper
             If Extension = "VOB" Or Extension = "MPG" Or Extension = "MPE" Or Extension = "MPEG" Or _
             Extension = "TS" Or Extension = "M2P" Or Extension = "M2V" Or Extension = "MOD" Or Extension = "D2V" _
             Then

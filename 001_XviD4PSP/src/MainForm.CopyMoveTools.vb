@@ -39,7 +39,7 @@ Partial Public Class MainForm
                     Dim outSrcDirectory As String = Calc.GetFullName(outStr)
 
                     Dim NameStart As String = Microsoft.VisualBasic.Left(Calc.GetName(outStr), 3)
-                    Dim NameLength As Integer = Calc.GetName(outStr).ToString.Length
+                    Dim NameLength As Integer = Calc.GetName(outStr).Length
                     Dim DirStr As String = ""
                     ' Only an MP4 whose name is "MAQ" plus 5 more characters (8 in all) goes to
                     ' MP_ROOT\100ANV01. The "MP4" comparison is exact, so it depends on the case
@@ -162,7 +162,7 @@ Partial Public Class MainForm
                     ' a PMP gets a .png. Other extensions produce no image.
                     If Calc.GetExtension(FilePath) = "MP4" Then
                         Dim NameStart As String = Microsoft.VisualBasic.Left(Calc.GetName(FilePath), 3)
-                        Dim NameLength As Integer = Calc.GetName(FilePath).ToString.Length
+                        Dim NameLength As Integer = Calc.GetName(FilePath).Length
                         If (NameStart = "MAQ") And (NameLength = 8) Then
                             CreateTHM(Settings.GetString("TempPath") & "\THM.avs", Calc.RemoveExtention(FilePath) & ".THM", f.Frame)
                         Else

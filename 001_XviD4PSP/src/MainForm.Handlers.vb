@@ -680,7 +680,7 @@ Partial Public Class MainForm
             For j = 0 To array.Length - 1
                 ' The extension is compared in lower case. Files with other extensions are skipped
                 ' silently, and if none match, nothing is added.
-                Select Case Calc.GetExtension(array(j)).ToString.ToLower
+                Select Case Calc.GetExtension(array(j)).ToLower
                     Case "avi", "wmv", "divx", "vob", "mpg", "mpe", "mpeg", "m2v", "mod", "asf", "mkv", "avs", "mp4", "mov", "qt", "3gp", "dmov", "ogm", "dvr-ms", "ts", "m2p", "d2v", "rm", "ram", "rmvb", "rpx", "smi", "smil", "pmp", "flv" : FilesGroup.Add(array(j))
                 End Select
             Next

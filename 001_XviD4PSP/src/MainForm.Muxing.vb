@@ -134,7 +134,7 @@ Partial Public Class MainForm
         ' thumbnail.
         If Calc.GetExtension(Job.FileOut) = "MP4" Then
             Dim Text As String = Microsoft.VisualBasic.Left(Calc.GetName(Job.FileOut), 3)
-            Dim Num As Integer = Calc.GetName(Job.FileOut).ToString.Length
+            Dim Num As Integer = Calc.GetName(Job.FileOut).Length
             ' The .THM name is used only when the name returned by Calc.GetName starts with "MAQ"
             ' and is 8 characters long. All other MP4 outputs get a .JPG.
             If Text = "MAQ" And Num = 8 Then
@@ -218,7 +218,7 @@ Partial Public Class MainForm
                 GetFullName = Me.Calc.GetFullName(newPreview.inFile)
                 ' VOB input is listed as "DVD <name> T<title>". For example, if GetTitleNum
                 ' returns "2", the name ends in " T2".
-                If Me.Calc.GetExtension(newPreview.inFile).ToString.ToUpper = "VOB" Then
+                If Me.Calc.GetExtension(newPreview.inFile).ToUpper = "VOB" Then
                     Dim s As String = dvd.GetTitleNum(newPreview.inFile)
                     s = " T" & s
                     GetFullName = "DVD " & dvd.GetDVDName(newPreview.inFile) & s
