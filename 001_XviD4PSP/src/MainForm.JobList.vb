@@ -151,8 +151,6 @@ Partial Public Class MainForm
             row.Matrix = PtoJ.Matrix
             row.Interlace = PtoJ.Interlace
 
-            row.Matrix = PtoJ.Matrix
-
         End If
     End Sub
 
