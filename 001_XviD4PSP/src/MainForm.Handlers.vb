@@ -41,7 +41,7 @@ Partial Public Class MainForm
             Dim rowView As DataRowView = CType(JobListBindingSource.Current, DataRowView)
             Dim JobList As JobListDataSet.JobListRow = CType(rowView.Row, JobListDataSet.JobListRow)
 
-            ' Rule: the finished job's row must still be in the list, because the walk stops only
+            ' The finished job's row must still be in the list, because the walk stops only
             ' when a row's key matches Job.Key.
             While Job.Key <> JobList.Код
                 JobListBindingSource.MoveNext()
