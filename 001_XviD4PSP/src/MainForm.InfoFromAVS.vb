@@ -61,11 +61,11 @@ Partial Public Class MainForm
                 If ext = "D2V" Then
                     ' D2V audio codec comes from the audio file's extension. Other extensions
                     ' leave it empty.
-                    Dim e As String = Calc.GetExtension(JobP.audio)
-                    If e = "AC3" Then JobP.InputACodec = "AC3"
-                    If e = "DTS" Then JobP.InputACodec = "DTS"
-                    If e = "MPA" Then JobP.InputACodec = "MP2"
-                    If e = "WAV" Then JobP.InputACodec = "PCM"
+                    Dim AudioExt As String = Calc.GetExtension(JobP.audio)
+                    If AudioExt = "AC3" Then JobP.InputACodec = "AC3"
+                    If AudioExt = "DTS" Then JobP.InputACodec = "DTS"
+                    If AudioExt = "MPA" Then JobP.InputACodec = "MP2"
+                    If AudioExt = "WAV" Then JobP.InputACodec = "PCM"
                 Else
                     JobP.InputACodec = "AviSynth"
                 End If
