@@ -202,7 +202,7 @@ Partial Public Class MainForm
         GetJob("add-edit")
         Try
             Dim newPreview As New Preview
-            Dim GetFullName As String
+            Dim FName As String
 
             ' Only the file name of JobP.FileOut is kept, and it is placed under the SavePath
             ' setting. Any folder stored with the job before is dropped.
@@ -215,18 +215,18 @@ Partial Public Class MainForm
             Me.JobP.CodecPreset, Me.JobP.Info, Me.JobP.OutputAspect, Me.JobP.AspectFix, Me.JobP.SharpenString, Me.JobP.Delay, Me.JobP.ForceFilm, Me.JobP.ADecoder, Me.JobP.audio, Me.JobP.VideoCLI, Me.JobP.AudioTrack, Me.JobP.InputAspectString, Me.JobP.VideoCLI2, Me.JobP.VideoCLI3, Me.JobP.Black, Me.JobP.CropOld, Me.JobP.index, Me.JobP.Matrix, Me.JobP.Interlace, Me.JobP.SubTitles)
             newPreview.ShowDialog()
             If newPreview.Accept Then
-                GetFullName = Me.Calc.GetFullName(newPreview.inFile)
+                FName = Me.Calc.GetFullName(newPreview.inFile)
                 ' VOB input is listed as "DVD <name> T<title>". For example, if GetTitleNum
                 ' returns "2", the name ends in " T2".
                 If Me.Calc.GetExtension(newPreview.inFile).ToUpper = "VOB" Then
-                    Dim s As String = dvd.GetTitleNum(newPreview.inFile)
-                    s = " T" & s
-                    GetFullName = "DVD " & dvd.GetDVDName(newPreview.inFile) & s
+                    Dim TitleName As String = dvd.GetTitleNum(newPreview.inFile)
+                    TitleName = " T" & TitleName
+                    FName = "DVD " & dvd.GetDVDName(newPreview.inFile) & TitleName
                 End If
                 ' With more than one input file, the joined list replaces the name, including the
                 ' DVD name set above.
-                If Me.JobP.FilesList.Count > 1 Then GetFullName = Calc.ArrayToList(Me.JobP.FilesList, "")
-                Row.FileName = GetFullName
+                If Me.JobP.FilesList.Count > 1 Then FName = Calc.ArrayToList(Me.JobP.FilesList, "")
+                Row.FileName = FName
                 Row.FilePath = newPreview.inFile
                 Row.SubTitles = newPreview.tbxSubtitles.Text
                 Row.Codec = newPreview.cbxCodec.Text
