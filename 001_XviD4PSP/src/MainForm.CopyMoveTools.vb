@@ -15,10 +15,10 @@ Partial Public Class MainForm
     ''' at the destination is overwritten without a prompt.
     ''' </summary>
     Private Sub CopyMoveSubFile(ByVal FilePath As String, ByVal SavePath As String, ByVal CopyMove As String, ByVal ext As String)
-        Dim SrcDirectory As String = Calc.GetFullName(FilePath)
+        Dim SrcFileName As String = Calc.GetFullName(FilePath)
         If File.Exists(Calc.RemoveExtention(FilePath) & "." & ext) Then
-            If CopyMoveString = "CopyToPSP" Then My.Computer.FileSystem.CopyFile(Calc.RemoveExtention(FilePath) & "." & ext, SavePath & "\" & Calc.GetName(SrcDirectory) & "." & ext, True)
-            If CopyMoveString = "MoveToPSP" Then My.Computer.FileSystem.MoveFile(Calc.RemoveExtention(FilePath) & "." & ext, SavePath & "\" & Calc.GetName(SrcDirectory) & "." & ext, True)
+            If CopyMoveString = "CopyToPSP" Then My.Computer.FileSystem.CopyFile(Calc.RemoveExtention(FilePath) & "." & ext, SavePath & "\" & Calc.GetName(SrcFileName) & "." & ext, True)
+            If CopyMoveString = "MoveToPSP" Then My.Computer.FileSystem.MoveFile(Calc.RemoveExtention(FilePath) & "." & ext, SavePath & "\" & Calc.GetName(SrcFileName) & "." & ext, True)
         End If
     End Sub
 
@@ -36,7 +36,7 @@ Partial Public Class MainForm
 
                 For Each outStr In fa
                     Dim outExt As String = Calc.GetExtension(outStr)
-                    Dim outSrcDirectory As String = Calc.GetFullName(outStr)
+                    Dim outFileName As String = Calc.GetFullName(outStr)
 
                     Dim NameStart As String = Microsoft.VisualBasic.Left(Calc.GetName(outStr), 3)
                     Dim NameLength As Integer = Calc.GetName(outStr).Length
@@ -69,8 +69,8 @@ Partial Public Class MainForm
                     ' cancels, an exception is thrown and caught below, so every remaining file in
                     ' the batch is skipped.
                     ' FileIO.FileSystem: Mono's My.Computer.FileSystem.CopyFile with a UIOption copies a folder.
-                    If CopyMoveString = "CopyToPSP" Then FileIO.FileSystem.CopyFile(outStr, DirStr & "\" & outSrcDirectory, Microsoft.VisualBasic.FileIO.UIOption.AllDialogs)
-                    If CopyMoveString = "MoveToPSP" Then My.Computer.FileSystem.MoveFile(outStr, DirStr & "\" & outSrcDirectory, Microsoft.VisualBasic.FileIO.UIOption.AllDialogs)
+                    If CopyMoveString = "CopyToPSP" Then FileIO.FileSystem.CopyFile(outStr, DirStr & "\" & outFileName, Microsoft.VisualBasic.FileIO.UIOption.AllDialogs)
+                    If CopyMoveString = "MoveToPSP" Then My.Computer.FileSystem.MoveFile(outStr, DirStr & "\" & outFileName, Microsoft.VisualBasic.FileIO.UIOption.AllDialogs)
 
                     ' Sidecar files are looked up beside the source video. In move mode this still
                     ' works after the video has moved, because the lookup path is built from
