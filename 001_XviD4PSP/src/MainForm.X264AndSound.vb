@@ -214,7 +214,7 @@ Partial Public Class MainForm
         ' nothing to do.
         If Job.OutputACodec = "COPY" And Job.audio <> "" Then Exit Sub
         'Обработка звука с помощью AviSynth
-        Dim InFile As String = AVSfile, AviSynthArgument As String = ""
+        Dim InFile As String = AVSfile
         If Job.OutputACodec = "NO" Then
             Select Case Job.OutputFormat
                 Case "PMP AVC"
