@@ -41,7 +41,7 @@ Partial Public Class MainForm
             Dim rowView As DataRowView = CType(JobListBindingSource.Current, DataRowView)
             Dim JobList As JobListDataSet.JobListRow = CType(rowView.Row, JobListDataSet.JobListRow)
 
-            ' Rule: the finished job's row must still be in the list, because the walk stops only
+            ' The finished job's row must still be in the list, because the walk stops only
             ' when a row's key matches Job.Key.
             While Job.Key <> JobList.Код
                 JobListBindingSource.MoveNext()
@@ -680,7 +680,7 @@ Partial Public Class MainForm
             For j = 0 To array.Length - 1
                 ' The extension is compared in lower case. Files with other extensions are skipped
                 ' silently, and if none match, nothing is added.
-                Select Case Calc.GetExtension(array(j)).ToString.ToLower
+                Select Case Calc.GetExtension(array(j)).ToLower
                     Case "avi", "wmv", "divx", "vob", "mpg", "mpe", "mpeg", "m2v", "mod", "asf", "mkv", "avs", "mp4", "mov", "qt", "3gp", "dmov", "ogm", "dvr-ms", "ts", "m2p", "d2v", "rm", "ram", "rmvb", "rpx", "smi", "smil", "pmp", "flv" : FilesGroup.Add(array(j))
                 End Select
             Next

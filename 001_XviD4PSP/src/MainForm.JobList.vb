@@ -116,7 +116,7 @@ Partial Public Class MainForm
             row.Frames = CStr(PtoJ.Frames)
             ' The file list is joined into one string with "end". GetJob splits it back with
             ' ListToArray.
-            row.FilesList = CStr(Calc.ArrayToList(PtoJ.FilesList, "end"))
+            row.FilesList = Calc.ArrayToList(PtoJ.FilesList, "end")
             row.AudioTrack = CStr(PtoJ.AudioTrack)
             row.InputResolution = PtoJ.InputResolution
             row.OutFps = PtoJ.OutputFrameRate
@@ -150,8 +150,6 @@ Partial Public Class MainForm
             row.index = PtoJ.index
             row.Matrix = PtoJ.Matrix
             row.Interlace = PtoJ.Interlace
-
-            row.Matrix = PtoJ.Matrix
 
         End If
     End Sub
@@ -262,12 +260,12 @@ Partial Public Class MainForm
                     ' NewFrames is GetH minus GetW of the Trim text split on ':', and is set only
                     ' when Trim is not empty; otherwise the new Job keeps its default.
                     If Job.Trim <> "" Then
-                        w = CInt(Calc.GetW(Job.Trim, ":"))
-                        h = CInt(Calc.GetH(Job.Trim, ":"))
+                        w = Calc.GetW(Job.Trim, ":")
+                        h = Calc.GetH(Job.Trim, ":")
                         NewFrames = h - w
                         Job.NewFrames = NewFrames
                     End If
-                    Job.FilesList = CType(Calc.ListToArray(row.FilesList, row.FilePath), ArrayList)
+                    Job.FilesList = Calc.ListToArray(row.FilesList, row.FilePath)
                     '*****************************************
                 ElseIf Mode = "add-edit" Then
                     JobP = New JobP
@@ -336,12 +334,12 @@ Partial Public Class MainForm
                     JobP.Interlace = row.Interlace
                     ' Same rule as for Job: OutputFrames is only set when Trim holds a range.
                     If JobP.Trim <> "" Then
-                        w = CInt(Calc.GetW(JobP.Trim, ":"))
-                        h = CInt(Calc.GetH(JobP.Trim, ":"))
+                        w = Calc.GetW(JobP.Trim, ":")
+                        h = Calc.GetH(JobP.Trim, ":")
                         NewFrames = h - w
                         JobP.OutputFrames = NewFrames
                     End If
-                    JobP.FilesList = CType(Calc.ListToArray(row.FilesList, row.FilePath), ArrayList)
+                    JobP.FilesList = Calc.ListToArray(row.FilesList, row.FilePath)
                 End If
             End If
         Catch ex As Exception
@@ -413,7 +411,7 @@ Partial Public Class MainForm
     Private Sub DeleteSubFile(ByVal FilePath As String, ByVal ext As String)
             ' Only existing companions are deleted, e.g. "movie.mp4" with "THM" checks
             ' "movie.THM". Only error dialogs are shown here.
-            If File.Exists(CStr(Calc.RemoveExtention(FilePath) & "." & ext)) Then FileIO.FileSystem.DeleteFile(CStr(Calc.RemoveExtention(FilePath) & "." & ext), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+            If File.Exists(Calc.RemoveExtention(FilePath) & "." & ext) Then FileIO.FileSystem.DeleteFile(Calc.RemoveExtention(FilePath) & "." & ext, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
     End Sub
 
 #End Region
