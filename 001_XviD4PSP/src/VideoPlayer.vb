@@ -1106,20 +1106,20 @@ Public Class VideoPlayer
     ''' leaves the box. Under Mono a box takes a typed text into Value only once its text changes
     ''' again, so each LostFocus adds a blank (which the box's own parse drops) before UpdateCrop.
     ''' </summary>
-    Private Sub numCropW_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles numCropL.LostFocus
+    Private Sub numCropL_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles numCropL.LostFocus
         numCropL.Text &= " "
         UpdateCrop()
     End Sub
-    Private Sub numCropW_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numCropL.ValueChanged
+    Private Sub numCropL_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numCropL.ValueChanged
         ' Only user edits run UpdateCrop here. AutocropComplete sets all four values in code,
         ' which also raises ValueChanged.
         If numCropL.Focused Then UpdateCrop()
     End Sub
-    Private Sub numCropH_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numCropR.LostFocus
+    Private Sub numCropR_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numCropR.LostFocus
         numCropR.Text &= " "
         UpdateCrop()
     End Sub
-    Private Sub numCropH_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numCropR.ValueChanged
+    Private Sub numCropR_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numCropR.ValueChanged
         If numCropR.Focused Then UpdateCrop()
     End Sub
     Private Sub numCropT_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles numCropT.LostFocus

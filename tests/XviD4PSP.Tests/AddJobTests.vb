@@ -184,11 +184,11 @@ Public Class AddJobTests
         Dim u As New User
         u.When(Of VideoPlayer)(Function(x) M(x, "btnOk").Enabled, Sub(x)
             aspect = x.InputAspect
-            ' Typed into each box, which is then left (by Tab or a click); the handlers are named W, H, T, B.
+            ' Typed into each box, which is then left (by Tab or a click).
             Dim typed As String() = {"8", "8", "16", "0", "16"}
             For i As Integer = 0 To 4
                 M(x, "numCrop" & "LRTBB"(i)).Text = typed(i)
-                Invoke(x, "numCrop" & "WHTBB"(i) & "_LostFocus", x, EventArgs.Empty)
+                Invoke(x, "numCrop" & "LRTBB"(i) & "_LostFocus", x, EventArgs.Empty)
                 If i = 3 Then crop = x.Crop & " " & M(x, "CLeft").Visible & M(x, "CRight").Visible & M(x, "CTop").Visible & M(x, "CBottom").Visible
             Next
             ' The window narrowed after the form loaded, while the bars were hidden; the right and
