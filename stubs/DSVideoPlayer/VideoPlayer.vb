@@ -31,7 +31,7 @@ Namespace Global.DSVideoPlayer
         Private frame As Bitmap
         Private ReadOnly lock As New Object
         Private ReadOnly clock As New Stopwatch
-        Private ticker As New Threading.Timer(AddressOf Tick, Nothing, -1, -1)
+        Private ticker As New Threading.Timer(AddressOf Tick, Nothing, Threading.Timeout.Infinite, Threading.Timeout.Infinite)
         Private started, wanted, shown As Double
         Private busy As Boolean
 
@@ -77,7 +77,7 @@ Namespace Global.DSVideoPlayer
 
         Public Sub CleanUp()
             SyncLock lock
-                ticker.Change(-1, -1)
+                ticker.Change(Threading.Timeout.Infinite, Threading.Timeout.Infinite)
                 status = "Stopped"
             End SyncLock
         End Sub
@@ -95,7 +95,7 @@ Namespace Global.DSVideoPlayer
         Public Sub pause()
             Tick(Nothing)
             SyncLock lock
-                ticker.Change(-1, -1)
+                ticker.Change(Threading.Timeout.Infinite, Threading.Timeout.Infinite)
                 status = "Paused"
             End SyncLock
             ShowFrame()
@@ -121,7 +121,7 @@ Namespace Global.DSVideoPlayer
                 If status <> "Running" Then Return
                 m_objMediaPosition.Position = Math.Min(started + clock.Elapsed.TotalSeconds, m_objMediaPosition.Duration)
                 If m_objMediaPosition.Position = m_objMediaPosition.Duration Then
-                    ticker.Change(-1, -1)
+                    ticker.Change(Threading.Timeout.Infinite, Threading.Timeout.Infinite)
                     status = "Paused"
                 End If
             End SyncLock
