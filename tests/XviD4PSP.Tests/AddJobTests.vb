@@ -155,13 +155,12 @@ Public Class AddJobTests
         Dim probed As New List(Of String)
         Dim u As New User
         For Each button As String In {"btnOk", "btnCancel", "btnOk"}
-            Dim b As String = button
             ' The Preview closed before opens no dialog of its own and is gone from the screen.
             u.When(Of VideoPlayer)(Function(v) M(v, "btnOk").Enabled AndAlso User.Shown(Of Preview)() Is Nothing, Sub(v)
                 probed.Add(v.FilePath)
                 Click(v, "btnOk")
             End Sub)
-            u.When(Of Preview)(Function(p) M(p, "btnOk").Enabled, Sub(p) Click(p, b))
+            u.When(Of Preview)(Function(p) M(p, "btnOk").Enabled, Sub(p) Click(p, button))
         Next
         u.Run(AddressOf main.Show)
 
