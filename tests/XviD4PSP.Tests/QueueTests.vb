@@ -57,7 +57,7 @@ Public Class QueueTests
     End Function
 
     Private Shared Function Grid(ByVal f As MainForm) As DataGridView
-        Return CType(M(f, "DataGridView1"), DataGridView)
+        Return M(f, "DataGridView1")
     End Function
 
     Private Shared Function Log(ByVal f As MainForm) As String
