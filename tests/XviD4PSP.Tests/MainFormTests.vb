@@ -78,13 +78,13 @@ Public Class MainFormTests
     <Fact>
     Public Sub CopyAndMoveToPspLandInItsFolders()
         ' The PSP stand-in: a copy of stubs/PSP, bind-mounted as a drive (needs root).
-        Dim stubs As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(stubs, "stubs", "PSP"))
-            stubs = Path.GetDirectoryName(stubs.TrimEnd("/"c))
+        Dim root As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(root, "stubs", "PSP"))
+            root = Path.GetDirectoryName(root.TrimEnd("/"c))
         Loop
         ' Kept beside the tests, not in a tmpfs /tmp: Mono lists no tmpfs mount as a drive.
         Dim stick As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PSP_" & Guid.NewGuid().ToString("N"))
-        FileIO.FileSystem.CopyDirectory(Path.Combine(stubs, "stubs", "PSP"), stick)
+        FileIO.FileSystem.CopyDirectory(Path.Combine(root, "stubs", "PSP"), stick)
         Dim drive As String = NewFolder()
         Sh("mount", "--bind """ & stick & """ """ & drive & """")
         Try
