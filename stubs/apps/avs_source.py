@@ -68,8 +68,8 @@ def resolve(script, depth=0):
             audio.append(path)
     if re.search(r"\b(%s)\b" % "|".join(BLANK_CALLS), text, re.I) and not video:
         blank = True
-    video = [v for v in dict.fromkeys(video)]
-    audio = [a for a in dict.fromkeys(audio)]
+    video = list(dict.fromkeys(video))
+    audio = list(dict.fromkeys(audio))
     missing = [m for m in video + audio if not os.path.isfile(m)]
     if missing:
         raise IOError("Script error: can't open " + ", ".join(missing))
